@@ -1,0 +1,22 @@
+namespace LTRASTERIOLib
+{
+    public enum TransformFileConstants
+    {
+        
+        FILE_TRANSFORM_FLIP = 1,
+        
+        FILE_TRANSFORM_REVERSE = 2,
+        
+        FILE_TRANSFORM_ROTATE90 = 4,
+        
+        FILE_TRANSFORM_ROTATE180 = 8,
+        
+        /// <summary>
+        /// ROTATE270 equals 4 | 8, the same as ROTATEMASK. Test rotation with (value &amp;
+        /// ROTATEMASK), not by single bits.
+        /// </summary>
+        FILE_TRANSFORM_ROTATE270 = 12,
+        
+        FILE_TRANSFORM_ROTATEMASK = 12,
+    }
+}
