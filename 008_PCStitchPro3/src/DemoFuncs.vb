@@ -44,13 +44,13 @@ Module DemoFuncs
   ''' The chosen edition is stored, then the program exits with the restart flag set.
   ''' </summary>
   Public Sub EvaluatePro()
-    PCStitchOptions.SetOption(PCStitchOptions.PCSOption.PCSEvaluationMode, Security.PCStitchModeType.PCStitchPro)
+    PCStitchOptions.SetOption(PCStitchOptions.PCSOption.PCSEvaluationMode, Security.PCStitchModeType.PRO)
     Main.RESTART_FLAG = True
     ExitProgram()
 
   End Sub
   Public Sub EvaluateStandard()
-    PCStitchOptions.SetOption(PCStitchOptions.PCSOption.PCSEvaluationMode, Security.PCStitchModeType.PCStitchStandard)
+    PCStitchOptions.SetOption(PCStitchOptions.PCSOption.PCSEvaluationMode, Security.PCStitchModeType.Standard)
     Main.RESTART_FLAG = True
     ExitProgram()
 

@@ -109,7 +109,10 @@ Module Main
                 gstrAppName = "PCStitch"
                 gfrmMainForm = New frmStandardMain
 
-            Case Security.PCStitchModeType.PRO
+            Case Else
+                ' Pro, and also when no edition was chosen (the evaluation dialog was closed
+                ' without one), as Pro is the evaluation's default.
+                Security.SetPCStitchMode(Security.PCStitchModeType.PRO)
                 gstrAppName = "PCStitch Pro"
                 gfrmMainForm = New frmMain
         End Select

@@ -337,6 +337,28 @@ Partial Public Class PCSPatternExport
     Private Sub Init()
     End Sub
 
+    ''' <summary>
+    ''' Export to an image (command 98): asks for a file and saves the whole pattern in the
+    ''' chosen image type.
+    ''' </summary>
+    Public Shared Sub ExportPattern(ByVal pat As aPattern)
+        Dim dlg As New SaveFileDialog
+        Dim formats() As Imaging.ImageFormat = {Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Png, Imaging.ImageFormat.Gif, Imaging.ImageFormat.Tiff}
+        dlg.Filter = "Bitmap (*.bmp)|*.bmp|JPEG (*.jpg)|*.jpg|PNG (*.png)|*.png|GIF (*.gif)|*.gif|TIFF (*.tif)|*.tif"
+        dlg.FilterIndex = 3
+        dlg.Title = "Export Pattern To Image"
+        If PCStitchForms.ShowPCSDialog(dlg) = DialogResult.OK Then
+            Dim lExport As New PCSPatternExport
+            lExport.thePattern = pat
+            lExport.DPI = 150
+            lExport.LineNumberFontSize = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LineNumberFontSize).theNumber
+            lExport.BuildImage()
+            lExport.theImage.Save(dlg.FileName, formats(dlg.FilterIndex - 1))
+            lExport.Dispose()
+        End If
+        dlg.Dispose()
+    End Sub
+
 #Region "IDisposable Support"
 
     'Variable to detect redundant calls.
@@ -650,6 +672,36 @@ Partial Public Class PCSPatternExport
         pen.Dispose()
         brush.Dispose()
     End Sub
+    ''' <summary>
+    ''' Numbers the bold lines in the margin BuildImage keeps above and left of the stitches: the
+    ''' columns across the top and the rows down the left, each centred on its line.
+    ''' </summary>
+    Private Sub exportTheLineNumbers(ByVal theArea As Rectangle)
+        Dim lMargin As Integer = (lLineNumberFontSize * lDPI) \ 72
+        If lMargin < 1 Then Exit Sub
+        Dim lFont As New Font(lLineNumberFontName, lMargin * 0.6F, lLineNumberFontStyle, GraphicsUnit.Pixel)
+        Dim lFormat As New StringFormat
+        lFormat.Alignment = StringAlignment.Center
+        lFormat.LineAlignment = StringAlignment.Center
+        Dim lp As Point
+        Dim i As Integer
+
+        For i = theArea.Left + 1 To theArea.Right
+            If lXBoldLinesAt > 0 AndAlso (i Mod lXBoldLinesAt = 0) Then
+                lp = GridPointToPoint(New aGridPoint(i, theArea.Y, aGridPoint.subPoint.UpperLeft))
+                lPrintImage.theGR.DrawString(CStr(i), lFont, Brushes.Black, New RectangleF(lp.X - lMargin * 2, lp.Y - lMargin, lMargin * 4, lMargin), lFormat)
+            End If
+        Next
+        For i = theArea.Top + 1 To theArea.Bottom
+            If lYBoldLinesAt > 0 AndAlso (i Mod lYBoldLinesAt = 0) Then
+                lp = GridPointToPoint(New aGridPoint(theArea.X, i, aGridPoint.subPoint.UpperLeft))
+                lPrintImage.theGR.DrawString(CStr(i), lFont, Brushes.Black, New RectangleF(lp.X - lMargin, lp.Y - lMargin \ 2, lMargin, lMargin), lFormat)
+            End If
+        Next
+        lFormat.Dispose()
+        lFont.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Draws in layers: overlap hatch, stitches, line numbers and grid lines, back-stitch lines,
     ''' French knots, beads, then note icons. Later layers cover earlier ones, so reordering the

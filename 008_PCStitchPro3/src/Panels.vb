@@ -74,6 +74,7 @@ Module Panels
         AllRows = PCStitchOptions.GetOption("PaletteDisplayRows", "1").theNumber
         RowPad = PCStitchOptions.GetOption("PaletteDisplayRowPad", "5").theNumber
         tmpPaletteEntrySize = PCStitchOptions.GetOption("PaletteDisplayEntrySize", "25").theNumber
+        mdiTrack = AllRows * (tmpPaletteEntrySize + RowPad) + RowPad
         dpnPalette = dkpBase.CreatePane(PCStitchDefines.PCSPanels.PaletteList, 200, mdiTrack, XtremeDockingPane.DockingDirection.xtpPaneDockBottom)
         dpnPalette.Id = PCStitchDefines.PCSPanels.PaletteList
         dpnPalette.Title = "Floss Palette"
@@ -280,6 +281,7 @@ Module Panels
         AllRows = PCStitchOptions.GetOption("PaletteDisplayRows", "1").theNumber
         RowPad = PCStitchOptions.GetOption("PaletteDisplayRowPad", "5").theNumber
         tmpPaletteEntrySize = PCStitchOptions.GetOption("PaletteDisplayEntrySize", "25").theNumber
+        mdiTrack = AllRows * (tmpPaletteEntrySize + RowPad) + RowPad
 
         dpnPalette = dkpBase.CreatePane(PCStitchDefines.PCSPanels.PaletteList, 200, mdiTrack, XtremeDockingPane.DockingDirection.xtpPaneDockBottom)
         dpnPalette.Id = PCStitchDefines.PCSPanels.PaletteList

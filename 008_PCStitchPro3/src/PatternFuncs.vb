@@ -206,4 +206,73 @@ Module PatternFuncs
     SetDefaultProperties(thePat)
   End Sub
 
+  ''' <summary>
+  ''' Command 110: makes a new pattern from a picture, scanned (Yes) or read from a file (No), and
+  ''' opens it in the main window. The pattern has the default size from the options.
+  ''' </summary>
+  Public Sub ImportPicture()
+    Dim bmp As Bitmap = Nothing
+    Dim NewPat As aPattern
+
+    Select Case MsgBox("Scan the picture? Choose No to open a picture file.", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, gstrAppName)
+      Case MsgBoxResult.Yes
+        Dim frm As New frmScanFile
+        ShowPCSDialog(frm)
+        bmp = frm.lpicImage.Image
+        frm.Dispose()
+      Case MsgBoxResult.No
+        Dim dlg As New OpenFileDialog
+        dlg.Filter = "Pictures|*.bmp;*.gif;*.jpg;*.jpeg;*.png;*.tif;*.tiff"
+        If ShowPCSDialog(dlg) = DialogResult.OK Then bmp = New Bitmap(dlg.FileName)
+    End Select
+    If bmp Is Nothing Then Exit Sub
+
+    NewPat = PatternFromBitmap(bmp, GetOption(PCSOption.DefPatWidth).theNumber, GetOption(PCSOption.DefPatHeight).theNumber)
+    bmp.Dispose()
+    If TypeOf gfrmMainForm Is frmMain Then
+      CType(gfrmMainForm, frmMain).thePattern = NewPat
+    ElseIf TypeOf gfrmMainForm Is frmStandardMain Then
+      CType(gfrmMainForm, frmStandardMain).thePattern = NewPat
+    End If
+  End Sub
+
+  ''' <summary>
+  ''' Makes a w x h pattern of full stitches from the picture. Each cell takes the pixel at the same
+  ''' relative place and becomes the DMC floss nearest to it in RGB; each floss used is added to the
+  ''' palette once.
+  ''' </summary>
+  Public Function PatternFromBitmap(ByVal bmp As Bitmap, ByVal w As Integer, ByVal h As Integer) As aPattern
+    Dim NewPat As New aPattern
+    Dim DMCList As ColorList = gFlossLists.GetColorList("DMC")
+    Dim PalIndexes As New Hashtable
+    Dim x, y, i, dist, bestDist As Integer
+    Dim c As Color
+    Dim f As Floss
+    Dim best As Floss = Nothing
+
+    SetDefaultProperties(NewPat)
+    NewPat.Initialize(w, h, GetOption(PCSOption.DefPatClothCountX).theNumber, GetOption(PCSOption.DefPatClothCountY).theNumber)
+    NewPat.thePalette.ClearAllEntries()
+    For x = 0 To w - 1
+      For y = 0 To h - 1
+        c = bmp.GetPixel(x * bmp.Width \ w, y * bmp.Height \ h)
+        bestDist = Integer.MaxValue
+        For i = 0 To DMCList.EntryCount - 1
+          f = DMCList.GetFloss(i)
+          dist = (f.Red - c.R) ^ 2 + (f.Green - c.G) ^ 2 + (f.Blue - c.B) ^ 2
+          If dist < bestDist Then
+            bestDist = dist
+            best = f
+          End If
+        Next i
+        If Not PalIndexes.ContainsKey(best.ManufacturerID) Then
+          PalIndexes.Add(best.ManufacturerID, NewPat.thePalette.EntryCount)
+          NewPat.thePalette.AddEntry(gFlossLists, "DMC", best.ManufacturerID, True)
+        End If
+        NewPat.SetStitch(New aGridPoint(x, y), aStitch.stitchType.Full, PalIndexes(best.ManufacturerID))
+      Next y
+    Next x
+    Return NewPat
+  End Function
+
 End Module

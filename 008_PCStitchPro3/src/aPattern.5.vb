@@ -603,4 +603,46 @@ Partial Public Class aPattern
 		End Select
 
 	End Sub
+
+#Region "Print options"
+	' Each pattern keeps its own print settings; a new pattern starts from the printing options.
+	' The options code the size as 2 = page count and 3 = SPI, the pattern as 2 = SPI and 3 = page count.
+	Public Property PrintSizeOption As Integer = CInt(Choose(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintSizeOption).theNumber, 1, 3, 2, 4))
+	Public Property PrintSizeSPI As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintSizeSPI).theNumber
+	Public Property PrintSizeFitToPageCount As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SizeFitToPageCount).theNumber
+	Public Property PrintSizeOptimalSPI As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.OptimalSPI).theNumber
+	Public Property PrintStitchesPrintAs As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.StitchesPrintAs).theNumber
+	Public Property PrintLinesPrintAs As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LinesPrintAs).theNumber
+	Public Property PrintInfoSheetPrint As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintInfoSheet).theBoolean
+	Public Property PrintHeader As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HeaderPrint).theBoolean
+	Public Property PrintHeaderString As String = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HeaderText).theString
+	Public Property PrintFooter As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FooterPrint).theBoolean
+	Public Property PrintFooterString As String = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FooterText).theString
+	Public Property PrintCopyright As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintCopyright).theBoolean
+	Public Property PrintGridPalette As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintGridPalette).theBoolean
+	Public Property PrintGridPaletteLocation As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPaletteLocation).theNumber
+	Public Property PrintGridPalColor As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPaletteColor).theBoolean
+	Public Property PrintGridPalDesc As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPaletteDesc).theBoolean
+	Public Property PrintPageNumbers As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintPageNumbers).theBoolean
+	Public Property PrintNoteIcons As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintNoteIcons).theBoolean
+	Public Property PrintOverlap As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintPageOverlap).theBoolean
+	Public Property PrintOverlapCount As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageOverlapCount).theNumber
+	Public Property PrintGridLines As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintGridlines).theBoolean
+	Public Property PrintLineNumbers As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintLineNumbers).theBoolean
+	Public Property PrintPageMarginLeft As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginLeft).theNumber
+	Public Property PrintPageMarginRight As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginRight).theNumber
+	Public Property PrintPageMarginTop As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginTop).theNumber
+	Public Property PrintPageMarginBottom As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginBottom).theNumber
+	Public Property PrintHeaderMargin As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HeaderMargin).theNumber
+	Public Property PrintFooterMargin As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FooterMargin).theNumber
+	Public Property PrintGridPalMargin As Integer = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPalMargin).theNumber
+	Public Property PrintInfoSheetPrintLegend As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintLegend).theBoolean
+	Public Property PrintInfoSheetPrintInstructions As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintInstructions).theBoolean
+	Public Property PrintInfoSheetPrintNotes As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintNotes).theBoolean
+	Public Property PrintInfoSheetPrintInstNotes As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintInstNotes).theBoolean
+	Public Property PrintLegendColor As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendColor).theBoolean
+	Public Property PrintLegendStrands As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendStrands).theBoolean
+	Public Property PrintLegendManuKey As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendManuKey).theBoolean
+	Public Property PrintLegendDescription As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendDesc).theBoolean
+#End Region
 End Class

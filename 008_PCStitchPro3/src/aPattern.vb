@@ -37,7 +37,7 @@ Partial Public Class aPattern
 #Region " Methods, Public _____________________________________________"
 
 #Region "Palette Handling"
-   Private Sub aPaletteChange(ByVal Sender As Object, ByVal e As PaletteEventArgs)
+   Private Sub aPaletteChange(ByVal Sender As Object, ByVal e As PaletteEventArgs) Handles myPalette.PaletteChange
       Select Case e.TheEvent
          Case PaletteEventArgs.PaletteEventType.paletteEntryChange
             Dim ThePatternEvent As PatternEventArgs
@@ -162,7 +162,7 @@ Partial Public Class aPattern
    ''' <summary>
    ''' Passes each text run change on to the pattern's listeners as the matching pattern event.
    ''' </summary>
-   Private Sub aTextRunChange(ByVal Sender As Object, ByVal e As TextRunEventArgs)
+   Private Sub aTextRunChange(ByVal Sender As Object, ByVal e As TextRunEventArgs) Handles lActiveTextRun.TextRunChange
       Select Case e.TheEvent
          Case TextRunEventArgs.TextRunEventType.RunStarted
             Dim ThePatternEvent As New PatternEventArgs(PatternEventArgs.PatternEventType.TextRunStart)

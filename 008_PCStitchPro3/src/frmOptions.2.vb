@@ -16,7 +16,7 @@ Partial Public Class frmOptions
     ''' The units are read first so the conversion factor is set before the controls are initialised
     ''' and loaded.
     ''' </summary>
-    Private Sub frmOptions_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmOptions_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Set the Help File Location -'
         HelpProvider1.HelpNamespace = PCSHelp.HELP_FILE
@@ -38,7 +38,7 @@ Partial Public Class frmOptions
 
         ' This runs after LoadControls, so the options have already been loaded before they are
         ' hidden.
-        If PCS_Pro_Common.Security.PCStitchMode = PCS_Pro_Common.Security.PCStitchModeType.Standard Then
+        If Security.PCStitchMode = Security.PCStitchModeType.Standard Then
             Call HideStandardOptions()
         End If
 
@@ -47,7 +47,167 @@ Partial Public Class frmOptions
     End Sub
 
 
-    Private Sub frmOptions_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' Shows every stored option in its control: the mirror of SaveSettings. lUpdating keeps the
+    ''' change handlers quiet until all is loaded; AdjustControls then runs once.
+    ''' </summary>
+    Private Sub LoadControls()
+        Dim ndx1 As Integer
+        Dim theList As ArrayList
+
+        lUpdating = True
+
+        ' program / system
+        SetTheCombo(cmbDisplayRulers, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.pctl_DisplayRulers).theBoolean)
+        SetTheCombo(cmbRulerUofM, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.pctl_RulerUofM).theNumber)
+        SetTheCombo(cmbDefaultUnits, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.UnitOfMeasure).theNumber)
+        chkFlexibleBS.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefFlexibleBS).theBoolean
+
+        SetTheCombo(cmbSSCNoneRight, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCNoneRight).theNumber)
+        SetTheCombo(cmbSSCAltRight, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCAltRight).theNumber)
+        SetTheCombo(cmbSSCShiftRight, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCShiftRight).theNumber)
+        SetTheCombo(cmbSSCCtlRight, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCCtlRight).theNumber)
+        SetTheCombo(cmbSSCAltLeft, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCAltLeft).theNumber)
+        SetTheCombo(cmbSSCShiftLeft, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCShiftLeft).theNumber)
+        SetTheCombo(cmbSSCCtlLeft, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SSCCtlLeft).theNumber)
+
+        Select Case PCStitchOptions.GetOption(PCStitchOptions.PCSOption.StartUpOption).theString
+            Case "W" : rbStartUpW.Checked = True
+            Case "O" : rbStartUpO.Checked = True
+            Case "N" : rbStartUpN.Checked = True
+            Case "D" : rbStartUpD.Checked = True
+            Case "X" : rbStartUpX.Checked = True
+        End Select
+
+        '  defaults
+        txtDefBSWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefBSLineWidth).theNumber
+        txtDefFKnotWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefFKnotWidth).theNumber
+        txtDefBeadWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefBeadWidth).theNumber
+        txtDefBeadHeight.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefBeadHeight).theNumber
+        chkUseSystemSizes.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.UseSystemObjSizes).theBoolean
+
+        ' The width and height boxes are filled from lwidth and lHeight by AdjustControls, in
+        ' stitches or in units as rbStitches says.
+        lwidth = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatWidth).theNumber
+        lHeight = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatHeight).theNumber
+        txtCCX.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatClothCountX).theNumber
+        txtCCY.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatClothCountY).theNumber
+        chkCCSquare.Checked = (txtCCX.Value = txtCCY.Value)
+        SetTheCombo(cmbClothColor, Color.FromArgb(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefClothColor).theNumber))
+        rbStitches.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefUseStitches).theBoolean
+        rbInches.Checked = Not rbStitches.Checked
+
+        '  pattern settings
+        chkDisplayGridLines.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DisplayGridLines).theBoolean
+        txtNormalGridLineWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.NormalGridLineWidth).theNumber
+        SetTheCombo(cmbNormalGridLineColor, Color.FromArgb(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.NormalGridLineColor).theNumber))
+        txtBoldGridLineWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.BoldGridLineWidth).theNumber
+        SetTheCombo(cmbBoldGridLineColor, Color.FromArgb(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.BoldGridLineColor).theNumber))
+        txtBoldGridLineAtX.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.BoldGridLineXat).theNumber
+        txtBoldGridLineAtY.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.BoldGridLineYat).theNumber
+
+        '  printing settings (the codes SaveSettings stores: 1 fit to page, 2 page count, 3 SPI, 4 optimize)
+        Select Case PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintSizeOption).theNumber
+            Case 1 : rbSizeFitToPAge.Checked = True
+            Case 2 : rbSizePageCount.Checked = True
+            Case 3 : rbSizeSPI.Checked = True
+            Case 4 : rbSizeOptimze.Checked = True
+        End Select
+        txtSizeSPI.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintSizeSPI).theNumber / dblUnitConvFactor
+        txtPrintSizeFitToPage.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.SizeFitToPageCount).theNumber
+        txtOptimalSPI.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.OptimalSPI).theNumber / dblUnitConvFactor
+        SetTheCombo(cmbStitchesPrintAs, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.StitchesPrintAs).theNumber)
+        SetTheCombo(cmbLinesPrintAs, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LinesPrintAs).theNumber)
+        cbPrintInfoSheet.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintInfoSheet).theBoolean
+
+        '  grid page printing
+        cbPaletteOnGridPage.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintGridPalette).theBoolean
+        SetTheCombo(cmbGridPalLocation, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPaletteLocation).theNumber)
+        cbGridPalColor.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPaletteColor).theBoolean
+        cbGridPalDesc.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPaletteDesc).theBoolean
+        ShowFont(lblPOGPFont2, PCStitchOptions.PCSOption.GridPalFontName, PCStitchOptions.PCSOption.GridPalFontSize, PCStitchOptions.PCSOption.GridPalFontStyle)
+        cbPageNumbers.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintPageNumbers).theBoolean
+        cbNoteIcons.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintNoteIcons).theBoolean
+        cbOverlap.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintPageOverlap).theBoolean
+        txtOverlap.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageOverlapCount).theNumber
+        SetTheCombo(cmbOverlapHatch, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageOverlapHatch).theNumber)
+        cbLineNumbers.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintLineNumbers).theBoolean
+        cbPrintCopyright.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintCopyright).theBoolean
+
+        '  headers and footers
+        cbPrintHeader.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HeaderPrint).theBoolean
+        txtHeaderText.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HeaderText).theString
+        ShowFont(lblHeaderFont, PCStitchOptions.PCSOption.HeaderFontName, PCStitchOptions.PCSOption.HeaderFontSize, PCStitchOptions.PCSOption.HeaderFontStyle)
+        cbPrintFooter.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FooterPrint).theBoolean
+        txtFooterText.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FooterText).theString
+        ShowFont(lblFooterFont, PCStitchOptions.PCSOption.FooterFontName, PCStitchOptions.PCSOption.FooterFontSize, PCStitchOptions.PCSOption.FooterFontStyle)
+
+        '   grid lines
+        cbPrintGridLines.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PrintGridlines).theBoolean
+        txtPNormalGridLineWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PNormalGridLineWidth).theNumber
+        SetTheCombo(cmbPNormalGridLineColor, Color.FromArgb(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PNormalGridLineColor).theNumber))
+        txtPBoldGridLineWidth.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PBoldGridLineWidth).theNumber
+        SetTheCombo(cmbPBoldGridLineColor, Color.FromArgb(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PBoldGridLineColor).theNumber))
+
+        '  floss mappings
+        rbFlossOption2.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.MapFlossFamilies).theBoolean
+        rbFlossOption1.Checked = Not rbFlossOption2.Checked
+        SetTheCombo(cmbDefaultFlossFamily, PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultFlossFamily).theString)
+        theList = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FlossMapFamilies).theList
+        For ndx1 = 0 To cmbMapFamilies.Items.Count - 1
+            cmbMapFamilies.SetItemChecked(ndx1, theList.Contains(CType(cmbMapFamilies.Items(ndx1), PCStitchStructures.PCSComboItem).KeyString))
+        Next
+
+        '  info sheet and legend
+        cbInfoPrintLegend.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintLegend).theBoolean
+        cbInfoPrintInstructions.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintInstructions).theBoolean
+        cbInfoPrintNotes.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintNotes).theBoolean
+        cbInfoPrintInstNotes.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetPrintInstNotes).theBoolean
+        cbLEColor.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendColor).theBoolean
+        cbLEStrands.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendStrands).theBoolean
+        cbLEManuKey.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendManuKey).theBoolean
+        cbLEDescription.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendDesc).theBoolean
+        ShowFont(lblInfoSheetFont, PCStitchOptions.PCSOption.InfoSheetFontName, PCStitchOptions.PCSOption.InfoSheetFontSize, PCStitchOptions.PCSOption.InfoSheetFontStyle)
+        ShowFont(lblInfoSheetHeaderFont, PCStitchOptions.PCSOption.InfoSheetHeaderFontName, PCStitchOptions.PCSOption.InfoSheetHeaderFontSize, PCStitchOptions.PCSOption.InfoSheetHeaderFontStyle)
+        ShowFont(lblLegendFont, PCStitchOptions.PCSOption.LegendFontName, PCStitchOptions.PCSOption.LegendFontSize, PCStitchOptions.PCSOption.LegendFontStyle)
+
+        '  margins: stored in hundredths of an inch
+        txtMarginTop.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginTop).theNumber * dblUnitConvFactor / 100)
+        txtMarginLeft.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginLeft).theNumber * dblUnitConvFactor / 100)
+        txtMarginRight.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginRight).theNumber * dblUnitConvFactor / 100)
+        txtMarginBottom.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PageMarginBottom).theNumber * dblUnitConvFactor / 100)
+        txtMarginHeader.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HeaderMargin).theNumber * dblUnitConvFactor / 100)
+        txtMarginFooter.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.FooterMargin).theNumber * dblUnitConvFactor / 100)
+        txtMarginGridPalette.Value = CDec(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPalMargin).theNumber * dblUnitConvFactor / 100)
+
+        '  pattern options
+        txtHighlightSetting.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.HighLightSetting).theNumber
+
+        '   pattern file info
+        chkEmbedFonts.Checked = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.EmbedFonts).theBoolean
+        lblDefaultSymbolFont.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultSymbolFont).theString
+        txtAuthor.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultAuthor).theString
+        txtCopyright.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultCopyright).theString
+        txtCompany.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultCompany).theString
+        txtWebSite.Text = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultWebSite).theString
+        ShowLogo(PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultLogoPath).theString)
+        '  pattern save reminder, stored in seconds
+        txtSaveReminder.Value = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.PatternSaveInterval).theNumber \ 60
+
+        lUpdating = False
+        AdjustControls()
+    End Sub
+
+    ''' <summary>
+    ''' The Standard edition has no pattern notes, so their print options are hidden. (The
+    ''' Highlight page is left out of the tree by InitializeControls.)
+    ''' </summary>
+    Private Sub HideStandardOptions()
+        cbNoteIcons.Visible = False
+        cbInfoPrintNotes.Visible = False
+    End Sub
+
+    Private Sub frmOptions_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         ' The skin colour is reapplied every time the form is shown, not only when it loads.
         If Me.Visible Then
             'this sets the default-theme skin color (basic colors)

@@ -415,6 +415,12 @@ Partial Public Class frmOptions
     End Sub
 
 #Region "Designer generated code"
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        ' The designer spreads the pages out; the dialog is as wide as the tree and one page.
+        Me.ClientSize = New System.Drawing.Size(gbGeneral.Width + tvOptions.Width + tvOptions.Left * 3, btnOK.Bottom + tvOptions.Left)
+    End Sub
 #End Region
 
 

@@ -436,7 +436,7 @@ Partial Public Class frmOptions
         Return gotIt
     End Function
 
-    Private Sub tvOptions_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvOptions_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvOptions.AfterSelect
 
         Dim theNode As TreeNode
         Dim theGroup As OptionGroupType
@@ -453,7 +453,7 @@ Partial Public Class frmOptions
 
     End Sub
 
-    Private Sub tvOptions_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvOptions_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvOptions.AfterExpand
         Dim theNode As TreeNode
         theNode = e.Node
         ' Both indexes are set so the open-folder icon stays the same whether or not the node is
@@ -461,7 +461,7 @@ Partial Public Class frmOptions
         theNode.ImageIndex = 2
         theNode.SelectedImageIndex = 2
     End Sub
-    Private Sub tvOptions_AfterCollapse(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub tvOptions_AfterCollapse(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvOptions.AfterCollapse
 
         Dim theNode As TreeNode
         theNode = e.Node
@@ -489,7 +489,7 @@ Partial Public Class frmOptions
     Private Sub cbPrintFooter_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPrintFooter.CheckedChanged
         AdjustControls()
     End Sub
-    Private Sub cbInfoPrintLegend_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbInfoPrintLegend_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbInfoPrintLegend.CheckedChanged
         AdjustControls()
 
     End Sub
@@ -507,7 +507,7 @@ Partial Public Class frmOptions
     ''' <summary>
     ''' Acts only for the newly checked button, for the same reason as the floss buttons.
     ''' </summary>
-    Private Sub rbSizeControls_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbSizePageCount.CheckedChanged, rbSizeFitToPAge.CheckedChanged, rbSizeSPI.CheckedChanged
+    Private Sub rbSizeControls_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbSizePageCount.CheckedChanged, rbSizeFitToPAge.CheckedChanged, rbSizeSPI.CheckedChanged, rbSizeOptimze.CheckedChanged
         Dim theRB As RadioButton
 
         If TypeOf sender Is RadioButton Then
@@ -518,18 +518,18 @@ Partial Public Class frmOptions
         End If
     End Sub
 
-    Private Sub chkCCSquare_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub chkCCSquare_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkCCSquare.CheckedChanged
         ' Only checking the box adjusts the controls; unchecking it does nothing here.
         If CType(sender, System.Windows.Forms.CheckBox).Checked Then
             AdjustControls()
         End If
     End Sub
 
-    Private Sub rbStitches_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub rbStitches_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rbStitches.CheckedChanged
         AdjustControls()
     End Sub
 
-    Private Sub txtCCX_Changed()
+    Private Sub txtCCX_Changed() Handles txtCCX.TextChanged
 
         ' lUpdating suppresses the copy and the recalculation while values are being loaded into
         ' the controls.
@@ -543,10 +543,10 @@ Partial Public Class frmOptions
         updateSize()
 
     End Sub
-    Private Sub txtHeight_Changed()
+    Private Sub txtHeight_Changed() Handles txtHeight.TextChanged, txtCCY.TextChanged
         updateSize()
     End Sub
-    Private Sub txtWidth_Changed()
+    Private Sub txtWidth_Changed() Handles txtWidth.TextChanged
         updateSize()
     End Sub
 
@@ -568,13 +568,13 @@ Partial Public Class frmOptions
         End If
 
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
         ' Closes without saving. Font choices have already been written to the options by their
         ' own buttons, so closing here does not undo them.
         Me.Close()
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         ' Settings must be saved before SetupEnvironment so the environment is built from the new
         ' values.
         SaveSettings()
@@ -588,7 +588,7 @@ Partial Public Class frmOptions
     ''' Opens the colour dialog starting from the current combo colour. On OK, the colour is matched
     ''' to a combo item or put into the GetColor item. The selected item is cast as a colour item.
     ''' </summary>
-    Private Sub btnNormalGridLineColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNormalGridLineColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNormalGridLineColor.Click
         Dim theDlg As MRColorDialog
         Dim theItem As PCStitchStructures.PCSComboColorItem
 
@@ -609,7 +609,7 @@ Partial Public Class frmOptions
 
     End Sub
 
-    Private Sub btnBoldGridLineColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBoldGridLineColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBoldGridLineColor.Click
         Dim theDlg As MRColorDialog
         Dim theItem As PCStitchStructures.PCSComboColorItem
 
@@ -628,7 +628,7 @@ Partial Public Class frmOptions
         theDlg = Nothing
     End Sub
 
-    Private Sub btnClothColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClothColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClothColor.Click
         Dim theDlg As MRColorDialog
         Dim theItem As PCStitchStructures.PCSComboColorItem
 
@@ -728,5 +728,219 @@ Partial Public Class frmOptions
 
     End Sub
 
+
+    ''' <summary>
+    ''' Enables each option's detail controls only while the option is on, keeps the vertical
+    ''' cloth count equal to the horizontal one while Square Weave is checked, and shows the
+    ''' pattern size in stitches or in units as rbStitches says.
+    ''' </summary>
+    Private Sub AdjustControls()
+        Dim isEnabled As Boolean
+
+        If lUpdating Then Exit Sub
+        If chkCCSquare.Checked Then txtCCY.Value = txtCCX.Value
+
+        lUpdating = True
+        If rbStitches.Checked Then
+            txtWidth.MaxDecimalPlaces = 0
+            txtHeight.MaxDecimalPlaces = 0
+            txtWidth.Value = lwidth
+            txtHeight.Value = lHeight
+        Else
+            txtWidth.MaxDecimalPlaces = 2
+            txtHeight.MaxDecimalPlaces = 2
+            If txtCCX.Value > 0 Then txtWidth.Value = lwidth / txtCCX.Value * dblUnitConvFactor
+            If txtCCY.Value > 0 Then txtHeight.Value = lHeight / txtCCY.Value * dblUnitConvFactor
+        End If
+        lUpdating = False
+
+        txtSizeSPI.Enabled = rbSizeSPI.Checked
+        txtPrintSizeFitToPage.Enabled = rbSizePageCount.Checked
+        txtOptimalSPI.Enabled = rbSizeOptimze.Checked
+
+        isEnabled = cbPaletteOnGridPage.Checked
+        lblPOGPLocation.Enabled = isEnabled
+        cmbGridPalLocation.Enabled = isEnabled
+        cbGridPalColor.Enabled = isEnabled
+        cbGridPalDesc.Enabled = isEnabled
+        lblPOGPFont1.Enabled = isEnabled
+        lblPOGPFont2.Enabled = isEnabled
+        btnGridPalFont.Enabled = isEnabled
+
+        isEnabled = cbOverlap.Checked
+        txtOverlap.Enabled = isEnabled
+        lblOverlapHatch.Enabled = isEnabled
+        cmbOverlapHatch.Enabled = isEnabled
+        lblOverlapColor1.Enabled = isEnabled
+        btnOverlapColor1.Enabled = isEnabled
+        lblOverlapColor2.Enabled = isEnabled
+        btnOverlapColor2.Enabled = isEnabled
+
+        btnLineNumbers.Enabled = cbLineNumbers.Checked
+
+        isEnabled = cbPrintHeader.Checked
+        txtHeaderText.Enabled = isEnabled
+        lblHeaderFont.Enabled = isEnabled
+        btnHeaderFont.Enabled = isEnabled
+
+        isEnabled = cbPrintFooter.Checked
+        txtFooterText.Enabled = isEnabled
+        lblFooterFont.Enabled = isEnabled
+        btnFooterFont.Enabled = isEnabled
+
+        isEnabled = rbFlossOption2.Checked
+        lblFlossMap1.Enabled = isEnabled
+        lblFlossMap2.Enabled = isEnabled
+        cmbDefaultFlossFamily.Enabled = isEnabled
+        cmbMapFamilies.Enabled = isEnabled
+
+        isEnabled = cbInfoPrintLegend.Checked
+        lblLegendFields.Enabled = isEnabled
+        cbLEColor.Enabled = isEnabled
+        cbLEStrands.Enabled = isEnabled
+        cbLEManuKey.Enabled = isEnabled
+        cbLEDescription.Enabled = isEnabled
+        btnLegendFont.Enabled = isEnabled
+    End Sub
+
+    ''' <summary>
+    ''' Shows a stored font in its label the way btnGridPalFont_Click does.
+    ''' </summary>
+    Private Sub ShowFont(ByVal theLabel As ucTrimLabel, ByVal optName As PCStitchOptions.PCSOption, ByVal optSize As PCStitchOptions.PCSOption, ByVal optStyle As PCStitchOptions.PCSOption)
+        Dim theFontStyle As FontStyle = PCStitchOptions.GetOption(optStyle).theNumber
+        theLabel.Text = PCStitchOptions.GetOption(optSize).theNumber.ToString & " pt, " & PCStitchOptions.GetOption(optName).theString & " (" & theFontStyle.ToString & ")"
+    End Sub
+
+    ''' <summary>
+    ''' The font buttons: as in btnGridPalFont_Click, the dialog starts at the stored font, and a
+    ''' choice is written to the options at once and shown in the label.
+    ''' </summary>
+    Private Sub PickFont(ByVal theLabel As ucTrimLabel, ByVal optName As PCStitchOptions.PCSOption, ByVal optSize As PCStitchOptions.PCSOption, ByVal optStyle As PCStitchOptions.PCSOption)
+        Dim theDlg As New FontDialog
+        Dim theFont As Font
+
+        theFont = New Font(FontFuncs.GetSymbolFontFamily(PCStitchOptions.GetOption(optName).theString), PCStitchOptions.GetOption(optSize).theNumber, CType(PCStitchOptions.GetOption(optStyle).theNumber, FontStyle), GraphicsUnit.Point)
+        theDlg.Font = theFont
+        If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
+            PCStitchOptions.SetOption(optName, theDlg.Font.Name)
+            PCStitchOptions.SetOption(optSize, CInt(theDlg.Font.Size))
+            PCStitchOptions.SetOption(optStyle, theDlg.Font.Style)
+        End If
+        ShowFont(theLabel, optName, optSize, optStyle)
+
+        theFont.Dispose()
+        theDlg.Dispose()
+    End Sub
+
+    Private Sub btnHeaderFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHeaderFont.Click
+        PickFont(lblHeaderFont, PCStitchOptions.PCSOption.HeaderFontName, PCStitchOptions.PCSOption.HeaderFontSize, PCStitchOptions.PCSOption.HeaderFontStyle)
+    End Sub
+
+    Private Sub btnFooterFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFooterFont.Click
+        PickFont(lblFooterFont, PCStitchOptions.PCSOption.FooterFontName, PCStitchOptions.PCSOption.FooterFontSize, PCStitchOptions.PCSOption.FooterFontStyle)
+    End Sub
+
+    Private Sub btnInfoSheetFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInfoSheetFont.Click
+        PickFont(lblInfoSheetFont, PCStitchOptions.PCSOption.InfoSheetFontName, PCStitchOptions.PCSOption.InfoSheetFontSize, PCStitchOptions.PCSOption.InfoSheetFontStyle)
+    End Sub
+
+    Private Sub btnInfoSheetHeaderFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInfoSheetHeaderFont.Click
+        PickFont(lblInfoSheetHeaderFont, PCStitchOptions.PCSOption.InfoSheetHeaderFontName, PCStitchOptions.PCSOption.InfoSheetHeaderFontSize, PCStitchOptions.PCSOption.InfoSheetHeaderFontStyle)
+    End Sub
+
+    Private Sub btnLegendFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnLegendFont.Click
+        PickFont(lblLegendFont, PCStitchOptions.PCSOption.LegendFontName, PCStitchOptions.PCSOption.LegendFontSize, PCStitchOptions.PCSOption.LegendFontStyle)
+    End Sub
+
+    ''' <summary>
+    ''' Only the name of the default symbol font is kept.
+    ''' </summary>
+    Private Sub btnDefaultSymbolFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDefaultSymbolFont.Click
+        Dim theDlg As New FontDialog
+        Dim theFont As New Font(FontFuncs.GetSymbolFontFamily(lblDefaultSymbolFont.Text), 12)
+
+        theDlg.Font = theFont
+        If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
+            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.DefaultSymbolFont, theDlg.Font.Name)
+            lblDefaultSymbolFont.Text = theDlg.Font.Name
+        End If
+
+        theFont.Dispose()
+        theDlg.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The print grid line colours, as btnNormalGridLineColor_Click does for the screen ones.
+    ''' </summary>
+    Private Sub PickComboColor(ByVal theCnt As ComboBox)
+        Dim theDlg As New MRColorDialog
+
+        theDlg.AllowFullOpen = True
+        theDlg.ShowHelp = False
+        If theCnt.SelectedItem IsNot Nothing Then
+            theDlg.Color = CType(theCnt.SelectedItem, PCStitchStructures.PCSComboColorItem).theColor
+        End If
+        If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
+            SetTheCombo(theCnt, theDlg.Color)
+        End If
+
+        theDlg.Dispose()
+    End Sub
+
+    Private Sub btnPNormalGridLineColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPNormalGridLineColor.Click
+        PickComboColor(cmbPNormalGridLineColor)
+    End Sub
+
+    Private Sub btnPBoldGridLineColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPBoldGridLineColor.Click
+        PickComboColor(cmbPBoldGridLineColor)
+    End Sub
+
+    ''' <summary>
+    ''' The overlap hatch colours have no control of their own: like the fonts, a choice is
+    ''' written to the options at once.
+    ''' </summary>
+    Private Sub btnOverlapColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOverlapColor1.Click, btnOverlapColor2.Click
+        Dim theDlg As New MRColorDialog
+        Dim theOpt As PCStitchOptions.PCSOption = PCStitchOptions.PCSOption.PageOverlapColor1
+
+        If sender Is btnOverlapColor2 Then theOpt = PCStitchOptions.PCSOption.PageOverlapColor2
+        theDlg.AllowFullOpen = True
+        theDlg.ShowHelp = False
+        theDlg.Color = Color.FromArgb(PCStitchOptions.GetOption(theOpt).theNumber)
+        If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
+            PCStitchOptions.SetOption(theOpt, theDlg.Color.ToArgb)
+        End If
+
+        theDlg.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the logo file in lblLogoPath and its picture in picLogo; an empty path clears both.
+    ''' </summary>
+    Private Sub ShowLogo(ByVal thePath As String)
+        picLogo.Image = Nothing
+        If lLogoBitmap IsNot Nothing Then lLogoBitmap.Dispose()
+        lLogoBitmap = Nothing
+        lblLogoPath.Text = thePath
+        If thePath <> "" AndAlso IO.File.Exists(thePath) Then
+            lLogoBitmap = New Bitmap(thePath)
+            picLogo.SizeMode = PictureBoxSizeMode.Zoom
+            picLogo.Image = lLogoBitmap
+        End If
+    End Sub
+
+    Private Sub btnImage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnImage.Click
+        Dim theDlg As New OpenFileDialog
+
+        theDlg.Filter = "Images (*.bmp;*.jpg;*.gif;*.png)|*.bmp;*.jpg;*.jpeg;*.gif;*.png"
+        If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
+            ShowLogo(theDlg.FileName)
+        End If
+        theDlg.Dispose()
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDelete.Click
+        ShowLogo("")
+    End Sub
 
 End Class

@@ -1,4 +1,4 @@
-Imports ZenriVex.PCStitchControlLibrary
+Imports PCStitch_Pro_3
 Partial Public Class frmPrintPreview
     Inherits System.Windows.Forms.Form
 
@@ -66,7 +66,7 @@ Partial Public Class frmPrintPreview
         AdjustControls()
     End Sub
 
-    Private Sub cbPrintFooter_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbPrintFooter_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbPrintFooter.CheckedChanged
         lPrint.PrintFooter = CType(sender, CheckBox).Checked
         AdjustControls()
     End Sub
@@ -114,7 +114,7 @@ Partial Public Class frmPrintPreview
         lFont.Dispose()
         lFDlg.Dispose()
     End Sub
-    Private Sub btnFooterFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnFooterFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFooterFont.Click
         Dim lFDlg As New FontDialog
         Dim lRslt As System.Windows.Forms.DialogResult
         Dim lFam As FontFamily = FontFuncs.GetSymbolFontFamily(lPrint.FooterFontName)
@@ -150,6 +150,22 @@ Partial Public Class frmPrintPreview
         lFDlg.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Grid lines and the line number font are set on their pages of the options dialog, which the
+    ''' print reads when it draws the grid pages.
+    ''' </summary>
+    Private Sub btnGridLineSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGridLineSetup.Click, btnLineNumberSetup.Click
+        Dim frm As New frmOptions
+        If sender Is btnGridLineSetup Then
+            frm.StartUpGroup = OptionGroupType.PrintGridLines
+        Else
+            frm.StartUpGroup = OptionGroupType.GridPageOptions
+        End If
+        frm.ShowDialog()
+        frm.Dispose()
+        AdjustThePrint()
+    End Sub
+
     Private Sub FlossOption_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbFlossOption1.CheckedChanged, rbFlossOption2.CheckedChanged
         ' CheckedChanged can fire before lPrint has been assigned, and those early events are
         ' ignored here.
@@ -172,7 +188,7 @@ Partial Public Class frmPrintPreview
     ''' All three size boxes are compared and stored together, so leaving any one of them commits
     ''' every pending edit. The print is recalculated only when at least one value differed.
     ''' </summary>
-    Private Sub txtSizeSPI_Left(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOptimalSPI.Leave
+    Private Sub txtSizeSPI_Left(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOptimalSPI.Leave, txtSizeSPI.Leave, txtPrintSizeFitToPage.Leave
         Dim lChg As Boolean = False
         If lPrint.PrintSizeSPI <> txtSizeSPI.Value Then
             ' CType to Integer rounds to the nearest whole number with halves going to even, so
@@ -193,7 +209,7 @@ Partial Public Class frmPrintPreview
         If lChg Then AdjustThePrint()
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
         Dim skinFW As AxXtremeSkinFramework.AxSkinFramework = PCStitchExecute.MainSkinFrameWork
         Dim tSelectedTab As TabPage = TabControl1.SelectedTab
@@ -217,7 +233,7 @@ Partial Public Class frmPrintPreview
         End Select
 
     End Sub
-    Private Sub chkSelectedOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSelectedOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSelectedOnly.CheckedChanged
         ' The print object is switched between the selection and the full pattern, so every later
         ' layout uses whichever one is current.
         If chkSelectedOnly.Checked Then

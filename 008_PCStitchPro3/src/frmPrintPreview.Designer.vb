@@ -74,4 +74,31 @@ Partial Class frmPrintPreview
     Friend WithEvents cbInfoPrintInstNotes As System.Windows.Forms.CheckBox
     Friend WithEvents cbInfoPrintInstructions As System.Windows.Forms.CheckBox
     Friend WithEvents cbInfoPrintLegend As System.Windows.Forms.CheckBox
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents btnPreview As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents bgDestination As System.Windows.Forms.GroupBox
+    Friend WithEvents lblPrinter As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents btnPrinterSetup As System.Windows.Forms.Button
+    Friend WithEvents tpGeneral As System.Windows.Forms.TabPage
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents gbSizing As System.Windows.Forms.GroupBox
+    Friend WithEvents gbPrintAs As System.Windows.Forms.GroupBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents ptGridOptions As System.Windows.Forms.TabPage
+    Friend WithEvents gbOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents gbHeader As System.Windows.Forms.GroupBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnFooterFont As System.Windows.Forms.Button
+    Friend WithEvents cbPrintFooter As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFooterText As System.Windows.Forms.TextBox
+    Friend WithEvents ptInfo As System.Windows.Forms.TabPage
+    Friend WithEvents tpMargins As System.Windows.Forms.TabPage
 End Class

@@ -4,15 +4,34 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class frmPrintPreview
 	Inherits System.Windows.Forms.Form
 
-    Private Sub frmPrintPreview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private lLoadingControls As Boolean
+    Private thePattern As aPattern
+
+    Public Sub New(ByVal thePattern As aPattern)
+        MyBase.New()
+        InitializeComponent()
+        Me.thePattern = thePattern
+        lPattern = thePattern
+        lPrint = New PCSPatternPrint
+        lPrint.thePattern = thePattern
+    End Sub
+
+    Private Sub frmPrintPreview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         HelpProvider1.HelpNamespace = HELP_FILE
         HelpProvider1.SetHelpKeyword(Me, "Printing_Your_Patterns.htm")
+        ' The settings are copied from the loaded controls into the print job, which lays out the
+        ' pages, before the controls are enabled to match. A selection to print is given in lSelPat.
+        InitializeControls()
+        LoadControls()
+        UpdateThePrint()
+        AdjustControls()
+        chkSelectedOnly.Enabled = Not lSelPat Is Nothing
     End Sub
 
     ''' <summary>
     ''' The skin is reapplied each time the form is shown, so the colours follow the current skin.
     ''' </summary>
-    Private Sub frmPrintPreview_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPrintPreview_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Me.Visible Then SkinChanged()
     End Sub
 
@@ -603,13 +622,13 @@ ErrorHandler:
     ''' A new printer can change the page size, so the printer label and layout are refreshed
     ''' afterwards.
     ''' </summary>
-    Private Sub Properties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Properties_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrinterSetup.Click
         lPrint.PrinterSetup()
         lblPrinter.Text = lPrint.Printer
         AdjustThePrint()
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Close()
     End Sub
 
@@ -617,7 +636,7 @@ ErrorHandler:
     ''' Settings are copied to the job and saved to the pattern before the action is recorded.
     ''' Preview leaves the dialog open.
     ''' </summary>
-    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
         UpdateThePrint()
         SavePrintOptionsToPat()
         lPrint.theAction = PCSPatternPrint.PAction.Preview
@@ -626,7 +645,7 @@ ErrorHandler:
     ''' <summary>
     ''' Same steps as preview, but the dialog closes once the Print action is recorded.
     ''' </summary>
-    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         UpdateThePrint()
         SavePrintOptionsToPat()
         lPrint.theAction = PCSPatternPrint.PAction.Print

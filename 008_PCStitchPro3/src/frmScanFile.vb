@@ -52,6 +52,20 @@ Public Class frmScanFile
 
     End Sub
     ''' <summary>
+    ''' Scans one page from the source chosen in cmbSource. The scanner hands the page to
+    ''' AcquireBitmap.
+    ''' </summary>
+    Private Sub cmdAcquire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim pTwain As New LTRASTERTWAINLib.LEADRasterTwainClass
+
+        pTwain.InitSession(Me.Handle.ToInt32)
+        pTwain.SelectedSourceName = cmbSource.Text
+        AddHandler pTwain.AcquirePageEvent, AddressOf AcquireBitmap
+        pTwain.Acquire(0)
+        pTwain.EndSession()
+    End Sub
+
+    ''' <summary>
     ''' this function displays the image in the preview picturebox
     ''' </summary>
     ''' <param name="pBitmap">the pointer important for the 

@@ -208,9 +208,9 @@ Public Class frmStandardMain
 
         Me.AllowDrop = True
 
-        SetupStandardToolbars(False)
+        SetupToolbars(False)
 
-        BuildStandardPanels(False)
+        BuildPanels(False)
 
         BuildStatusBar()
 
@@ -298,7 +298,7 @@ Public Class frmStandardMain
 
             ' Prompts when a writable pattern has unsaved changes. It always prompts for a pattern
             ' loaded from the internet, even when unmodified.
-            If (lPattern.Modified And Not lPattern.Security.IsReadOnly) Or LoadedFromInternet(lPattern.thePath) Then
+            If (lPattern.Modified And Not lPattern.Security.IsReadOnly) Or LoadedFromInternet(lPattern.lPath) Then
                 FilePath = lPattern.lPath
                 If FilePath <> "" Then
 
@@ -367,7 +367,7 @@ Public Class frmStandardMain
             SaveFormsSettings(PCSOptionForms.StandardMainForm, theFormsSettings)
 
             theLayout = dpMainPanels.SaveStateToString()
-            SetOption("TheStandardPanelState", theLayout)
+            SetOption(PanelStateKey, theLayout)
             SaveCommandBarState()
         Catch ex As Exception
             PCStitchError(ex, "")
@@ -492,10 +492,31 @@ Public Class frmStandardMain
     Private Sub UpdateControls()
     End Sub
 
+    ''' <summary>
+    ''' Closes the shown pattern, asking first to save changes. False when the user cancelled.
+    ''' </summary>
     Public Function CloseCurrentPattern() As Boolean
+        If lPattern Is Nothing Then Return True
+        UcPattern.FinalizeSelector()
+        If lPattern.Modified And Not lPattern.Security.IsReadOnly Then
+            Dim strName As String = System.IO.Path.GetFileName(lPattern.lPath)
+            If strName = "" Then strName = lPattern.Title
+            If strName = "" Then strName = "<New Pattern>"
+            Select Case PCSMessage(aPCSMessage.PCSMessageID.PAT_SAVEONCLOSE, strName, "")
+                Case aPCSMessage.MessageResponse.Cancel
+                    Return False
+                Case aPCSMessage.MessageResponse.Yes
+                    If DemoMode(True) = False AndAlso SavePattern(Me) Then Return False
+            End Select
+        End If
+        lPattern.Closing()
+        Return True
     End Function
 
     Public Sub SetupEnvironment(Optional ByVal DisplayTheme As Integer = -1)
+        UcPattern.RulerDisplay = GetOption(PCSOption.pctl_DisplayRulers).theBoolean
+        UcPattern.RulerUnitOfMeasure = GetOption(PCSOption.pctl_RulerUofM).theNumber
+        FormChangeOnPatternAction(PCSPatternAction.EnvironmentChange)
     End Sub
 
     Public Sub FormatRTFToolbar(ByVal ctl As System.Windows.Forms.RichTextBox)
@@ -505,6 +526,7 @@ Public Class frmStandardMain
     End Sub
 
     Public Sub CenterStitchedCharacters()
+        If lStitchedFont IsNot Nothing Then lStitchedFont.CenterCharacters()
     End Sub
 
     Public Sub StitchedFontProperties()

@@ -1,0 +1,6 @@
+Public Class pnlCustomStitches
+    Inherits System.Windows.Forms.UserControl
+
+    Public Sub SkinChanged()
+    End Sub
+End Class

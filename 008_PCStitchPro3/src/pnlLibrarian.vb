@@ -1,0 +1,6 @@
+Public Class pnlLibrarian
+    Inherits System.Windows.Forms.UserControl
+
+    Public Sub SkinChanged()
+    End Sub
+End Class

@@ -1,0 +1,81 @@
+''' <summary>
+''' The Floss Palette panel: the active pattern's palette entries, each with its colour. Choosing
+''' one makes it the palette's selected entry, the colour the stitch tools draw with.
+''' </summary>
+Public Class pnlPalette
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents lstPalette As New System.Windows.Forms.ListBox
+    Private lFilling As Boolean
+
+    Public Sub New()
+        MyBase.New()
+        lstPalette.Dock = DockStyle.Fill
+        lstPalette.MultiColumn = True
+        lstPalette.ColumnWidth = 140
+        lstPalette.DrawMode = DrawMode.OwnerDrawFixed
+        lstPalette.ItemHeight = GetOption("PaletteDisplayEntrySize", "25").theNumber
+        lstPalette.IntegralHeight = False
+        Controls.Add(lstPalette)
+        FillPalette()
+    End Sub
+
+    ''' <summary>
+    ''' The list follows the active pattern's palette.
+    ''' </summary>
+    Public Sub PatternAction(ByVal theAction As PCSPatternAction)
+        Select Case theAction
+            Case PCSPatternAction.ChangePaletteIndex
+                SelectCurrent()
+            Case PCSPatternAction.ActivePatternChange, PCSPatternAction.ActivePatternClosed, PCSPatternAction.PaletteMajorChange, _
+                 PCSPatternAction.PaletteEntryCountChange, PCSPatternAction.PaletteEntryChange
+                FillPalette()
+        End Select
+    End Sub
+
+    Public Sub SkinChanged()
+        lstPalette.BackColor = BackColor
+    End Sub
+
+    Private Sub FillPalette()
+        lFilling = True
+        lstPalette.Items.Clear()
+        If gActivePattern IsNot Nothing Then
+            Dim thePal As Palette = gActivePattern.thePalette
+            For i As Integer = 0 To thePal.EntryCount - 1
+                Dim pe As PaletteEntry = thePal.Entry(i)
+                lstPalette.Items.Add(pe.Manufacturer & " " & pe.theFloss.ManufacturerID & " " & pe.theFloss.Description)
+            Next
+        End If
+        lFilling = False
+        SelectCurrent()
+    End Sub
+
+    Private Sub SelectCurrent()
+        If gActivePattern Is Nothing Then Exit Sub
+        lFilling = True
+        If gActivePattern.thePalette.SelectedIndex < lstPalette.Items.Count Then lstPalette.SelectedIndex = gActivePattern.thePalette.SelectedIndex
+        lFilling = False
+    End Sub
+
+    Private Sub lstPalette_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstPalette.SelectedIndexChanged
+        If lFilling Or gActivePattern Is Nothing Then Exit Sub
+        gActivePattern.thePalette.SelectedIndex = lstPalette.SelectedIndex
+    End Sub
+
+    Private Sub lstPalette_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstPalette.DrawItem
+        e.DrawBackground()
+        If e.Index < 0 Or gActivePattern Is Nothing Then Exit Sub
+        If e.Index >= gActivePattern.thePalette.EntryCount Then Exit Sub
+        Dim r As New Rectangle(e.Bounds.X + 2, e.Bounds.Y + 2, e.Bounds.Height - 4, e.Bounds.Height - 4)
+        Using b As New SolidBrush(gActivePattern.thePalette.Entry(e.Index).Color)
+            e.Graphics.FillRectangle(b, r)
+        End Using
+        e.Graphics.DrawRectangle(Pens.Black, r)
+        Using b As New SolidBrush(e.ForeColor)
+            e.Graphics.DrawString(lstPalette.Items(e.Index).ToString, e.Font, b, r.Right + 4, e.Bounds.Y + (e.Bounds.Height - e.Font.Height) \ 2)
+        End Using
+        e.DrawFocusRectangle()
+    End Sub
+
+End Class

@@ -1,0 +1,130 @@
+Public Class ShellTests
+
+    ''' <summary>
+    ''' The Pro main window, shown as the program's main window with its blank pattern.
+    ''' </summary>
+    Private Function OpenMain() As frmMain
+        If gFlossLists Is Nothing Then InitializePCStitch()
+        gstrAppName = "PCStitch Pro"
+        Dim frm As New frmMain
+        gfrmMainForm = frm
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    Private Sub CloseMain(ByVal frm As frmMain)
+        frm.Dispose()
+        gfrmMainForm = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' A left click on the middle of a grid square of the editor.
+    ''' </summary>
+    Private Sub ClickOn(ByVal uc As ucPattern, ByVal x As Integer, ByVal y As Integer)
+        Dim p As Point = uc.PatImage.GridPointToPoint(New aGridPoint(x, y, aGridPoint.subPoint.Center))
+        p.Offset(-uc.thePattern.DisplayOffset.X, -uc.thePattern.DisplayOffset.Y)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)
+        Dim onDown As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim onUp As Reflection.MethodInfo = GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        onDown.Invoke(uc.picPattern, New Object() {e})
+        onUp.Invoke(uc.picPattern, New Object() {e})
+    End Sub
+
+    <Fact>
+    Public Sub ToolAndDisplayCommandsChangeTheActivePattern()
+        Dim frm As frmMain = OpenMain()
+        Dim first As aPattern = gActivePattern
+        RunCommand(619)
+        Assert.Equal(aStitch.stitchType.FrenchKnot, first.CurrentStitchType)
+        RunCommand(2004)
+        Assert.Equal(aPattern.StitchesRenderAs.Stitches, first.DisplayStitchesAs)
+        RunCommand(100)
+        Assert.NotSame(first, gActivePattern)
+        Assert.Same(gActivePattern, frm.UcPattern.thePattern)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub PaintToolSetsTheChosenColourAndEraseModeTakesItAway()
+        Dim frm As frmMain = OpenMain()
+        Dim p As aPattern = gActivePattern
+        Dim pnl As New pnlPalette
+        pnl.lstPalette.SelectedIndex = 2
+        Assert.Equal(2, p.thePalette.SelectedIndex)
+        RunCommand(601)
+        ClickOn(frm.UcPattern, 3, 4)
+        Dim loc As aLocation = p.GetAllStitchesAt(New aGridPoint(3, 4))
+        Assert.Equal(2, CType(loc.theStitches(0), aStitch).PaletteIndex)
+        RunCommand(218)
+        ClickOn(frm.UcPattern, 3, 4)
+        Assert.True(p.GetAllStitchesAt(New aGridPoint(3, 4)).IsEmpty)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub SelectAllCopyAndPasteDropTheCopyBackOnThePattern()
+        Dim frm As frmMain = OpenMain()
+        Dim p As aPattern = gActivePattern
+        p.SetStitch(New aGridPoint(0, 0), aStitch.stitchType.Full, 1)
+        RunCommand(137)
+        RunCommand(121)
+        Assert.Equal(p.Width, gClipBoard.thePattern.Width)
+        RunCommand(122)
+        Assert.NotNull(frm.UcPattern.Selector)
+        frm.UcPattern.Selector.MoveSelector(2, 3)
+        frm.UcPattern.FinalizeSelector()
+        Assert.Equal(1, CType(p.GetAllStitchesAt(New aGridPoint(2, 3)).theStitches(0), aStitch).PaletteIndex)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub SavedPatternOpensAgainAndJoinsTheRecentFiles()
+        Dim frm As frmMain = OpenMain()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "shelltest" & DateTime.Now.Ticks & ".pat")
+        gActivePattern.SetStitch(New aGridPoint(5, 6), aStitch.stitchType.Full, 3)
+        gActivePattern.lPath = path
+        Assert.False(SavePattern(frm))
+        frm.OpenDocument(path, True)
+        Assert.Equal(path, gActivePattern.lPath)
+        Assert.Equal(3, CType(gActivePattern.GetAllStitchesAt(New aGridPoint(5, 6)).theStitches(0), aStitch).PaletteIndex)
+        Assert.Equal(path, GetOption(PCSOption.MRUFile1).theString)
+        CloseMain(frm)
+    End Sub
+
+    ''' <summary>
+    ''' A second copy of the program hands its file to the splash window with WM_COPYDATA.
+    ''' </summary>
+    <Fact>
+    Public Sub SplashWindowOpensTheFileASecondCopySends()
+        Dim frm As frmMain = OpenMain()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "shellsend" & DateTime.Now.Ticks & ".pat")
+        gActivePattern.Save(path)
+        frm.NewPattern()
+        Dim cd As New CopyData
+        cd.lpData = Runtime.InteropServices.Marshal.StringToHGlobalAuto(path)
+        cd.cbData = path.Length * Runtime.InteropServices.Marshal.SystemDefaultCharSize
+        Dim ptr As IntPtr = Runtime.InteropServices.Marshal.AllocHGlobal(Runtime.InteropServices.Marshal.SizeOf(cd))
+        Runtime.InteropServices.Marshal.StructureToPtr(cd, ptr, False)
+        Dim m As Message = Message.Create(IntPtr.Zero, WM_COPYDATA, IntPtr.Zero, ptr)
+        Dim splash As New SplashProbe
+        splash.Send(m)
+        Assert.Equal(path, gActivePattern.lPath)
+        Runtime.InteropServices.Marshal.FreeHGlobal(cd.lpData)
+        Runtime.InteropServices.Marshal.FreeHGlobal(ptr)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub WithoutALicenceTheProgramIsInEvaluationMode()
+        Assert.True(DemoFuncs.CheckForDemo())
+    End Sub
+
+    Private Class SplashProbe
+        Inherits frmSplash
+        Public Sub Send(ByVal m As Message)
+            WndProc(m)
+        End Sub
+    End Class
+
+End Class
