@@ -390,6 +390,9 @@ Public Class PCSPatternPrint
         Dim ppsY As Integer = (lPPS * thePattern.ClothCountX) \ thePattern.ClothCountY
         g.DrawImage(lExport.theImage, lGridArea.X, lGridArea.Y, CSng(lExport.theImage.Width * sw / lPPS), _
             CSng(lExport.theImage.Height * sw * thePattern.ClothCountX / thePattern.ClothCountY / ppsY))
+        Dim H9TEST As Graphics = Graphics.FromImage(lExport.theImage)
+        H9TEST.Clear(Color.White)
+        H9TEST.Dispose()
 
         Dim center As New StringFormat
         center.Alignment = StringAlignment.Center

@@ -141,7 +141,8 @@ Module PCStitchExecute
             Case 181 : TogglePanel(PCSPanels.Symbols)
             Case 183 : TogglePanel(PCSPanels.AvailList)
             Case 184 : TogglePanel(PCSPanels.FlossProperties)
-            Case 185, 260 : ShowPanel(PCSPanels.Library)
+            Case 185 : ShowPanel(PCSPanels.Library)
+            Case 260, 262, 272, 281, 282, 821 To 823, 830 To 834 : PanelCommand(theID) : Exit Sub
             Case 186 : TogglePanel(PCSPanels.Border)
             Case 187 : TogglePanel(PCSPanels.CustomStitch)
             Case 188 : ShowPanel(PCSPanels.Notes)

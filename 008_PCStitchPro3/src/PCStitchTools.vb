@@ -78,6 +78,7 @@ Module PCStitchTools
         Dim thePat As aPattern = frm.thePattern
         If thePat Is Nothing Then Return True
         frm.UcPattern.FinalizeSelector()
+        If thePat.thePatternType <> aPattern.PatternType.Pattern Then Return SaveCollectionDocument(frm)
         Dim strFile As String = thePat.lPath
         If blnAskName Or strFile = "" Or LoadedFromInternet(strFile) Then
             Dim dlg As New SaveFileDialog

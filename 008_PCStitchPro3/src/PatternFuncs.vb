@@ -229,11 +229,8 @@ Module PatternFuncs
 
     NewPat = PatternFromBitmap(bmp, GetOption(PCSOption.DefPatWidth).theNumber, GetOption(PCSOption.DefPatHeight).theNumber)
     bmp.Dispose()
-    If TypeOf gfrmMainForm Is frmMain Then
-      CType(gfrmMainForm, frmMain).thePattern = NewPat
-    ElseIf TypeOf gfrmMainForm Is frmStandardMain Then
-      CType(gfrmMainForm, frmStandardMain).thePattern = NewPat
-    End If
+    ' frmMain is a frmStandardMain too.
+    CType(gfrmMainForm, frmStandardMain).thePattern = NewPat
   End Sub
 
   ''' <summary>

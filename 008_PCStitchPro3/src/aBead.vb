@@ -53,14 +53,14 @@ Public Class aBead
         Case aGridPoint.subPoint.LowerLeft
           theResult.X -= 1
           theResult.Width = 2
-          theResult.Y -= 1
+          theResult.Y += 1
           theResult.Height = 2
         Case aGridPoint.subPoint.LowerMiddle
-          theResult.Y -= 1
+          theResult.Y += 1
           theResult.Height = 2
         Case aGridPoint.subPoint.LowerRight
           theResult.Width = 2
-          theResult.Y -= 1
+          theResult.Y += 1
           theResult.Height = 2
       End Select
       Return theResult

@@ -80,11 +80,6 @@ Partial Public Class aPattern
                    PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatHeight).theNumber, _
                    PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatClothCountX).theNumber, _
                    PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefPatClothCountY).theNumber)
-        If PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefUseStitches).theBoolean Then
-            SetStitchesDisplayAs(StitchesRenderAs.Stitches)
-        Else
-            SetStitchesDisplayAs(StitchesRenderAs.SolidBlocks)
-        End If
         If gFlossLists Is Nothing Then gFlossLists = New AvailableColors
         InitializePattern(Me)
     End Sub

@@ -2862,7 +2862,7 @@ Failed:
       For j = 0 To lLstitches.Count - 1
         lPt = CType(lLstitches.Item(j), aGridPoint)
         Dim x As Integer = lPt.X, y As Integer = lPt.Y
-        If x > 0 And y > 0 And x < lWidth And y < NewHeight Then
+        If x >= 0 And y >= 0 And x < lWidth And y < NewHeight Then
           Dim theLocation As aLocation
           Dim lGrid As Integer = CInt(theArray.GetValue(x, y))
           If lGrid = -1 Then
@@ -2888,7 +2888,7 @@ Failed:
       For j = 0 To lLstitches.Count - 1
         lPt = CType(lLstitches.Item(j), aGridPoint)
         Dim x As Integer = lPt.X, y As Integer = lPt.Y
-        If x > 0 And y > 0 And x < lWidth And y < NewHeight Then
+        If x >= 0 And y >= 0 And x < lWidth And y < NewHeight Then
           Dim theLocation As aLocation
           Dim lPosn As Integer = CInt(theArray.GetValue(x, y))
           If lPosn = -1 Then

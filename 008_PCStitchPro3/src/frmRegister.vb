@@ -13,7 +13,7 @@ Public Class frmRegister
 
     Public Sub New()
         MyBase.New()
-        Text = "Register " & gstrAppName
+        Text = "Register PCStitch"
         FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         StartPosition = FormStartPosition.CenterScreen
         ClientSize = New Size(340, 130)

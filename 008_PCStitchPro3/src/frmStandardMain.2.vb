@@ -96,6 +96,7 @@ Partial Class frmStandardMain
         For Each ctl As UserControl In ThePanels
             If TypeOf ctl Is pnlPalette Then DirectCast(ctl, pnlPalette).PatternAction(theAction)
         Next
+        PanelsPatternAction(ThePanels, theAction)
     End Sub
 
     ''' <summary>

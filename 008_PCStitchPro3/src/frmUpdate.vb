@@ -30,9 +30,9 @@ Public Class frmUpdate
 
     Private Sub frmUpdate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If UPDATE_CHECK_TYPE = UpdateType.FirstTime Then
-            lblMessage.Text = "Updates for " & gstrAppName & " are published on the web. You can look for them at any time from the Help menu."
+            lblMessage.Text = "Updates for PCStitch are published on the web. You can look for them at any time from the Help menu."
         Else
-            lblMessage.Text = "It has been a while since " & gstrAppName & " last looked for updates. Use Check for Updates on the Help menu."
+            lblMessage.Text = "It has been a while since PCStitch last looked for updates. Use Check for Updates on the Help menu."
         End If
     End Sub
 

@@ -1,6 +1,6 @@
+''' <summary>
+''' The Browser panel of the standard window: a pattern browser, as the Pattern Browser panel.
+''' </summary>
 Public Class pnlBrowser
-    Inherits System.Windows.Forms.UserControl
-
-    Public Sub SkinChanged()
-    End Sub
+    Inherits pnlLibrarian
 End Class

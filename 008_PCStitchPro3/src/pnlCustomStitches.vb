@@ -1,6 +1,47 @@
+''' <summary>
+''' The Specialty Stitches panel: the stitches of the Custom Stitches folder. Add makes one of the
+''' selected area of the active pattern; Place (or a double click) picks the Specialty Stitch
+''' tool, which drops the chosen stitch where the pattern is clicked.
+''' </summary>
 Public Class pnlCustomStitches
-    Inherits System.Windows.Forms.UserControl
+    Inherits pnlThumbnails
+    Implements IPatternPanel
 
-    Public Sub SkinChanged()
+    Private Const CMD_ADD As Integer = -1
+
+    Public Sub New()
+        MyBase.New()
+        lblTitle.Text = "Specialty Stitches"
+        AddButton("Add Selection...", CMD_ADD)
+        AddButton("Place", 621)
+        FillList()
+    End Sub
+
+    Public Sub PatternAction(ByVal theAction As PCSPatternAction) Implements IPatternPanel.PatternAction
+        If theAction = PCSPatternAction.EnvironmentChange Then FillList()
+    End Sub
+
+    Protected Overrides Sub ButtonCommand(ByVal theID As Integer)
+        If theID = CMD_ADD Then
+            AddCustomStitchFromSelection()
+        Else
+            MyBase.ButtonCommand(theID)
+        End If
+    End Sub
+
+    Private Sub FillList()
+        ClearItems()
+        For i As Integer = 0 To CustomStitches().EntryCount - 1
+            AddItem(CustomStitches().GetEntryName(i) & " (" & CustomStitches().GetEntrySize(i) & ")", CustomStitches().GetEntryThumbnail(i))
+        Next
+        SelectedIndex = CustomStitches().SelectedIndex
+    End Sub
+
+    Private Sub lstItems_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstItems.SelectedIndexChanged
+        If SelectedIndex >= 0 Then CustomStitches().SelectedIndex = SelectedIndex
+    End Sub
+
+    Private Sub lstItems_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstItems.ItemActivate
+        RunCommand(621)
     End Sub
 End Class

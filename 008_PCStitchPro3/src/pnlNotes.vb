@@ -1,9 +1,62 @@
+''' <summary>
+''' The Notes panel: the note the main window hands it (a pattern note under the mouse, a note just
+''' dropped, an instruction note), its title and its text. An edit is given to the note when the
+''' panel loses the focus or shows another note.
+''' </summary>
 Public Class pnlNotes
     Inherits System.Windows.Forms.UserControl
+    Implements IPatternPanel
+
+    Private txtTitle As New System.Windows.Forms.TextBox
+    Private rtbText As New System.Windows.Forms.RichTextBox
+    Private lNote As aNote
+    Private lEdited As Boolean
+
+    Public Sub New()
+        MyBase.New()
+        txtTitle.Dock = DockStyle.Top
+        rtbText.Dock = DockStyle.Fill
+        Controls.Add(rtbText)
+        Controls.Add(txtTitle)
+        AddHandler txtTitle.TextChanged, AddressOf Text_Changed
+        AddHandler rtbText.TextChanged, AddressOf Text_Changed
+        DisplayNote(Nothing)
+    End Sub
 
     Public Sub DisplayNote(ByVal theNote As aNote)
+        CommitNote()
+        lNote = theNote
+        Enabled = lNote IsNot Nothing
+        If lNote Is Nothing Then
+            txtTitle.Text = ""
+            rtbText.Text = ""
+        Else
+            txtTitle.Text = lNote.Title
+            If lNote.theText.StartsWith("{\rtf") Then rtbText.Rtf = lNote.theText Else rtbText.Text = lNote.theText
+        End If
+        lEdited = False
+    End Sub
+
+    Public Sub PatternAction(ByVal theAction As PCSPatternAction) Implements IPatternPanel.PatternAction
+        If theAction = PCSPatternAction.ActivePatternChange Or theAction = PCSPatternAction.ActivePatternClosed Then DisplayNote(Nothing)
     End Sub
 
     Public Sub SkinChanged()
+    End Sub
+
+    Private Sub Text_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
+        lEdited = True
+    End Sub
+
+    Private Sub CommitNote()
+        If lNote Is Nothing Or Not lEdited Then Exit Sub
+        lEdited = False
+        lNote.Title = txtTitle.Text
+        lNote.theText = rtbText.Rtf
+    End Sub
+
+    Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
+        CommitNote()
+        MyBase.OnLeave(e)
     End Sub
 End Class

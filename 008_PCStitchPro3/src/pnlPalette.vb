@@ -1,20 +1,22 @@
 ''' <summary>
-''' The Floss Palette panel: the active pattern's palette entries, each with its colour. Choosing
-''' one makes it the palette's selected entry, the colour the stitch tools draw with.
+''' The Floss Palette panel: the active pattern's palette entries as squares of their colour, in
+''' rows (options PaletteDisplayEntrySize and PaletteDisplayRowPad). Choosing one makes it the
+''' palette's selected entry, the colour the stitch tools draw with; its name is the tooltip.
 ''' </summary>
 Public Class pnlPalette
     Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents lstPalette As New System.Windows.Forms.ListBox
     Private lFilling As Boolean
+    Private lTip As New ToolTip
 
     Public Sub New()
         MyBase.New()
         lstPalette.Dock = DockStyle.Fill
         lstPalette.MultiColumn = True
-        lstPalette.ColumnWidth = 140
         lstPalette.DrawMode = DrawMode.OwnerDrawFixed
-        lstPalette.ItemHeight = GetOption("PaletteDisplayEntrySize", "25").theNumber
+        lstPalette.ItemHeight = GetOption("PaletteDisplayEntrySize", "25").theNumber + GetOption("PaletteDisplayRowPad", "5").theNumber
+        lstPalette.ColumnWidth = lstPalette.ItemHeight
         lstPalette.IntegralHeight = False
         Controls.Add(lstPalette)
         FillPalette()
@@ -59,6 +61,7 @@ Public Class pnlPalette
     End Sub
 
     Private Sub lstPalette_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstPalette.SelectedIndexChanged
+        If lstPalette.SelectedIndex >= 0 Then lTip.SetToolTip(lstPalette, lstPalette.Items(lstPalette.SelectedIndex).ToString)
         If lFilling Or gActivePattern Is Nothing Then Exit Sub
         gActivePattern.thePalette.SelectedIndex = lstPalette.SelectedIndex
     End Sub
@@ -67,15 +70,11 @@ Public Class pnlPalette
         e.DrawBackground()
         If e.Index < 0 Or gActivePattern Is Nothing Then Exit Sub
         If e.Index >= gActivePattern.thePalette.EntryCount Then Exit Sub
-        Dim r As New Rectangle(e.Bounds.X + 2, e.Bounds.Y + 2, e.Bounds.Height - 4, e.Bounds.Height - 4)
+        Dim r As New Rectangle(e.Bounds.X + 3, e.Bounds.Y + 3, e.Bounds.Width - 6, e.Bounds.Height - 6)
         Using b As New SolidBrush(gActivePattern.thePalette.Entry(e.Index).Color)
             e.Graphics.FillRectangle(b, r)
         End Using
         e.Graphics.DrawRectangle(Pens.Black, r)
-        Using b As New SolidBrush(e.ForeColor)
-            e.Graphics.DrawString(lstPalette.Items(e.Index).ToString, e.Font, b, r.Right + 4, e.Bounds.Y + (e.Bounds.Height - e.Font.Height) \ 2)
-        End Using
-        e.DrawFocusRectangle()
     End Sub
 
 End Class

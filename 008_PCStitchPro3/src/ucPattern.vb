@@ -224,6 +224,7 @@ Public Class ucPattern
         r.TotalUnits = theUnits
         r.UnitsPerInch = thePerInch
         r.UnitOfMeasure = lRulerUnit
+        If lRulerUnit = aRuler.UnitsOfMeasure.SystemDefault Then r.UnitOfMeasure = GetOption(PCSOption.UnitOfMeasure).theNumber
         r.CreateRuler()
         Return r
     End Function
@@ -335,6 +336,9 @@ Public Class ucPattern
                     ' A back stitch line follows the mouse as a line selector until it is let go.
                     lSelector = New aPatternSelector(gp, aPatternSelector.SelectorType.Line, lPattern, PatternGraphics(), lPatImage)
                     lDrag = DragType.Line
+                ElseIf lPattern.CurrentStitchType = aStitch.stitchType.Custom Then
+                    ' The chosen specialty stitch is laid centred on the point, to be moved and dropped.
+                    If CurrentCustomStitch() IsNot Nothing Then lSelector = New aPatternSelector(gp, lPattern, CurrentCustomStitch(), PatternGraphics(), lPatImage)
                 Else
                     PaintAt(gp)
                     lDrag = DragType.Paint

@@ -2,7 +2,11 @@ Public Class ImportTests
 
     <Fact>
     Public Sub TwoColourPictureBecomesThePatternOfTheNearestDmcFlosses()
-        If gFlossLists Is Nothing Then gFlossLists = New AvailableColors
+        ' The floss lists are read from the program's data folder, here the test runner's.
+        Dim flosses As String = PCSRegistry.GetAppDataPath() & "Flosses"
+        IO.Directory.CreateDirectory(flosses)
+        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(aPattern).Assembly.Location), "Flosses", "DMC.col"), IO.Path.Combine(flosses, "DMC.col"), True)
+        gFlossLists = New AvailableColors
         Dim bmp As New Bitmap(4, 4)
         For x As Integer = 0 To 3
             For y As Integer = 0 To 3
@@ -33,7 +37,7 @@ Public Class ImportTests
     Private Function FlossAt(ByVal pat As aPattern, ByVal x As Integer, ByVal y As Integer) As String
         Dim s As aStitch = pat.GetAllStitchesAt(New aGridPoint(x, y)).theStitches(0)
         Assert.Equal(aStitch.stitchType.Full, s.theType)
-        Return pat.thePalette.Entry(s.PaletteIndex).ID
+        Return pat.thePalette.Entry(s.PaletteIndex).ID.Trim
     End Function
 
 End Class
