@@ -3,9 +3,9 @@ Option Explicit On
 
 ''' <summary>
 ''' The print job behind frmPrintPreview. It lays the pattern out on grid pages at the chosen size
-''' and previews or prints them, after the information sheet, through one PrintDocument. Sizes
-''' and margins are in hundredths of an inch, the unit the print graphics use. Each grid page is
-''' drawn by PCSPatternExport and scaled onto the paper.
+''' and previews or prints them, after the information sheet, through one PrintDocument. The
+''' settings give margins in hundredths of an inch; the pages are laid out and drawn in points.
+''' Each grid page is drawn by PCSPatternExport and scaled onto the paper.
 ''' </summary>
 Public Class PCSPatternPrint
 
@@ -39,10 +39,12 @@ Public Class PCSPatternPrint
         Public Legend As Boolean ' a legend row: Text is the entry's index, or "" for the titles
     End Class
 
+    Private Const PT As Single = 0.72F ' points in a hundredth of an inch
     Private WithEvents lDoc As New Printing.PrintDocument
     Private lAction As PAction
+    Private lPattern As aPattern
 
-    ' the layout worked out by Adjust
+    ' the layout worked out by Adjust, in points
     Private lBody As RectangleF ' the page inside its margins
     Private lGridArea As RectangleF
     Private lPalArea As RectangleF
@@ -53,6 +55,7 @@ Public Class PCSPatternPrint
     Private lPalRowHeight, lPalCellWidth As Single
     Private lPalCols, lPalRows As Integer
     Private lHeaderFont, lFooterFont, lPalFont As Font
+    Private lMeasure As Graphics ' measures text in points
 
     ' the state of a job being printed
     Private lExport As PCSPatternExport
@@ -67,7 +70,16 @@ Public Class PCSPatternPrint
     End Function
 
 #Region "Settings"
-    Public Property thePattern As aPattern
+    Public Property thePattern() As aPattern
+        Get
+            thePattern = lPattern
+        End Get
+        Set(ByVal Value As aPattern)
+            ' The pattern is laid out at once, so its page count is known.
+            lPattern = Value
+            Adjust()
+        End Set
+    End Property
     Public Property TheRichTextControl As RichTextBox
     Public Property SizeOption As PSizeOption = CType(Opt(PCStitchOptions.PCSOption.PrintSizeOption).theNumber, PSizeOption)
     Public Property PrintSizeSPI As Integer = Opt(PCStitchOptions.PCSOption.PrintSizeSPI).theNumber
@@ -81,14 +93,14 @@ Public Class PCSPatternPrint
     Public Property InfoSheetPrint As Boolean = Opt(PCStitchOptions.PCSOption.PrintInfoSheet).theBoolean
     Public Property PrintHeader As Boolean = Opt(PCStitchOptions.PCSOption.HeaderPrint).theBoolean
     Public Property HeaderString As String = Opt(PCStitchOptions.PCSOption.HeaderText).theString
-    Public Property HeaderFontName As String = "Arial"
-    Public Property HeaderFontSize As Integer = 10
-    Public Property HeaderFontStyle As FontStyle = FontStyle.Bold
+    Public Property HeaderFontName As String = Opt(PCStitchOptions.PCSOption.HeaderFontName).theString
+    Public Property HeaderFontSize As Integer = Opt(PCStitchOptions.PCSOption.HeaderFontSize).theNumber
+    Public Property HeaderFontStyle As FontStyle = CType(Opt(PCStitchOptions.PCSOption.HeaderFontStyle).theNumber, FontStyle)
     Public Property PrintFooter As Boolean = Opt(PCStitchOptions.PCSOption.FooterPrint).theBoolean
     Public Property FooterString As String = Opt(PCStitchOptions.PCSOption.FooterText).theString
-    Public Property FooterFontName As String = "Arial"
-    Public Property FooterFontSize As Integer = 8
-    Public Property FooterFontStyle As FontStyle = FontStyle.Regular
+    Public Property FooterFontName As String = Opt(PCStitchOptions.PCSOption.FooterFontName).theString
+    Public Property FooterFontSize As Integer = Opt(PCStitchOptions.PCSOption.FooterFontSize).theNumber
+    Public Property FooterFontStyle As FontStyle = CType(Opt(PCStitchOptions.PCSOption.FooterFontStyle).theNumber, FontStyle)
     Public Property PrintCopyright As Boolean = Opt(PCStitchOptions.PCSOption.PrintCopyright).theBoolean
     Public Property PrintGridPalette As Boolean = Opt(PCStitchOptions.PCSOption.PrintGridPalette).theBoolean
     Public Property GridPaletteLocation As PLocation = CType(Opt(PCStitchOptions.PCSOption.GridPaletteLocation).theNumber, PLocation)
@@ -177,12 +189,12 @@ Public Class PCSPatternPrint
     Public Sub Adjust()
         ' The sheet is taken from the paper size, as Mono's Bounds already leave out the margins.
         Dim ps As Printing.PageSettings = lDoc.DefaultPageSettings
-        Dim page As New Rectangle(0, 0, ps.PaperSize.Width, ps.PaperSize.Height)
-        If ps.Landscape Then page.Size = New Size(page.Height, page.Width)
-        Dim top As Single = page.Top + PageMarginTop
-        Dim bottom As Single = page.Bottom - PageMarginBottom
-        Dim left As Single = page.Left + PageMarginLeft
-        Dim right As Single = page.Right - PageMarginRight
+        Dim page As New SizeF(ps.PaperSize.Width * PT, ps.PaperSize.Height * PT)
+        If ps.Landscape Then page = New SizeF(page.Height, page.Width)
+        Dim top As Single = PageMarginTop * PT
+        Dim bottom As Single = page.Height - PageMarginBottom * PT
+        Dim left As Single = PageMarginLeft * PT
+        Dim right As Single = page.Width - PageMarginRight * PT
         Dim h As Single
 
         If Not lHeaderFont Is Nothing Then
@@ -194,28 +206,28 @@ Public Class PCSPatternPrint
         lFooterFont = New Font(FooterFontName, FooterFontSize, FooterFontStyle, GraphicsUnit.Point)
         lPalFont = New Font(GridPalFontName, GridPalFontSize, GridPalFontStyle, GraphicsUnit.Point)
 
+        If lMeasure Is Nothing Then
+            Dim bmp As New Bitmap(1, 1)
+            bmp.SetResolution(72, 72)
+            lMeasure = Graphics.FromImage(bmp)
+        End If
         lBody = RectangleF.FromLTRB(left, top, right, bottom)
-        If PrintHeader Then top += lHeaderFont.GetHeight(100) + HeaderMargin
-        If PrintFooter Then bottom -= lFooterFont.GetHeight(100) + FooterMargin
+        If PrintHeader Then top += lHeaderFont.GetHeight(72) + HeaderMargin * PT
+        If PrintFooter Then bottom -= lFooterFont.GetHeight(72) + FooterMargin * PT
         If PrintCopyright Or PrintPageNumbers Then
-            bottom -= lFooterFont.GetHeight(100)
-            lBelowGrid = RectangleF.FromLTRB(left, bottom, right, bottom + lFooterFont.GetHeight(100))
+            bottom -= lFooterFont.GetHeight(72)
+            lBelowGrid = RectangleF.FromLTRB(left, bottom, right, bottom + lFooterFont.GetHeight(72))
         End If
 
         If PrintGridPalette Then
             ' Every entry of the palette gets a cell: symbol, colour, ID and description.
-            Dim bmp As New Bitmap(1, 1)
-            bmp.SetResolution(100, 100)
-            Dim g As Graphics = Graphics.FromImage(bmp)
             Dim i, n As Integer
             n = thePattern.thePalette.EntryCount
-            lPalRowHeight = lPalFont.GetHeight(100) * 1.2F
+            lPalRowHeight = lPalFont.GetHeight(72) * 1.2F
             lPalCellWidth = 0
             For i = 0 To n - 1
-                lPalCellWidth = Math.Max(lPalCellWidth, g.MeasureString(PalText(i), lPalFont).Width)
+                lPalCellWidth = Math.Max(lPalCellWidth, lMeasure.MeasureString(PalText(i), lPalFont).Width)
             Next
-            g.Dispose()
-            bmp.Dispose()
             lPalCellWidth += lPalRowHeight * If(GridPalColor, 2.5F, 1.5F)
             If GridPaletteLocation = PLocation.Top Or GridPaletteLocation = PLocation.Bottom Then
                 lPalCols = Math.Max(1, CInt(Int((right - left) / lPalCellWidth)))
@@ -223,10 +235,10 @@ Public Class PCSPatternPrint
                 h = lPalRows * lPalRowHeight
                 If GridPaletteLocation = PLocation.Top Then
                     lPalArea = New RectangleF(left, top, right - left, h)
-                    top += h + GridPalMargin
+                    top += h + GridPalMargin * PT
                 Else
-                    bottom -= h + GridPalMargin
-                    lPalArea = New RectangleF(left, bottom + GridPalMargin, right - left, h)
+                    bottom -= h + GridPalMargin * PT
+                    lPalArea = New RectangleF(left, bottom + GridPalMargin * PT, right - left, h)
                 End If
             Else
                 lPalRows = Math.Max(1, CInt(Int((bottom - top) / lPalRowHeight)))
@@ -234,10 +246,10 @@ Public Class PCSPatternPrint
                 h = lPalCols * lPalCellWidth
                 If GridPaletteLocation = PLocation.Left Then
                     lPalArea = New RectangleF(left, top, h, bottom - top)
-                    left += h + GridPalMargin
+                    left += h + GridPalMargin * PT
                 Else
-                    right -= h + GridPalMargin
-                    lPalArea = New RectangleF(right + GridPalMargin, top, h, bottom - top)
+                    right -= h + GridPalMargin * PT
+                    lPalArea = New RectangleF(right + GridPalMargin * PT, top, h, bottom - top)
                 End If
             End If
         End If
@@ -245,7 +257,7 @@ Public Class PCSPatternPrint
 
         ' The line numbers print at their font size in a margin above and left of the grid.
         If PrintLineNumbers Then
-            lLineNumberMargin = Opt(PCStitchOptions.PCSOption.LineNumberFontSize).theNumber * 100.0F / 72
+            lLineNumberMargin = Opt(PCStitchOptions.PCSOption.LineNumberFontSize).theNumber
         Else
             lLineNumberMargin = 0
         End If
@@ -290,7 +302,7 @@ Public Class PCSPatternPrint
     ''' Each page after the first repeats the last lOverlap rows or columns of the one before.
     ''' </summary>
     Private Sub LayOut(ByVal theSPI As Double)
-        Dim w As Double = 100 / theSPI
+        Dim w As Double = 72 / theSPI
         Dim h As Double = w * thePattern.ClothCountX / thePattern.ClothCountY
         lPerPageX = Math.Max(1, CInt(Int((lGridArea.Width - lLineNumberMargin) / w)))
         lPerPageY = Math.Max(1, CInt(Int((lGridArea.Height - lLineNumberMargin) / h)))
@@ -352,10 +364,13 @@ Public Class PCSPatternPrint
             .LineNumberFontSize = Math.Max(1, CInt(Opt(PCStitchOptions.PCSOption.LineNumberFontSize).theNumber * lSPI / thePattern.ClothCountX))
             .PrintNoteIcons = PrintNoteIcons
             .OverlapHatchStyle = CType(Opt(PCStitchOptions.PCSOption.PageOverlapHatch).theNumber, Drawing2D.HatchStyle)
+            .OverlapColor1 = Color.FromArgb(Opt(PCStitchOptions.PCSOption.PageOverlapColor1).theNumber)
+            .OverlapColor2 = Color.FromArgb(Opt(PCStitchOptions.PCSOption.PageOverlapColor2).theNumber)
         End With
     End Sub
 
     Private Sub lDoc_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles lDoc.PrintPage
+        e.Graphics.PageUnit = GraphicsUnit.Point
         If lInfoIndex < lInfoLines.Count Then
             PrintInfoPage(e.Graphics)
         ElseIf lNextPage < lGridPages.Count Then
@@ -386,22 +401,25 @@ Public Class PCSPatternPrint
         lExport.AreaToExport = area
         lExport.BuildImage()
         ' A pixel is 1/lPPS of a stitch across and 1/ppsY of one down.
-        Dim sw As Double = 100 / lSPI
+        Dim sw As Double = 72 / lSPI
         Dim ppsY As Integer = (lPPS * thePattern.ClothCountX) \ thePattern.ClothCountY
         g.DrawImage(lExport.theImage, lGridArea.X, lGridArea.Y, CSng(lExport.theImage.Width * sw / lPPS), _
             CSng(lExport.theImage.Height * sw * thePattern.ClothCountX / thePattern.ClothCountY / ppsY))
-        Dim H9TEST As Graphics = Graphics.FromImage(lExport.theImage)
-        H9TEST.Clear(Color.White)
-        H9TEST.Dispose()
+        ' Under Mono the printer reads the image's pixels only when the job ends, unless the image
+        ' changes first: clearing it makes the printer take its own copy before the image is freed.
+        Dim lg As Graphics = Graphics.FromImage(lExport.theImage)
+        lg.Clear(Color.White)
+        lg.Dispose()
 
         Dim center As New StringFormat
         center.Alignment = StringAlignment.Center
-        If PrintHeader Then g.DrawString(ExpandText(HeaderString), lHeaderFont, Brushes.Black, New RectangleF(lBody.X, lBody.Y, lBody.Width, lHeaderFont.GetHeight(100)), center)
-        If PrintFooter Then g.DrawString(ExpandText(FooterString), lFooterFont, Brushes.Black, New RectangleF(lBody.X, lBody.Bottom - lFooterFont.GetHeight(100), lBody.Width, lFooterFont.GetHeight(100)), center)
-        If PrintCopyright Then g.DrawString(thePattern.Copyright, lFooterFont, Brushes.Black, lBelowGrid)
+        center.FormatFlags = StringFormatFlags.NoWrap
+        If PrintHeader Then DrawText(g, ExpandText(HeaderString), lHeaderFont, New RectangleF(lBody.X, lBody.Y, lBody.Width, lHeaderFont.GetHeight(72)), center)
+        If PrintFooter Then DrawText(g, ExpandText(FooterString), lFooterFont, New RectangleF(lBody.X, lBody.Bottom - lFooterFont.GetHeight(72), lBody.Width, lFooterFont.GetHeight(72)), center)
+        If PrintCopyright Then DrawText(g, thePattern.Copyright, lFooterFont, lBelowGrid)
         If PrintPageNumbers Then
             center.Alignment = StringAlignment.Far
-            g.DrawString("Page " & thePage & " of " & TotalGridPages, lFooterFont, Brushes.Black, lBelowGrid, center)
+            DrawText(g, "Page " & thePage & " of " & TotalGridPages, lFooterFont, lBelowGrid, center)
         End If
         center.Dispose()
 
@@ -423,9 +441,21 @@ Public Class PCSPatternPrint
                     cell.X += lPalRowHeight
                     g.FillRectangle(thePattern.thePalette.theBrush(i), cell)
                 End If
-                g.DrawString(PalText(i), lPalFont, Brushes.Black, cell.Right + lPalRowHeight * 0.3F, cell.Y)
+                DrawText(g, PalText(i), lPalFont, New RectangleF(cell.Right + lPalRowHeight * 0.3F, cell.Y, lPalCellWidth, lPalRowHeight))
             Next
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Text is drawn as a path: Mono's printer and its preview place plain text differently, while
+    ''' both draw paths where the page units say.
+    ''' </summary>
+    Private Sub DrawText(ByVal g As Graphics, ByVal theText As String, ByVal theFont As Font, ByVal theRect As RectangleF, Optional ByVal theFormat As StringFormat = Nothing)
+        Dim path As New Drawing2D.GraphicsPath
+        If theFormat Is Nothing Then theFormat = StringFormat.GenericDefault
+        path.AddString("" & theText, theFont.FontFamily, CInt(theFont.Style), theFont.SizeInPoints, theRect, theFormat)
+        g.FillPath(Brushes.Black, path)
+        path.Dispose()
     End Sub
 
     Private Function PalText(ByVal theIndex As Integer) As String
@@ -477,17 +507,21 @@ Public Class PCSPatternPrint
         lInfoLines.Add(l)
     End Sub
 
+    Private Function OptFont(ByVal theName As PCStitchOptions.PCSOption, ByVal theSize As PCStitchOptions.PCSOption, ByVal theStyle As PCStitchOptions.PCSOption) As Font
+        OptFont = New Font(Opt(theName).theString, Opt(theSize).theNumber, CType(Opt(theStyle).theNumber, FontStyle), GraphicsUnit.Point)
+    End Function
+
     ''' <summary>
     ''' The sheet's lines: the pattern's details, then the sections asked for, the legend last.
     ''' </summary>
     Private Sub BuildInfoSheet()
-        Dim titleFont As New Font("Arial", 16, FontStyle.Bold)
-        Dim headFont As New Font("Arial", 11, FontStyle.Bold)
-        Dim textFont As New Font("Arial", 10)
+        Dim headFont As Font = OptFont(PCStitchOptions.PCSOption.InfoSheetHeaderFontName, PCStitchOptions.PCSOption.InfoSheetHeaderFontSize, PCStitchOptions.PCSOption.InfoSheetHeaderFontStyle)
+        Dim textFont As Font = OptFont(PCStitchOptions.PCSOption.InfoSheetFontName, PCStitchOptions.PCSOption.InfoSheetFontSize, PCStitchOptions.PCSOption.InfoSheetFontStyle)
+        Dim legendFont As Font = OptFont(PCStitchOptions.PCSOption.LegendFontName, PCStitchOptions.PCSOption.LegendFontSize, PCStitchOptions.PCSOption.LegendFontStyle)
         Dim p As aPattern = thePattern
         Dim i As Integer
 
-        AddInfo("" & p.Title, titleFont)
+        AddInfo("" & p.Title, headFont)
         If p.Author <> "" Then AddInfo(p.Author, textFont)
         If p.Copyright <> "" Then AddInfo(p.Copyright, textFont)
         AddInfo("Size: " & p.Width & " x " & p.Height & " stitches, " & Format(p.Width / p.ClothCountX, "0.0") & " x " & Format(p.Height / p.ClothCountY, "0.0") & " inches on " & p.ClothCountX & " count " & p.Fabric, textFont)
@@ -515,9 +549,9 @@ Public Class PCSPatternPrint
         End If
         If InfoSheetPrintLegend Then
             AddInfo("Legend", headFont)
-            AddInfo("", headFont, True)
+            AddInfo("", legendFont, True)
             For i = 0 To p.thePalette.EntryCount - 1
-                AddInfo(CStr(i), textFont, True)
+                AddInfo(CStr(i), legendFont, True)
             Next
         End If
     End Sub
@@ -532,13 +566,13 @@ Public Class PCSPatternPrint
         Do While lInfoIndex < lInfoLines.Count
             l = CType(lInfoLines(lInfoIndex), InfoLine)
             If Not l.Legend Then
-                h = g.MeasureString(l.Text, l.TheFont, CInt(lBody.Width)).Height
+                h = lMeasure.MeasureString(l.Text, l.TheFont, CInt(lBody.Width)).Height
             Else
-                h = l.TheFont.GetHeight(100) * 1.3F
+                h = l.TheFont.GetHeight(72) * 1.3F
             End If
             If y + h > lBody.Bottom AndAlso y > lBody.Top Then Exit Do
             If Not l.Legend Then
-                g.DrawString(l.Text, l.TheFont, Brushes.Black, New RectangleF(lBody.X, y, lBody.Width, h))
+                DrawText(g, l.Text, l.TheFont, New RectangleF(lBody.X, y, lBody.Width, h))
             Else
                 PrintLegendRow(g, l, y, h)
             End If
@@ -560,19 +594,19 @@ Public Class PCSPatternPrint
         Dim cell As New RectangleF(x, y + h * 0.1F, h * 0.8F, h * 0.8F)
 
         If titles Then
-            g.DrawString("Symbol", theLine.TheFont, Brushes.Black, x, y)
+            DrawText(g, "Symbol", theLine.TheFont, New RectangleF(x, y, 60, h))
         Else
             DrawSymbolCell(g, CInt(theLine.Text), cell)
         End If
-        x += 70
+        x += 60
         If LegendColor Then
             If titles Then
-                g.DrawString("Color", theLine.TheFont, Brushes.Black, x, y)
+                DrawText(g, "Color", theLine.TheFont, New RectangleF(x, y, 50, h))
             Else
                 cell.X = x
                 g.FillRectangle(e.theBrush, cell)
             End If
-            x += 60
+            x += 50
         End If
 
         If MapLegendFamilies Then
@@ -595,12 +629,12 @@ Public Class PCSPatternPrint
         Else
             cols.Add(e.ID)
         End If
-        If LegendStrands Then cols.Add(If(titles, "Strands", CStr(e.StrandCount(aStitch.StitchStyle.FullStitch))))
+        If LegendStrands Then cols.Add(If(titles, "Strands", CStr(thePattern.thePalette.GetStrands(CInt(theLine.Text), aStitch.StitchStyle.FullStitch))))
         For Each s As String In cols
-            g.DrawString(s, theLine.TheFont, Brushes.Black, New RectangleF(x, y, 95, h))
-            x += 100
+            DrawText(g, s, theLine.TheFont, New RectangleF(x, y, 86, h))
+            x += 90
         Next
-        If LegendDescription Then g.DrawString(If(titles, "Description", e.Description), theLine.TheFont, Brushes.Black, New RectangleF(x, y, lBody.Right - x, h))
+        If LegendDescription Then DrawText(g, If(titles, "Description", e.Description), theLine.TheFont, New RectangleF(x, y, lBody.Right - x, h))
     End Sub
 #End Region
 

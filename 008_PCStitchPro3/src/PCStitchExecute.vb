@@ -208,7 +208,15 @@ Module PCStitchExecute
                 Case 122
                     If gClipBoard.HasPattern Then uc.PastePattern(gClipBoard.thePattern)
                 Case 137 : uc.SelectAll()
-                Case 124 : uc.EraseSelector()
+                Case 124, 702 : uc.EraseSelector()
+                Case 711 : AddCustomStitchFromSelection()
+                Case 717
+                    If gLibrary IsNot Nothing AndAlso uc.Selector IsNot Nothing Then
+                        uc.Selector.SelectIt()
+                        If uc.Selector.theContentPattern IsNot Nothing Then gLibrary.AddPatternToLibrary(uc.Selector.theContentPattern)
+                        frm.FormChangeOnPatternAction(PCSPatternAction.LibraryStatusChange)
+                    End If
+                Case 710 : ShowPanel(PCSPanels.Instructions)
                 Case 126 : If uc.Selector IsNot Nothing Then uc.Selector.RotateClockwise()
                 Case 127 : If uc.Selector IsNot Nothing Then uc.Selector.RotateCounterClockwise()
                 Case 129 : If uc.Selector IsNot Nothing Then uc.Selector.FlipHorizontally()
@@ -272,6 +280,9 @@ Module PCStitchExecute
                 Case 213
                     uc.FinalizeSelector()
                     p.Mode = aPattern.PatternMode.Text
+                Case 217
+                    uc.FinalizeSelector()
+                    p.Mode = aPattern.PatternMode.DropANote
                 Case 600
                     p.Mode = aPattern.PatternMode.Selector
                 Case 601 To 622

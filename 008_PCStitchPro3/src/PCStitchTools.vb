@@ -21,7 +21,7 @@ Module PCStitchTools
         If cbFont Is Nothing Or cbSize Is Nothing Then Exit Sub
         cbFont.Clear()
         If TextBarChecked(3702) Then
-            For Each strFile As String In IO.Directory.GetFiles(GetStitchedFontPath(), "*.stf")
+            For Each strFile As String In IO.Directory.GetFiles(GetStitchedFontPath(), "*.STF")
                 cbFont.AddItem(IO.Path.GetFileNameWithoutExtension(strFile))
             Next
         Else

@@ -447,12 +447,13 @@ Public Class PaletteEntry
                 ' Drawn first at a fixed 50x50, then scaled to the requested area.
                 lImage = New Bitmap(50, 50, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
                 Dim n As New System.Drawing.StringFormat
-                ' Reads the FullStitch symbol's own stored settings, not merged with index 0.
-                Dim lFace As String = SymbolSettings(aStitch.StitchStyle.FullStitch).TheFontName
-                Dim lZoom As Integer = SymbolSettings(aStitch.StitchStyle.FullStitch).Zoom
-                Dim style As System.Drawing.FontStyle = SymbolSettings(aStitch.StitchStyle.FullStitch).Style
-                Dim bold As Boolean = SymbolSettings(aStitch.StitchStyle.FullStitch).Bold
-                Dim italic As Boolean = SymbolSettings(aStitch.StitchStyle.FullStitch).Italic
+                ' The FullStitch symbol merged with the default one (index 0), which holds the
+                ' character and font unless FullStitch sets its own.
+                Dim lFace As String = theSymbol(aStitch.StitchStyle.FullStitch).TheFontName
+                Dim lZoom As Integer = theSymbol(aStitch.StitchStyle.FullStitch).Zoom
+                Dim style As System.Drawing.FontStyle = theSymbol(aStitch.StitchStyle.FullStitch).Style
+                Dim bold As Boolean = theSymbol(aStitch.StitchStyle.FullStitch).Bold
+                Dim italic As Boolean = theSymbol(aStitch.StitchStyle.FullStitch).Italic
                 Dim l_brush As Brush
                 l_brush = New SolidBrush(ForeColor)
                 Dim FontSize As Integer
@@ -460,7 +461,7 @@ Public Class PaletteEntry
                 FontSize = CInt(50 * (lZoom / 100))
                 Dim afont As New aSymbolFont(lFace, FontSize, style, bold, italic)
                 Dim c As Char
-                c = SymbolSettings(aStitch.StitchStyle.FullStitch).TheSymbolCharacter
+                c = theSymbol(aStitch.StitchStyle.FullStitch).TheSymbolCharacter
                 Dim rect As System.Drawing.RectangleF
                 rect.X = 0 : rect.Y = 0 : rect.Width = 50 : rect.Height = 50
                 ' create the image

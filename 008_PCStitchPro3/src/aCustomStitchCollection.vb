@@ -56,8 +56,8 @@ Public Class aCustomStitchCollection
 
         Dim t As Integer
 
-        ' theBasePath must be set first. Only *.cxs files in this folder are read, not subfolders.
-        Dim files() As String = System.IO.Directory.GetFiles(theBasePath, "*.cxs")
+        ' theBasePath must be set first. Only *.CXS files (the name Save gives them) in this folder are read, not subfolders.
+        Dim files() As String = System.IO.Directory.GetFiles(theBasePath, "*.CXS")
 
         Dim tcs As aCustomStitch
         For t = 0 To files.GetUpperBound(0)

@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Drawing.Drawing2D
-
 ''' <summary>
 ''' The rendered image of a pattern. On screen it keeps PatImage, a bitmap of part or all of the
 ''' pattern at the pattern's zoom, redraws it when the pattern changes and raises PatImageChange.
@@ -171,7 +169,7 @@ Public Class aPatImage
         If theGR IsNot Nothing Then theGR.Dispose()
         If lTransparent Then lImage.MakeTransparent(lTransparentColor)
         theGR = Graphics.FromImage(lImage)
-        theGR.SmoothingMode = SmoothingMode.HighQuality
+        theGR.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         theGR.PageUnit = GraphicsUnit.Pixel
         theGR.TranslateTransform(-lImageArea.X, -lImageArea.Y)
     End Sub
@@ -537,7 +535,7 @@ Public Class aPatImage
         Dim lPal As Palette = lPattern.thePalette
         Dim pe As PaletteEntry
         Dim lColor, lSymColor As Color
-        Dim lPath As GraphicsPath
+        Dim lPath As Drawing2D.GraphicsPath
         Dim lBounds As Rectangle
         Dim lBrush As Brush
         For Each st As aStitch In theStitches
@@ -582,9 +580,9 @@ Public Class aPatImage
         Next
     End Sub
 
-    Private Sub DrawClipped(ByVal theImage As Bitmap, ByVal theArea As Rectangle, ByVal thePath As GraphicsPath)
+    Private Sub DrawClipped(ByVal theImage As Bitmap, ByVal theArea As Rectangle, ByVal thePath As Drawing2D.GraphicsPath)
         Dim lOldClip As Region = theGR.Clip
-        theGR.SetClip(thePath, CombineMode.Intersect)
+        theGR.SetClip(thePath, Drawing2D.CombineMode.Intersect)
         theGR.DrawImage(theImage, theArea)
         theGR.Clip = lOldClip
     End Sub
@@ -594,7 +592,7 @@ Public Class aPatImage
     ''' mirrored for the others: a half stitch is a band along its diagonal, a three-quarter the
     ''' cell less the opposite corner, a quarter or petite its quarter of the cell.
     ''' </summary>
-    Private Function StitchPath(ByVal theType As aStitch.stitchType, ByVal r As Rectangle) As GraphicsPath
+    Private Function StitchPath(ByVal theType As aStitch.stitchType, ByVal r As Rectangle) As Drawing2D.GraphicsPath
         Dim pts() As Integer
         Dim flipX As Boolean = False
         Dim flipY As Boolean = False
@@ -626,7 +624,7 @@ Public Class aPatImage
             If flipY Then y = 2 - y
             fp(i) = New PointF(r.X + x * r.Width / 2.0F, r.Y + y * r.Height / 2.0F)
         Next
-        Dim lPath As New GraphicsPath
+        Dim lPath As New Drawing2D.GraphicsPath
         lPath.AddPolygon(fp)
         Return lPath
     End Function
@@ -639,8 +637,8 @@ Public Class aPatImage
         If Thickness < 1 Then Thickness = 1
         Dim pn As Pen = CType(thePen.Clone(), Pen)
         pn.Width = Thickness
-        pn.StartCap = LineCap.Round
-        pn.EndCap = LineCap.Round
+        pn.StartCap = Drawing2D.LineCap.Round
+        pn.EndCap = Drawing2D.LineCap.Round
         Dim dx As Double = p2.X - p1.X
         Dim dy As Double = p2.Y - p1.Y
         Dim lLength As Double = Math.Sqrt(dx * dx + dy * dy)
@@ -652,10 +650,10 @@ Public Class aPatImage
         End If
         Select Case theStyle
             Case aLine.LineStyle.Dashed
-                pn.DashStyle = DashStyle.Dash
+                pn.DashStyle = Drawing2D.DashStyle.Dash
                 theGR.DrawLine(pn, p1, p2)
             Case aLine.LineStyle.Dots
-                pn.DashStyle = DashStyle.Dot
+                pn.DashStyle = Drawing2D.DashStyle.Dot
                 theGR.DrawLine(pn, p1, p2)
             Case aLine.LineStyle.Squiggle
                 ' A sine wave a sixth of a stitch high, one wave every half stitch.
@@ -733,7 +731,7 @@ Public Class aPatImage
     End Sub
 
     Private Sub DrawOval(ByVal thePen As Pen, ByVal theBrush As Brush, ByVal p As Point, ByVal w As Single, ByVal h As Single, ByVal theAngle As Single, ByVal theSDA As aPattern.StitchesRenderAs)
-        Dim lState As GraphicsState = theGR.Save()
+        Dim lState As Drawing2D.GraphicsState = theGR.Save()
         theGR.TranslateTransform(p.X, p.Y)
         theGR.RotateTransform(theAngle)
         Dim r As New RectangleF(-w / 2, -h / 2, w, h)

@@ -644,5 +644,61 @@ Partial Public Class aPattern
 	Public Property PrintLegendStrands As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendStrands).theBoolean
 	Public Property PrintLegendManuKey As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendManuKey).theBoolean
 	Public Property PrintLegendDescription As Boolean = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LegendDesc).theBoolean
+
+	''' <summary>
+	''' Writes the print options after the rest of the pattern, or reads them back when Reading.
+	''' </summary>
+	Private Sub FilePrintOptions(ByVal fn As Integer, ByVal Reading As Boolean)
+		FilePrintOption(fn, Reading, PrintSizeOption)
+		FilePrintOption(fn, Reading, PrintSizeSPI)
+		FilePrintOption(fn, Reading, PrintSizeFitToPageCount)
+		FilePrintOption(fn, Reading, PrintSizeOptimalSPI)
+		FilePrintOption(fn, Reading, PrintStitchesPrintAs)
+		FilePrintOption(fn, Reading, PrintLinesPrintAs)
+		FilePrintOption(fn, Reading, PrintGridPaletteLocation)
+		FilePrintOption(fn, Reading, PrintOverlapCount)
+		FilePrintOption(fn, Reading, PrintPageMarginLeft)
+		FilePrintOption(fn, Reading, PrintPageMarginRight)
+		FilePrintOption(fn, Reading, PrintPageMarginTop)
+		FilePrintOption(fn, Reading, PrintPageMarginBottom)
+		FilePrintOption(fn, Reading, PrintHeaderMargin)
+		FilePrintOption(fn, Reading, PrintFooterMargin)
+		FilePrintOption(fn, Reading, PrintGridPalMargin)
+		FilePrintOption(fn, Reading, PrintInfoSheetPrint)
+		FilePrintOption(fn, Reading, PrintHeader)
+		FilePrintOption(fn, Reading, PrintFooter)
+		FilePrintOption(fn, Reading, PrintCopyright)
+		FilePrintOption(fn, Reading, PrintGridPalette)
+		FilePrintOption(fn, Reading, PrintGridPalColor)
+		FilePrintOption(fn, Reading, PrintGridPalDesc)
+		FilePrintOption(fn, Reading, PrintPageNumbers)
+		FilePrintOption(fn, Reading, PrintNoteIcons)
+		FilePrintOption(fn, Reading, PrintOverlap)
+		FilePrintOption(fn, Reading, PrintGridLines)
+		FilePrintOption(fn, Reading, PrintLineNumbers)
+		FilePrintOption(fn, Reading, PrintInfoSheetPrintLegend)
+		FilePrintOption(fn, Reading, PrintInfoSheetPrintInstructions)
+		FilePrintOption(fn, Reading, PrintInfoSheetPrintNotes)
+		FilePrintOption(fn, Reading, PrintInfoSheetPrintInstNotes)
+		FilePrintOption(fn, Reading, PrintLegendColor)
+		FilePrintOption(fn, Reading, PrintLegendStrands)
+		FilePrintOption(fn, Reading, PrintLegendManuKey)
+		FilePrintOption(fn, Reading, PrintLegendDescription)
+		If Reading Then
+			PrintHeaderString = DiskFuncs.ReadStringBytes(fn)
+			PrintFooterString = DiskFuncs.ReadStringBytes(fn)
+		Else
+			DiskFuncs.WriteStringBytes(fn, PrintHeaderString)
+			DiskFuncs.WriteStringBytes(fn, PrintFooterString)
+		End If
+	End Sub
+
+	Private Sub FilePrintOption(ByVal fn As Integer, ByVal Reading As Boolean, ByRef theValue As Integer)
+		If Reading Then FileGet(fn, theValue) Else FilePut(fn, theValue)
+	End Sub
+
+	Private Sub FilePrintOption(ByVal fn As Integer, ByVal Reading As Boolean, ByRef theValue As Boolean)
+		If Reading Then FileGet(fn, theValue) Else FilePut(fn, theValue)
+	End Sub
 #End Region
 End Class

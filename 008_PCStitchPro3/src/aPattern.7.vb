@@ -880,6 +880,7 @@ Partial Public Class aPattern
             theNote.Load(fn)
             AddInstructionNote(New aInstructionNote(theNote, theID))
         Next
+        If Not Rel8 Then FilePrintOptions(fn, True)
         Return LoadStatus.Success
     End Function
 
@@ -959,6 +960,7 @@ Partial Public Class aPattern
                 DiskFuncs.WriteStringBytes(fn, inote.theID)
                 inote.theNote.Save(fn)
             Next
+            FilePrintOptions(fn, False)
         Finally
             If intParentFileNum = 0 Then FileClose(fn)
         End Try

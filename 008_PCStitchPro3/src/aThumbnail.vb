@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Drawing.Drawing2D
-
 ''' <summary>
 ''' A small picture of a pattern, at most THUMB_SIZE pixels on its longer side, drawn through
 ''' aPatImage. The bitmap GetThumbnail returns belongs to the caller.
@@ -37,7 +35,7 @@ Public Class aThumbnail
         Dim lScale As Double = THUMB_SIZE / lMax
         Dim lThumb As New Bitmap(Math.Max(CInt(lFull.Width * lScale), 1), Math.Max(CInt(lFull.Height * lScale), 1))
         g = Graphics.FromImage(lThumb)
-        g.InterpolationMode = InterpolationMode.HighQualityBicubic
+        g.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         g.DrawImage(lFull, 0, 0, lThumb.Width, lThumb.Height)
         g.Dispose()
         lFull.Dispose()

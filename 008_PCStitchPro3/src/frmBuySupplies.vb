@@ -63,7 +63,7 @@ Public Class frmBuySupplies
         frmUpload = New frmUpload
         frmUpload.StatusMessage = "Verifying Supply List"
         frmUpload.LocalFile = strTempfile
-        frmUpload.HostName = "www.needleworkoutlet.example"
+        frmUpload.HostName = GetOption(PCSOption.ShopHostName).theString
         frmUpload.HostPath = "/ordersupplies.aspx"
         frmUpload.AddParam("CHECKFLOSSES", "YES")
         dlgResult = frmUpload.ShowDialog(Me)
@@ -139,7 +139,7 @@ ERROR_HANDLER:
         frmUpload = New frmUpload
         frmUpload.LocalFile = strTempfile
         frmUpload.StatusMessage = "Adding Supplies to Cart"
-        frmUpload.HostName = "www.needleworkoutlet.example"
+        frmUpload.HostName = GetOption(PCSOption.ShopHostName).theString
         frmUpload.HostPath = "/ordersupplies.aspx"
         frmUpload.AddParam("BUYFLOSSES", "YES")
         dlgResult = frmUpload.ShowDialog(Me)
@@ -152,7 +152,7 @@ ERROR_HANDLER:
         ' A reply that Val reads as zero, including an empty or non-numeric one, opens no browser.
         ' The dialog still closes.
         If Val(strData) <> 0 Then
-            Dim strTarget As String = "http://www.needleworkoutlet.example/ordersupplies.aspx?CARTID=" & strData
+            Dim strTarget As String = "http://" & GetOption(PCSOption.ShopHostName).theString & "/ordersupplies.aspx?CARTID=" & strData
             If optShowFabrics.Checked Then strTarget = strTarget & "&SHOWFABRIC=1"
             System.Diagnostics.Process.Start(strTarget)
         End If
@@ -170,7 +170,7 @@ ERROR_HANDLER:
     End Sub
 
     Private Sub lblEXSLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblEXSLink.LinkClicked
-        System.Diagnostics.Process.Start("http://www.needleworkoutlet.example")
+        System.Diagnostics.Process.Start("http://" & GetOption(PCSOption.ShopHostName).theString)
     End Sub
 
     Private Sub frmBuySupplies_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged

@@ -93,9 +93,6 @@ Partial Class frmStandardMain
                 End If
         End Select
         UpdateToolStates()
-        For Each ctl As UserControl In ThePanels
-            If TypeOf ctl Is pnlPalette Then DirectCast(ctl, pnlPalette).PatternAction(theAction)
-        Next
         PanelsPatternAction(ThePanels, theAction)
     End Sub
 

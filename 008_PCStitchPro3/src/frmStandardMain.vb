@@ -185,13 +185,14 @@ Public Class frmStandardMain
     End Sub
 
     '##**  Code begins here
-    Private Sub frmStandardMain_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub frmStandardMain_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 
         Dim FileName As String
 
         FileName = FileToOpen
         ' Cleared before opening because Activated fires each time the window regains focus; a
-        ' later activation must not open the same file again.
+        ' later activation must not open the same file again. Shown runs it once as well, for a
+        ' desktop that never activates the window.
         FileToOpen = ""
         If Not gfrmS Is Nothing Then gfrmS.Visible = False
         If FileName <> "" Then
@@ -298,7 +299,7 @@ Public Class frmStandardMain
 
             ' Prompts when a writable pattern has unsaved changes. It always prompts for a pattern
             ' loaded from the internet, even when unmodified.
-            If (lPattern.Modified And Not lPattern.Security.IsReadOnly) Or LoadedFromInternet(lPattern.lPath) Then
+            If (lPattern.Modified And Not lPattern.Security.IsReadOnly) Or LoadedFromInternet(lPattern.thePath) Then
                 FilePath = lPattern.lPath
                 If FilePath <> "" Then
 

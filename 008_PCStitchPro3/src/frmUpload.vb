@@ -38,7 +38,7 @@ Public Class frmUpload
     If btnCancel.Text.ToUpper = "CANCEL" Then
       AbortUpload = True
     Else
-      Me.Hide()
+      Me.Close()
     End If
   End Sub
   Public Sub UploadFileInBackground()
@@ -73,8 +73,10 @@ Public Class frmUpload
 
     lblStatus.Text = "Upload Completed..."
     btnCancel.Text = "Close"
-    ' The form is hidden, not closed, so the caller can still read ReturnData.
-    Me.Hide()
+    ' Closing a form shown with ShowDialog only hides it, so the caller can still read ReturnData
+    ' (Mono leaves the owner disabled after Hide). A reply without data leaves it open on the
+    ' shop's message until Close is pressed.
+    If ReturnData <> "" Then Me.Close()
   End Sub
 
   Private Sub upload_OnAbortCheck(ByVal sender As Object, ByVal args As Chilkat.AbortCheckEventArgs) Handles upload.OnAbortCheck
@@ -161,7 +163,7 @@ Public Class frmUpload
       StatusData = "No data returned from Everything Cross Stitch server ..."
     End If
 
-    ShowError(StatusData)
+    If ReturnData = "" Then ShowError(StatusData)
 
   End Sub
   Private Sub ParseData(ByVal strContents As String)

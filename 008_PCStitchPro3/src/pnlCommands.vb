@@ -67,7 +67,7 @@ Module PanelCommands
         Select Case theID
             Case 260
                 Dim dlg As New OpenFileDialog
-                dlg.Filter = "Libraries (*.plb)|*.plb|All files (*.*)|*.*"
+                dlg.Filter = "Libraries (*.plb)|*.plb;*.PLB|All files (*.*)|*.*"
                 dlg.InitialDirectory = GetLibraryPath()
                 If ShowPCSDialog(dlg) <> DialogResult.OK Then Exit Sub
                 Dim theLib As New aLibrary
@@ -146,7 +146,7 @@ Module PanelCommands
                 frm.theStitchedFont = theFont
             Case 282
                 Dim dlg As New OpenFileDialog
-                dlg.Filter = "Stitched fonts (*.stf)|*.stf"
+                dlg.Filter = "Stitched fonts (*.stf)|*.stf;*.STF"
                 dlg.InitialDirectory = GetStitchedFontPath()
                 If ShowPCSDialog(dlg) <> DialogResult.OK Then Exit Sub
                 Dim theFont As New aStitchedFont

@@ -14,6 +14,8 @@ Public Class pnlFlossProperties
 
     Public Sub New()
         MyBase.New()
+        ' Setting the up-down's limits changes its value: no entry may take that as an edit.
+        lFilling = True
         lblFloss.Dock = DockStyle.Top
         lblFloss.Height = 48
         lstStyles.Dock = DockStyle.Fill
@@ -64,22 +66,23 @@ Public Class pnlFlossProperties
         Dim pe As PaletteEntry = TheEntry()
         Enabled = pe IsNot Nothing
         lblFloss.Text = ""
+        lblFloss.BackColor = BackColor
         If pe IsNot Nothing Then
             gActivePattern.CountStitches()
-            lblFloss.Text = pe.Manufacturer & " " & pe.theFloss.ManufacturerID & vbCrLf & pe.theFloss.Description
-            If pe.IsBlended Then lblFloss.Text &= vbCrLf & "Blended with " & pe.theBlend.ManufacturerID & " " & pe.theBlend.Description
+            lblFloss.Text = Trim(pe.Manufacturer) & " " & Trim(pe.theFloss.ManufacturerID) & vbCrLf & Trim(pe.theFloss.Description)
+            If pe.IsBlended Then lblFloss.Text &= vbCrLf & "Blended with " & Trim(pe.theBlend.ManufacturerID) & " " & Trim(pe.theBlend.Description)
             lblFloss.BackColor = pe.Color
-            lblFloss.ForeColor = IIf(pe.Color.GetBrightness < 0.5, Color.White, Color.Black)
+            lblFloss.ForeColor = If(pe.Color.GetBrightness < 0.5, Color.White, Color.Black)
             For Each itm As ListViewItem In lstStyles.Items
                 Dim st As aStitch.StitchStyle = CType(itm.Index + aStitch.StitchStyle.FullStitch, aStitch.StitchStyle)
-                itm.SubItems(1).Text = pe.StrandCount(st).ToString
+                itm.SubItems(1).Text = gActivePattern.thePalette.GetStrands(gActivePattern.thePalette.SelectedIndex, st).ToString
                 If st = aStitch.StitchStyle.BackStitch Then
                     itm.SubItems(2).Text = pe.LineCount.ToString
                 Else
                     itm.SubItems(2).Text = pe.StitchCount(st).ToString
                 End If
             Next
-            numStrands.Value = Math.Max(1, Math.Min(12, pe.StrandCount(TheStyle())))
+            numStrands.Value = Math.Max(1, Math.Min(12, gActivePattern.thePalette.GetStrands(gActivePattern.thePalette.SelectedIndex, TheStyle())))
         End If
         lFilling = False
     End Sub
@@ -87,7 +90,7 @@ Public Class pnlFlossProperties
     Private Sub lstStyles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstStyles.SelectedIndexChanged
         If lFilling Or TheEntry() Is Nothing Then Exit Sub
         lFilling = True
-        numStrands.Value = Math.Max(1, Math.Min(12, TheEntry().StrandCount(TheStyle())))
+        numStrands.Value = Math.Max(1, Math.Min(12, gActivePattern.thePalette.GetStrands(gActivePattern.thePalette.SelectedIndex, TheStyle())))
         lFilling = False
     End Sub
 

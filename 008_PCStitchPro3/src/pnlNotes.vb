@@ -20,7 +20,13 @@ Public Class pnlNotes
         Controls.Add(txtTitle)
         AddHandler txtTitle.TextChanged, AddressOf Text_Changed
         AddHandler rtbText.TextChanged, AddressOf Text_Changed
-        DisplayNote(Nothing)
+        ' The panel is made when it is first shown, after the note it was asked to show (one just
+        ' dropped on the pattern, the newest) was handed to the panels.
+        If gActivePattern IsNot Nothing AndAlso gActivePattern.theNotes.Count > 0 Then
+            DisplayNote(gActivePattern.theNotes(gActivePattern.theNotes.Count - 1))
+        Else
+            DisplayNote(Nothing)
+        End If
     End Sub
 
     Public Sub DisplayNote(ByVal theNote As aNote)

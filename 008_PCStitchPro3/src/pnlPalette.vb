@@ -5,6 +5,7 @@
 ''' </summary>
 Public Class pnlPalette
     Inherits System.Windows.Forms.UserControl
+    Implements IPatternPanel
 
     Friend WithEvents lstPalette As New System.Windows.Forms.ListBox
     Private lFilling As Boolean
@@ -25,7 +26,7 @@ Public Class pnlPalette
     ''' <summary>
     ''' The list follows the active pattern's palette.
     ''' </summary>
-    Public Sub PatternAction(ByVal theAction As PCSPatternAction)
+    Public Sub PatternAction(ByVal theAction As PCSPatternAction) Implements IPatternPanel.PatternAction
         Select Case theAction
             Case PCSPatternAction.ChangePaletteIndex
                 SelectCurrent()

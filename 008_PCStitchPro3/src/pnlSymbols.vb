@@ -63,7 +63,7 @@ Public Class pnlSymbols
             txtSymbol.Text = ""
         Else
             Dim pe As PaletteEntry = gActivePattern.thePalette.SelectedEntry
-            lblEntry.Text = pe.Manufacturer & " " & pe.theFloss.ManufacturerID & " " & pe.theFloss.Description & vbCrLf & sym.TheFontName
+            lblEntry.Text = Trim(pe.Manufacturer) & " " & Trim(pe.theFloss.ManufacturerID) & " " & Trim(pe.theFloss.Description) & vbCrLf & sym.TheFontName
             txtSymbol.Text = sym.TheSymbolCharacter
         End If
         picSymbol.Invalidate()

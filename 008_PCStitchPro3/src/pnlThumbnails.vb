@@ -51,6 +51,7 @@ Public Class pnlThumbnails
     End Sub
 
     Protected Sub AddItem(ByVal strTitle As String, ByVal theImage As Image)
+        If strTitle = "" Then strTitle = "(untitled)"
         If theImage Is Nothing Then
             lstItems.Items.Add(strTitle)
         Else

@@ -2,10 +2,6 @@ Public Class ImportTests
 
     <Fact>
     Public Sub TwoColourPictureBecomesThePatternOfTheNearestDmcFlosses()
-        ' The floss lists are read from the program's data folder, here the test runner's.
-        Dim flosses As String = PCSRegistry.GetAppDataPath() & "Flosses"
-        IO.Directory.CreateDirectory(flosses)
-        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(aPattern).Assembly.Location), "Flosses", "DMC.col"), IO.Path.Combine(flosses, "DMC.col"), True)
         gFlossLists = New AvailableColors
         Dim bmp As New Bitmap(4, 4)
         For x As Integer = 0 To 3

@@ -76,6 +76,43 @@ Public Class PrintTests
         Assert.Equal(PCSPatternPrint.PAction.Print, p.theAction)
     End Sub
 
+    <Fact>
+    Public Sub DialogShowsThePatternsOptionsAndPrintKeepsTheChangedOnes()
+        If gFlossLists Is Nothing Then InitializePCStitch()
+        Dim pat As aPattern = MakePattern(30, 30)
+        pat.PrintSizeOption = 2 ' stitches per inch
+        pat.PrintSizeSPI = 10
+        pat.PrintHeader = True
+        Dim frm As New frmPrintPreview(pat)
+        frm.Show()
+        Assert.True(frm.rbSizeSPI.Checked)
+        Assert.True(frm.txtHeaderText.Enabled)
+        Assert.Equal(PCSPatternPrint.PSizeOption.StitchesPerInch, frm.rbSizeSPI.Tag)
+        frm.txtSizeSPI.Value = 20
+        frm.cbPrintHeader.Checked = False
+        Assert.False(frm.txtHeaderText.Enabled)
+        frm.btnPrint.PerformClick()
+        Assert.Equal(20, pat.PrintSizeSPI)
+        Assert.False(pat.PrintHeader)
+        Assert.True(pat.Modified)
+    End Sub
+
+    <Fact>
+    Public Sub PrintOptionsAreSavedWithThePattern()
+        Dim pat As aPattern = MakePattern(10, 10)
+        pat.PrintSizeSPI = 17
+        pat.PrintOverlap = Not pat.PrintOverlap
+        pat.PrintFooterString = "<T> footer"
+        Dim path As String = IO.Path.GetTempFileName()
+        pat.Save(path)
+        Dim loaded As New aPattern
+        loaded.Load(path)
+        IO.File.Delete(path)
+        Assert.Equal(17, loaded.PrintSizeSPI)
+        Assert.Equal(pat.PrintOverlap, loaded.PrintOverlap)
+        Assert.Equal("<T> footer", loaded.PrintFooterString)
+    End Sub
+
     Private Function Export(ByVal pat As aPattern) As PCSPatternExport
         Dim ex As New PCSPatternExport
         ex.thePattern = pat

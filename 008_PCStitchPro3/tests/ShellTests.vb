@@ -5,7 +5,10 @@ Public Class ShellTests
     ''' </summary>
     Private Function OpenMain() As frmMain
         If gFlossLists Is Nothing Then InitializePCStitch()
+        ' An edition already chosen for the evaluation, so no dialog asks for one.
+        SetOption(PCSOption.PCSEvaluationMode, Security.PCStitchModeType.PRO)
         gstrAppName = "PCStitch Pro"
+        gClipBoard = New PCSClipBoard
         Dim frm As New frmMain
         gfrmMainForm = frm
         frm.Show()
