@@ -231,7 +231,7 @@ Public Module PCStitchOptions
     Public Sub SetOption(ByVal theOption As PCSOption, ByVal theValue As Object)
         Dim s As String
         If TypeOf theValue Is ArrayList Then
-            s = Join(CType(theValue, ArrayList).ToArray, "|")
+            s = Join(CType(theValue, ArrayList).ToArray, "|") & ""
         ElseIf TypeOf theValue Is [Enum] Then
             s = CStr(Convert.ToInt64(theValue))
         Else

@@ -4,10 +4,6 @@ Public Class CollectionsTests
 
     Public Sub New()
         IO.Directory.CreateDirectory(lDir)
-        ' The floss lists are read from the program's data folder, here the test runner's.
-        Dim flosses As String = PCSRegistry.GetAppDataPath() & "Flosses"
-        IO.Directory.CreateDirectory(flosses)
-        IO.File.Copy(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(aPattern).Assembly.Location), "Flosses", "DMC.col"), IO.Path.Combine(flosses, "DMC.col"), True)
         If gFlossLists Is Nothing OrElse gFlossLists.GetColorList("DMC") Is Nothing Then gFlossLists = New AvailableColors
     End Sub
 
@@ -96,6 +92,7 @@ Public Class CollectionsTests
         Dim f As New aStitchedFont
         f.Initialize(CType(Nothing, Graphics))
         f.DefaultPath = GetStitchedFontPath()
+        IO.Directory.CreateDirectory(f.DefaultPath)
         f.FontName = "Test" & Guid.NewGuid.ToString("N").Substring(0, 8)
         f.SetValues(6, 8, 2, True, False, False, "")
         Dim r As Rectangle = f.GetLetterLocation("B")
