@@ -159,6 +159,8 @@ Public Class PCSPatternPrint
         Set(ByVal Value As PAction)
             lAction = Value
             lDoc.DocumentName = thePattern.Title
+            ' Mono's preview keeps its own controller on the document: each action starts afresh.
+            lDoc.PrintController = New Printing.StandardPrintController
             If lAction = PAction.Preview Then
                 Dim dlg As New PrintPreviewDialog
                 dlg.Document = lDoc

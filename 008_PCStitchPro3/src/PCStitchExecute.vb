@@ -184,6 +184,7 @@ Module PCStitchExecute
             Case 450 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Inches
             Case 451 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Centimeters
             Case 452 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Stitches
+            Case 340 To 351, 360 : FormatNote(frm.NoteRTF, theID, theControl) : Exit Sub
         End Select
 
         If p IsNot Nothing Then
@@ -373,6 +374,35 @@ Module PCStitchExecute
         End If
 
         frm.FormChangeOnPatternAction(PCSPatternAction.ActivePatternPropertyChange)
+    End Sub
+
+    ''' <summary>
+    ''' A Note Format command on the selection of the note text being edited.
+    ''' </summary>
+    Private Sub FormatNote(ByVal rtb As RichTextBox, ByVal theID As Integer, ByVal theControl As XtremeCommandBars.CommandBarControl)
+        If rtb Is Nothing OrElse rtb.IsDisposed Then Exit Sub
+        Dim f As Font = If(rtb.SelectionFont, rtb.Font)
+        Select Case theID
+            Case 340 : rtb.SelectionFont = New Font(CType(theControl, XtremeCommandBars.CommandBarComboBox).Text, f.Size, f.Style)
+            Case 341 : rtb.SelectionFont = New Font(f.FontFamily, CSng(Val(CType(theControl, XtremeCommandBars.CommandBarComboBox).Text)), f.Style)
+            Case 342 : rtb.SelectionFont = New Font(f, f.Style Xor FontStyle.Bold)
+            Case 343 : rtb.SelectionFont = New Font(f, f.Style Xor FontStyle.Italic)
+            Case 344 : rtb.SelectionFont = New Font(f, f.Style Xor FontStyle.Underline)
+            Case 345 : rtb.SelectionAlignment = HorizontalAlignment.Left
+            Case 346 : rtb.SelectionAlignment = HorizontalAlignment.Center
+            Case 347 : rtb.SelectionAlignment = HorizontalAlignment.Right
+            Case 348 : rtb.SelectionIndent = Math.Max(rtb.SelectionIndent - 20, 0)
+            Case 349 : rtb.SelectionIndent += 20
+            Case 360 : rtb.SelectionBullet = Not rtb.SelectionBullet
+            Case 350 : rtb.SelectionBackColor = CType(theControl, XtremeCommandBars.CommandBarControlColorSelector).Color
+            Case 351
+                Dim dlg As New MRColorDialog
+                If ShowPCSDialog(dlg) = DialogResult.OK Then rtb.SelectionBackColor = dlg.Color
+        End Select
+        ' A change of format is an edit of the note, given to it when the panel is left.
+        rtb.Modified = True
+        rtb.Focus()
+        MainForm().FormatRTFToolbar(rtb)
     End Sub
 
     ''' <summary>

@@ -582,7 +582,7 @@ Public Class aPatImage
 
     Private Sub DrawClipped(ByVal theImage As Bitmap, ByVal theArea As Rectangle, ByVal thePath As Drawing2D.GraphicsPath)
         Dim lOldClip As Region = theGR.Clip
-        theGR.SetClip(thePath, Drawing2D.CombineMode.Intersect)
+        theGR.SetClip(thePath, Drawing2D.CombineMode.Replace)
         theGR.DrawImage(theImage, theArea)
         theGR.Clip = lOldClip
     End Sub

@@ -285,7 +285,7 @@ Partial Class frmPrintPreview
         Me.txtRangeTo.Name = "txtRangeTo"
         Me.txtRangeTo.Size = New System.Drawing.Size(46, 20)
         Me.txtRangeTo.TabIndex = 13
-        Me.txtRangeTo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtRangeTo.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'txtRangeFrom
         '
@@ -294,7 +294,7 @@ Partial Class frmPrintPreview
         Me.txtRangeFrom.Name = "txtRangeFrom"
         Me.txtRangeFrom.Size = New System.Drawing.Size(46, 20)
         Me.txtRangeFrom.TabIndex = 10
-        Me.txtRangeFrom.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.txtRangeFrom.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
         '
         'rbRangeNone
         '

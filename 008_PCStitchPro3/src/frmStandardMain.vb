@@ -17,6 +17,8 @@ Public Class frmStandardMain
     ''' </summary>
     Public ThePanels As ArrayList = New ArrayList
     Public ActiveNotePane As PCSPanels
+    ' The note text the Note Format toolbar formats, handed over by FormatRTFToolbar.
+    Public NoteRTF As System.Windows.Forms.RichTextBox
     Public FileToOpen As String
 
     Private lPattern As aPattern = Nothing
@@ -520,7 +522,23 @@ Public Class frmStandardMain
         FormChangeOnPatternAction(PCSPatternAction.EnvironmentChange)
     End Sub
 
+    ''' <summary>
+    ''' The Note Format toolbar now formats ctl, and its buttons show the format of ctl's selection.
+    ''' </summary>
     Public Sub FormatRTFToolbar(ByVal ctl As System.Windows.Forms.RichTextBox)
+        NoteRTF = ctl
+        If cbMainBars.Count = 0 OrElse ctl.SelectionFont Is Nothing Then Exit Sub
+        Dim cb As XtremeCommandBars.CommandBarComboBox = cbMainBars.FindControl(XtremeCommandBars.XTPControlType.xtpControlComboBox, 340, False, True)
+        If cb IsNot Nothing Then cb.Text = ctl.SelectionFont.Name
+        cb = cbMainBars.FindControl(XtremeCommandBars.XTPControlType.xtpControlComboBox, 341, False, True)
+        If cb IsNot Nothing Then cb.Text = CStr(ctl.SelectionFont.Size)
+        SetTBItemChecked(342, ctl.SelectionFont.Bold)
+        SetTBItemChecked(343, ctl.SelectionFont.Italic)
+        SetTBItemChecked(344, ctl.SelectionFont.Underline)
+        SetTBItemChecked(345, ctl.SelectionAlignment = HorizontalAlignment.Left)
+        SetTBItemChecked(346, ctl.SelectionAlignment = HorizontalAlignment.Center)
+        SetTBItemChecked(347, ctl.SelectionAlignment = HorizontalAlignment.Right)
+        SetTBItemChecked(360, ctl.SelectionBullet)
     End Sub
 
     Public Sub BorderProperties()
@@ -832,6 +850,9 @@ Public Class frmStandardMain
                         If IsPaneVisible(PCSPanels.Instructions) = False Then
                             If cbMainBars.Item(gNoteToolBarIndex).Visible = True Then cbMainBars.Item(gNoteToolBarIndex).Visible = False
                         End If
+                    Case XtremeDockingPane.DockingPaneAction.xtpPaneActionActivated
+                        ActiveNotePane = PCSPanels.Notes
+                        If Not cbMainBars.Item(gNoteToolBarIndex).Visible Then cbMainBars.Item(gNoteToolBarIndex).Visible = True
 
 
                 End Select

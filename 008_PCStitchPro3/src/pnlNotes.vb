@@ -20,6 +20,8 @@ Public Class pnlNotes
         Controls.Add(txtTitle)
         AddHandler txtTitle.TextChanged, AddressOf Text_Changed
         AddHandler rtbText.TextChanged, AddressOf Text_Changed
+        AddHandler rtbText.SelectionChanged, AddressOf Selection_Changed
+        AddHandler rtbText.GotFocus, AddressOf Selection_Changed
         ' The panel is made when it is first shown, after the note it was asked to show (one just
         ' dropped on the pattern, the newest) was handed to the panels.
         If gActivePattern IsNot Nothing AndAlso gActivePattern.theNotes.Count > 0 Then
@@ -41,6 +43,7 @@ Public Class pnlNotes
             If lNote.theText.StartsWith("{\rtf") Then rtbText.Rtf = lNote.theText Else rtbText.Text = lNote.theText
         End If
         lEdited = False
+        rtbText.Modified = False
     End Sub
 
     Public Sub PatternAction(ByVal theAction As PCSPatternAction) Implements IPatternPanel.PatternAction
@@ -54,9 +57,20 @@ Public Class pnlNotes
         lEdited = True
     End Sub
 
+    ''' <summary>
+    ''' The Note Format toolbar formats the text being edited.
+    ''' </summary>
+    Private Sub Selection_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
+        If rtbText.Focused Then CType(gfrmMainForm, frmStandardMain).FormatRTFToolbar(rtbText)
+    End Sub
+
+    ''' <summary>
+    ''' A change of format (the Note Format toolbar sets Modified) is an edit too.
+    ''' </summary>
     Private Sub CommitNote()
-        If lNote Is Nothing Or Not lEdited Then Exit Sub
+        If lNote Is Nothing Or Not (lEdited Or rtbText.Modified) Then Exit Sub
         lEdited = False
+        rtbText.Modified = False
         lNote.Title = txtTitle.Text
         lNote.theText = rtbText.Rtf
     End Sub

@@ -302,6 +302,17 @@ Public Class ucPattern
             End Select
         End If
         If e.Button <> MouseButtons.Left Or Not OnPattern(gp) Then Exit Sub
+        ' A click on a note's icon picks the note up, to be moved, and opens it in the Notes panel.
+        For Each n As aNote In lPattern.theNotes
+            If lPatImage.GetNoteIconArea(n, aPattern.LocationUnits.Pixels).Contains(ip) Then
+                n.IconVisible = False
+                lSelector = New aPatternSelector(gp, lPattern, n, PatternGraphics(), lPatImage)
+                lDrag = DragType.Moving
+                RunCommand(188)
+                CType(gfrmMainForm, frmStandardMain).DisplayNote(n)
+                Exit Sub
+            End If
+        Next
         Select Case lPattern.Mode
             Case aPattern.PatternMode.Selector, aPattern.PatternMode.ZoomToArea
                 Dim idx As Integer = lPattern.GetObjectIndexAt(gp)
@@ -443,14 +454,16 @@ Public Class ucPattern
     End Sub
 
     ''' <summary>
-    ''' Deletes what the selector holds: a selected line is taken out of the pattern, lifted
-    ''' content is dropped.
+    ''' Deletes what the selector holds: a selected line or a note is taken out of the pattern,
+    ''' lifted content is dropped.
     ''' </summary>
     Public Sub EraseSelector()
         If lSelector Is Nothing Then Exit Sub
         If lSelector.theType = aPatternSelector.SelectorType.Line AndAlso lSelector.SelectedLine IsNot Nothing Then
             lPattern.theBackgroundGrid.EraseLine(lSelector.SelectedLine)
             lPattern.RefreshArea()
+        ElseIf lSelector.theType = aPatternSelector.SelectorType.Note Then
+            lSelector.theNote.Destroy()
         Else
             lSelector.SelectIt()
         End If

@@ -57,6 +57,21 @@ Public Class RenderTests
     End Sub
 
     <Fact>
+    Public Sub SymbolsAreDrawnOnALargePattern()
+        Dim p As aPattern = SmallPattern(100, 100)
+        p.SetStitch(New aGridPoint(1, 1), aStitch.stitchType.Full, 0)
+        p.SetStitchesDisplayAs(aPattern.StitchesRenderAs.Symbols)
+        Dim img As New aPatImage(Nothing, p)
+        Dim dark As Integer = 0
+        For x As Integer = 20 To 39
+            For y As Integer = 20 To 39
+                If img.PatImage.GetPixel(x, y).GetBrightness < 0.5 Then dark += 1
+            Next
+        Next
+        Assert.InRange(dark, 1, 399)
+    End Sub
+
+    <Fact>
     Public Sub ThumbnailShowsTheStitch()
         Dim p As aPattern = SmallPattern(10, 5)
         p.SetStitch(New aGridPoint(9, 4), aStitch.stitchType.Full, 0)

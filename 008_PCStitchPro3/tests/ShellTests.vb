@@ -82,6 +82,25 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub NoteFormatCommandMakesTheEditedNoteBold()
+        Dim frm As frmMain = OpenMain()
+        Dim n As New aNote
+        n.theText = "Start in the middle"
+        Dim pnl As New pnlNotes
+        pnl.DisplayNote(n)
+        Dim rtb As RichTextBox = CType(pnl.Controls(0), RichTextBox)
+        rtb.SelectAll()
+        frm.FormatRTFToolbar(rtb)
+        RunCommand(342)
+        pnl.DisplayNote(Nothing)
+        Dim check As New RichTextBox
+        check.Rtf = n.theText
+        check.SelectAll()
+        Assert.True(check.SelectionFont.Bold)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
     Public Sub SavedPatternOpensAgainAndJoinsTheRecentFiles()
         Dim frm As frmMain = OpenMain()
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "shelltest" & DateTime.Now.Ticks & ".pat")

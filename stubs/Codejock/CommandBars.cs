@@ -220,6 +220,8 @@ namespace XtremeCommandBars
                 if (c.BeginGroup && items.Count > 0) items.Add(new ToolStripSeparator());
                 ToolStripItem it = c.GetItem(menu);
                 items.Add(it);
+                // Mono takes a hosted box off the strip on Clear and doesn't put it back when it is added again.
+                if (it is ToolStripControlHost h && h.Control.Parent == null) h.Control.Parent = it.Owner;
                 if (c is CommandBarPopup p && p.CommandBar != null && it is ToolStripDropDownItem d) p.CommandBar.Fill(d.DropDownItems, true);
             }
         }
