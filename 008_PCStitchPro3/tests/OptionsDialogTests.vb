@@ -1,7 +1,8 @@
 Public Class OptionsDialogTests
 
     Private Function OpenOptions() As frmOptions
-        If gFlossLists Is Nothing Then InitializePCStitch()
+        ' Other tests may set up the floss lists alone, without the colour lists the dialog fills.
+        If gFlossLists Is Nothing OrElse gClothColorList.Count = 0 Then InitializePCStitch()
         Dim frm As New frmOptions
         frm.Show()
         Return frm
