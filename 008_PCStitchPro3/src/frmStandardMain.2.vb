@@ -118,6 +118,8 @@ Partial Class frmStandardMain
         SetTBItemChecked(600, lMode = aPattern.PatternMode.Selector)
         SetTBItemChecked(210, lMode = aPattern.PatternMode.ColorPicker)
         SetTBItemChecked(213, lMode = aPattern.PatternMode.Text)
+        ' The Text toolbar shows while the Text tool is in use, as the note toolbar does for the note panes.
+        If cbMainBars.Item(gTextToolBarIndex).Visible <> (lMode = aPattern.PatternMode.Text) Then cbMainBars.Item(gTextToolBarIndex).Visible = (lMode = aPattern.PatternMode.Text)
         SetTBItemChecked(218, UcPattern.EraseMode)
         SetTBItemChecked(211, (lMode = aPattern.PatternMode.Paint Or lMode = aPattern.PatternMode.Stitches) And Not UcPattern.EraseMode)
         For Each kv As Integer() In StitchTypeCommands

@@ -338,6 +338,8 @@ Public Class ucPattern
                 lSelector = New aPatternSelector(gp, lPattern, theRun, PatternGraphics(), lPatImage)
             Case aPattern.PatternMode.DropANote
                 Dim theNote As New aNote
+                ' The icon's corner is the cell's corner, where the note selector puts it.
+                gp.theGridPoint = aGridPoint.subPoint.UpperLeft
                 theNote.ChangePatternLocationTo(gp)
                 lPattern.CreateNewNote(theNote)
                 RunCommand(188)

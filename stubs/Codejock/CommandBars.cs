@@ -333,6 +333,8 @@ namespace AxXtremeCommandBars
     public class AxCommandBars : Control, ISupportInitialize, IMessageFilter
     {
         readonly List<CommandBar> bars = new List<CommandBar>();
+        /// <summary>The bars in the order they are laid out; DockToolBar changes it, not their Item index.</summary>
+        readonly List<CommandBar> order = new List<CommandBar>();
         readonly StatusBarStrip status = new StatusBarStrip();
         readonly ContextMenuStrip customizeMenu = new ContextMenuStrip();
         bool refreshPending, resizePending, customizable, listening;
@@ -380,6 +382,7 @@ namespace AxXtremeCommandBars
         {
             var bar = new CommandBar(this, caption, XTPBarPosition.xtpBarTop) { strip = new MenuStrip { Dock = DockStyle.Top } };
             bars.Insert(0, bar);
+            order.Insert(0, bar);
             Controls.Add(bar.strip);
             return bar;
         }
@@ -391,6 +394,7 @@ namespace AxXtremeCommandBars
             if (position == XTPBarPosition.xtpBarPopup) return bar;
             bar.strip = new ToolStrip { Dock = DockStyle.None, CanOverflow = false, ContextMenuStrip = customizeMenu };
             bars.Add(bar);
+            order.Add(bar);
             Controls.Add(bar.strip);
             return bar;
         }
@@ -399,6 +403,7 @@ namespace AxXtremeCommandBars
         {
             foreach (CommandBar b in bars) { Controls.Remove(b.strip); b.strip.Dispose(); }
             bars.Clear();
+            order.Clear();
         }
 
         public CommandBarControl CreateCommandBarControl(string className)
@@ -440,10 +445,10 @@ namespace AxXtremeCommandBars
         public void DockToolBar(CommandBar bar, int x, int y, XTPBarPosition position)
         {
             bar.Position = position;
-            CommandBar left = bars.FirstOrDefault(b => b != bar && b.ScreenRect.Contains(x, y));
+            CommandBar left = order.FirstOrDefault(b => b != bar && b.ScreenRect.Contains(x, y));
             if (left == null) return;
-            bars.Remove(bar);
-            bars.Insert(bars.IndexOf(left) + 1, bar);
+            order.Remove(bar);
+            order.Insert(order.IndexOf(left) + 1, bar);
             PerformLayout();
         }
 
@@ -518,7 +523,7 @@ namespace AxXtremeCommandBars
         {
             base.OnLayout(e);
             int x = 0, y = 0, rowHeight = 0;
-            foreach (CommandBar b in bars.Where(b => b.Visible))
+            foreach (CommandBar b in order.Where(b => b.Visible))
             {
                 if (b.strip is MenuStrip) { y = b.strip.Bottom; continue; }
                 Size size = b.strip.PreferredSize;
