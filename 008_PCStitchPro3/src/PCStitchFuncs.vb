@@ -171,6 +171,21 @@ Public Module PCStitchFuncs
             Case aPCSMessage.PCSMessageID.ROTATE_WONT_WORK
                 strMsg = "The selection cannot be rotated: turned, it would not fit in the pattern."
                 theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation
+            Case aPCSMessage.PCSMessageID.PAT_NOTFOUND
+                strMsg = strOne & " was not found."
+                theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation
+            Case aPCSMessage.PCSMessageID.PAT_INVALIDFORMAT
+                strMsg = strOne & " is not a pattern file, or it is damaged, and cannot be opened."
+                theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation
+            Case aPCSMessage.PCSMessageID.PAT_BADCRC
+                strMsg = strOne & " has been changed since it was licensed and cannot be opened."
+                theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation
+            Case aPCSMessage.PCSMessageID.PAT_WRONGCUSTOMER
+                strMsg = strOne & " is a licensed pattern that is not registered to you and cannot be opened."
+                theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation
+            Case aPCSMessage.PCSMessageID.PAT_NEEDUPDATE
+                strMsg = strOne & " was saved by a newer version of " & gstrAppName & ". Check for updates to open it."
+                theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation
             Case Else
                 strMsg = strOne
                 theStyle = MsgBoxStyle.OkOnly Or MsgBoxStyle.Information

@@ -229,7 +229,8 @@ Module PatternFuncs
 
     NewPat = PatternFromBitmap(bmp, GetOption(PCSOption.DefPatWidth).theNumber, GetOption(PCSOption.DefPatHeight).theNumber)
     bmp.Dispose()
-    ' frmMain is a frmStandardMain too.
+    ' frmMain is a frmStandardMain too. The shown pattern is closed first, as New and Open do.
+    If Not CType(gfrmMainForm, frmStandardMain).CloseCurrentPattern() Then Exit Sub
     CType(gfrmMainForm, frmStandardMain).thePattern = NewPat
   End Sub
 

@@ -17,6 +17,11 @@ Public Class aPCSMessage
         PALETTE_SAMEFLOSS
         FILE_READONLY
         ROTATE_WONT_WORK
+        PAT_NOTFOUND
+        PAT_INVALIDFORMAT
+        PAT_BADCRC
+        PAT_WRONGCUSTOMER
+        PAT_NEEDUPDATE
     End Enum
 
     Public Enum MessageResponse

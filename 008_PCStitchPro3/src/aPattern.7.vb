@@ -765,6 +765,10 @@ Partial Public Class aPattern
                 Case Else
                     lRet = LoadStatus.InvalidFileFormat
             End Select
+            If lRet = LoadStatus.QuickLoaded And SaveVersion \ 10000 < 8 Then
+                theThumb = New Bitmap(100, 100)
+                BuildNon8Thumbnail(SaveVersion \ 10000)
+            End If
         Catch ex As Exception
             lRet = LoadStatus.InvalidFileFormat
         Finally
@@ -772,10 +776,6 @@ Partial Public Class aPattern
             ResumeEvents()
             theUndoStack.Enabled = True
         End Try
-        If lRet = LoadStatus.QuickLoaded And SaveVersion \ 10000 < 8 Then
-            theThumb = New Bitmap(100, 100)
-            BuildNon8Thumbnail(SaveVersion \ 10000)
-        End If
         If lRet = LoadStatus.Success Then
             lRet = CheckSecurity()
             ApplyDesignerOverrides()

@@ -21,22 +21,59 @@ Partial Class frmStandardMain
 #Region "Documents"
     ''' <summary>
     ''' Opens a pattern, or a pattern viewer file (.pvf), in place of the one shown, after the shown
-    ''' one is closed (which may be cancelled). Load reports its own problems.
+    ''' one is closed (which may be cancelled). A file that does not load is reported here
+    ''' (ReportLoadProblem) and the shown one stays.
     ''' </summary>
     Public Sub OpenDocument(ByVal FileName As String, ByVal blnAddToMRU As Boolean)
+        Dim lRet As Integer
         If LCase(IO.Path.GetExtension(FileName)) = ".pvf" Then
             Dim thePVF As New aPVFFile
-            If thePVF.Load(FileName) <> 0 Then Exit Sub
+            lRet = thePVF.Load(FileName)
+            If lRet <> 0 Then ReportLoadProblem(FileName, lRet) : Exit Sub
             If Not CloseCurrentPattern() Then Exit Sub
             thePVFFile = thePVF
         Else
             Dim thePat As New aPattern
             SetDefaultProperties(thePat)
-            If thePat.Load(FileName, 0, -1) <> aPattern.LoadStatus.Success Then Exit Sub
+            lRet = thePat.Load(FileName, 0, -1)
+            If lRet <> aPattern.LoadStatus.Success Then ReportLoadProblem(FileName, lRet) : Exit Sub
             If Not CloseCurrentPattern() Then Exit Sub
             thePattern = thePat
         End If
         If blnAddToMRU Then AddToMRU(FileName)
+    End Sub
+
+    ''' <summary>
+    ''' Tells why FileName did not load. lRet is an aPattern.LoadStatus or what aPVFFile.Load
+    ''' returned (-1: not a .pvf file). MissingPatternCDs has shown its own form, and aPVFFile.Load
+    ''' has already shown the VB errors whose numbers it returns.
+    ''' </summary>
+    Private Sub ReportLoadProblem(ByVal FileName As String, ByVal lRet As Integer)
+        Dim theID As aPCSMessage.PCSMessageID
+        Select Case lRet
+            Case aPattern.LoadStatus.FileNotFound : theID = aPCSMessage.PCSMessageID.PAT_NOTFOUND
+            Case aPattern.LoadStatus.InvalidFileFormat, -1 : theID = aPCSMessage.PCSMessageID.PAT_INVALIDFORMAT
+            Case aPattern.LoadStatus.BadCRC, MiscError.EndUserBrokenFile : theID = aPCSMessage.PCSMessageID.PAT_BADCRC
+            Case aPattern.LoadStatus.WrongCustomer, MiscError.MRSecurityNotRegistered : theID = aPCSMessage.PCSMessageID.PAT_WRONGCUSTOMER
+            Case aPattern.LoadStatus.NeedMinorUpdate, aPattern.LoadStatus.NeedMajorUpdate : theID = aPCSMessage.PCSMessageID.PAT_NEEDUPDATE
+            Case Else : Exit Sub
+        End Select
+        PCSMessage(theID, IO.Path.GetFileName(FileName), "")
+    End Sub
+
+    ''' <summary>
+    ''' A pattern file (.pat or .pvf) dragged onto the window, or onto its pattern, opens as with
+    ''' File > Open.
+    ''' </summary>
+    Private Sub frmStandardMain_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles MyBase.DragEnter, UcPattern.DragEnter
+        If Not e.Data.GetDataPresent(DataFormats.FileDrop) Then Exit Sub
+        Select Case LCase(IO.Path.GetExtension(CType(e.Data.GetData(DataFormats.FileDrop), String())(0)))
+            Case ".pat", ".pvf" : e.Effect = DragDropEffects.Copy
+        End Select
+    End Sub
+
+    Private Sub frmStandardMain_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles MyBase.DragDrop, UcPattern.DragDrop
+        OpenDocument(CType(e.Data.GetData(DataFormats.FileDrop), String())(0), True)
     End Sub
 
     ''' <summary>

@@ -34,6 +34,25 @@ Public Class ShellTests
         onUp.Invoke(uc.picPattern, New Object() {e})
     End Sub
 
+    ''' <summary>
+    ''' Runs work, giving the message boxes it shows the answers in turn and the scan form an
+    ''' Acquire click; returns how many message boxes were shown.
+    ''' </summary>
+    Private Function Answering(ByVal answers() As DialogResult, ByVal work As Action) As Integer
+        Dim seen As New List(Of Form)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If TypeOf f Is frmScanFile AndAlso f.Visible Then CType(f, frmScanFile).cmdAcquire.PerformClick() : Exit For
+                                   If f.GetType.Name = "MessageBoxForm" AndAlso Not seen.Contains(f) Then f.DialogResult = answers(seen.Count) : seen.Add(f) : Exit For
+                               Next
+                           End Sub
+        t.Start()
+        work()
+        t.Dispose()
+        Return seen.Count
+    End Function
+
     <Fact>
     Public Sub ToolAndDisplayCommandsChangeTheActivePattern()
         Dim frm As frmMain = OpenMain()
@@ -134,6 +153,32 @@ Public Class ShellTests
         Assert.Equal(path, gActivePattern.lPath)
         Runtime.InteropServices.Marshal.FreeHGlobal(cd.lpData)
         Runtime.InteropServices.Marshal.FreeHGlobal(ptr)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatDoesNotLoadIsReportedOnceAndTheShownPatternStays()
+        Dim frm As frmMain = OpenMain()
+        Dim shown As aPattern = gActivePattern
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "notes" & DateTime.Now.Ticks & ".pat")
+        IO.File.WriteAllText(path, "Some notes, not a pattern.")
+        Assert.Equal(1, Answering(New DialogResult() {DialogResult.OK}, Sub() frm.OpenDocument(path, True)))
+        Assert.Same(shown, gActivePattern)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub ImportOverAnUnsavedStitchAsksToSaveAndCancelKeepsThePattern()
+        Dim frm As frmMain = OpenMain()
+        Dim shown As aPattern = gActivePattern
+        shown.SetStitch(New aGridPoint(1, 1), aStitch.stitchType.Full, 1)
+        Dim path As String = IO.Path.GetTempFileName()
+        Using bmp As New Bitmap(3, 2)
+            bmp.Save(path, Imaging.ImageFormat.Bmp)
+        End Using
+        Environment.SetEnvironmentVariable("PCS_SCANNER_IMAGE", path)
+        Assert.Equal(2, Answering(New DialogResult() {DialogResult.Yes, DialogResult.Cancel}, AddressOf ImportPicture))
+        Assert.Same(shown, gActivePattern)
         CloseMain(frm)
     End Sub
 
