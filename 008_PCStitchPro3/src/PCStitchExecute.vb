@@ -89,7 +89,8 @@ Module PCStitchExecute
     End Sub
 
     Private Sub TogglePanel(ByVal thePanel As PCStitchDefines.PCSPanels)
-        If IsPaneVisible(thePanel) Then
+        ' A hidden pane is shown, as a closed one is.
+        If IsPaneVisible(thePanel) AndAlso Not MainPanels().FindPane(thePanel).Hidden Then
             HidePanel(thePanel)
         Else
             ShowPanel(thePanel)
@@ -212,7 +213,8 @@ Module PCStitchExecute
                 Case 124, 702 : uc.EraseSelector()
                 Case 711 : AddCustomStitchFromSelection()
                 Case 717
-                    If gLibrary IsNot Nothing AndAlso uc.Selector IsNot Nothing Then
+                    ' Writing into a library is saving, refused in evaluation mode as Save is.
+                    If gLibrary IsNot Nothing AndAlso uc.Selector IsNot Nothing AndAlso Not DemoMode(True) Then
                         uc.Selector.SelectIt()
                         If uc.Selector.theContentPattern IsNot Nothing Then gLibrary.AddPatternToLibrary(uc.Selector.theContentPattern)
                         frm.FormChangeOnPatternAction(PCSPatternAction.LibraryStatusChange)

@@ -34,9 +34,9 @@ Partial Module ToolBars
             lCommandBar = AddButton(lControls, 831, 31, "&Edit", "", "Edit existing library entry", temp, True, XtremeCommandBars.XTPButtonStyle.xtpButtonAutomatic)
             ' Edit and Remove stay in the menu but are disabled when the panel entry has an empty
             ' ID.
-            If lEntry.ID = "" Then SetTBItemEnabled(831, False, False)
+            If lEntry.ID = "" Then lCommandBar.Enabled = False
             lCommandBar = AddButton(lControls, 832, 20, "&Remove", "", "Remove existing library entry", temp, False, XtremeCommandBars.XTPButtonStyle.xtpButtonAutomatic)
-            If lEntry.ID = "" Then SetTBItemEnabled(832, False, False)
+            If lEntry.ID = "" Then lCommandBar.Enabled = False
             ' Update Library appears only when HasOldPatterns is True.
             If lLibrary.HasOldPatterns = True Then
                 lCommandBar = AddButton(lControls, 833, 20, "&Update Library", "", "Converts library entries to current version", temp, True, XtremeCommandBars.XTPButtonStyle.xtpButtonAutomatic)

@@ -481,7 +481,7 @@ Partial Public Class aPattern
     ''' <summary>
     ''' The background line within a few pixels of thePoint (the nearest one), or Nothing.
     ''' </summary>
-    Private Function LookForLine(ByVal thePoint As Point, ByVal ppsX As Integer, ByVal ppsY As Integer) As aLine
+    Public Function LookForLine(ByVal thePoint As Point, ByVal ppsX As Integer, ByVal ppsY As Integer) As aLine
         Dim theResult As aLine = Nothing
         Dim theBest As Integer = Math.Max(3, Math.Min(ppsX, ppsY) \ 4)
         Dim theDistance As Integer

@@ -1287,8 +1287,6 @@ Public Class aPatternSelector
                 If myNote IsNot Nothing Then
                     Dim icG As Rectangle
                     Dim r4 As Rectangle
-                    ' The note's stored location follows the selector while it is dragged.
-                    myNote.ChangePatternLocationTo(lGridPointA)
                     icG = MyGetNoteIconArea(myNote, aPattern.LocationUnits.Pixels)
                     r4.X = icG.X
                     r4.Y = icG.Y
@@ -1706,6 +1704,8 @@ L0:
         lGridPointB.X = lGridPointB.X + xm
         lGridPointA.Y = lGridPointA.Y + ym
         lGridPointB.Y = lGridPointB.Y + ym
+        ' The note's stored location follows the selector while it is dragged.
+        If myNote IsNot Nothing Then myNote.ChangePatternLocationTo(lGridPointA)
         ' lInitialGridPoint becomes the text anchor for the current alignment. aPatImageChange
         ' later measures auto-expansion against it. Left keeps the left edge, Center keeps the
         ' middle column and Right keeps the right edge fixed.

@@ -198,7 +198,7 @@ Module PanelCommands
     ''' </summary>
     Public Sub AddCustomStitchFromSelection()
         Dim uc As ucPattern = MainForm().UcPattern
-        If uc.Selector Is Nothing OrElse Not uc.Selector.IsAreaSelector Then
+        If uc.Selector Is Nothing OrElse Not (uc.Selector.IsAreaSelector Or uc.Selector.theType = aPatternSelector.SelectorType.BackgroundCopy) Then
             MsgBox("Select an area of the pattern first.", MsgBoxStyle.Information, gstrAppName)
             Exit Sub
         End If
@@ -208,7 +208,11 @@ Module PanelCommands
         Dim cs As New aCustomStitch(uc.Selector.theContentPattern.Clone())
         cs.DefaultPath = GetCustomStitchPath()
         cs.Name = strName
+        ' The new stitch is whole in memory, so choosing it reads nothing back from its file.
+        cs.NeedsLoaded = False
         CustomStitches().Add(cs)
+        ' It takes an instruction note, given to the pattern it is placed on.
+        cs.CreateNewInstructionNote()
         MainForm().FormChangeOnPatternAction(PCSPatternAction.EnvironmentChange)
     End Sub
 

@@ -33,7 +33,8 @@ Public Class pnlLibrary
     Protected Overrides Sub ButtonCommand(ByVal theID As Integer)
         Select Case theID
             Case CMD_ADD, CMD_REPLACE
-                If gLibrary Is Nothing Or gActivePattern Is Nothing Then Exit Sub
+                ' Writing into a library is saving, refused in evaluation mode as Save is.
+                If gLibrary Is Nothing Or gActivePattern Is Nothing OrElse DemoMode(True) Then Exit Sub
                 If theID = CMD_ADD Then
                     gLibrary.AddPatternToLibrary(gActivePattern)
                 ElseIf SelectedIndex >= 0 Then

@@ -301,6 +301,16 @@ Public Class ucPattern
                     Exit Sub
             End Select
         End If
+        ' With the Selection Tool a click on a back stitch line selects it; a right click also
+        ' offers the line commands.
+        Dim theLine As aLine = Nothing
+        If lPattern.Mode = aPattern.PatternMode.Selector Then theLine = lPattern.LookForLine(ip, lPatImage.PixelsPerStitchX, lPatImage.PixelsPerStitchY)
+        If theLine IsNot Nothing Then
+            lSelector = New aPatternSelector(gp, aPatternSelector.SelectorType.Line, lPattern, PatternGraphics(), lPatImage)
+            lSelector.SetFrom(theLine)
+            If e.Button = MouseButtons.Right Then SelectorPopup(lSelector)
+            Exit Sub
+        End If
         If e.Button <> MouseButtons.Left Or Not OnPattern(gp) Then Exit Sub
         ' A click on a note's icon picks the note up, to be moved, and opens it in the Notes panel.
         For Each n As aNote In lPattern.theNotes

@@ -34,6 +34,30 @@ Public Class ShellTests
         onUp.Invoke(uc.picPattern, New Object() {e})
     End Sub
 
+    Private lAnswered As Form
+
+    ''' <summary>
+    ''' The next dialog the program shows is answered OK, with strAnswer in its text box; it is
+    ''' kept in lAnswered.
+    ''' </summary>
+    Private Sub AnswerNextDialog(ByVal strAnswer As String)
+        Dim onIdle As EventHandler = Nothing
+        onIdle = Sub(sender As Object, e As EventArgs)
+                     For Each f As Form In Application.OpenForms
+                         If f.Modal Then
+                             RemoveHandler Application.Idle, onIdle
+                             lAnswered = f
+                             For Each c As Control In f.Controls
+                                 If TypeOf c Is TextBox Then c.Text = strAnswer
+                             Next
+                             f.DialogResult = DialogResult.OK
+                             Exit For
+                         End If
+                     Next
+                 End Sub
+        AddHandler Application.Idle, onIdle
+    End Sub
+
     <Fact>
     Public Sub ToolAndDisplayCommandsChangeTheActivePattern()
         Dim frm As frmMain = OpenMain()
@@ -134,6 +158,55 @@ Public Class ShellTests
         Assert.Equal(path, gActivePattern.lPath)
         Runtime.InteropServices.Marshal.FreeHGlobal(cd.lpData)
         Runtime.InteropServices.Marshal.FreeHGlobal(ptr)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub SelectionToolClickSelectsALineForTheLineCommands()
+        Dim frm As frmMain = OpenMain()
+        Dim p As aPattern = gActivePattern
+        p.SetLine(New aLine(1, 5, aGridPoint.subPoint.Center, 8, 5, aGridPoint.subPoint.Center, 0, aLine.LineStyle.Solid))
+        Dim theLine As aLine = CType(p.theBackgroundGrid.theLines(0), aLine)
+        RunCommand(600)
+        ClickOn(frm.UcPattern, 4, 5)
+        Assert.Same(theLine, frm.UcPattern.Selector.SelectedLine)
+        RunCommand(381)
+        Assert.Equal(aLine.LineStyle.Dashed, theLine.theStyle)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub LiftedSelectionIsSavedAsASpecialtyStitch()
+        Dim frm As frmMain = OpenMain()
+        gActivePattern.SetStitch(New aGridPoint(2, 3), aStitch.stitchType.Full, 1)
+        RunCommand(137)
+        frm.UcPattern.Selector.SelectIt()
+        Dim n As Integer = CustomStitches().EntryCount
+        Dim strName As String = "Lifted" & DateTime.Now.Ticks
+        AnswerNextDialog(strName)
+        RunCommand(711)
+        Assert.Equal(strName, CustomStitches().GetEntryName(n))
+        IO.File.Delete(IO.Path.Combine(GetCustomStitchPath(), strName & ".CXS"))
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub SaveToLibraryInEvaluationModeOffersRegistrationAndWritesNothing()
+        Dim frm As frmMain = OpenMain()
+        gActivePattern.SetStitch(New aGridPoint(2, 3), aStitch.stitchType.Full, 1)
+        gLibrary = New aLibrary
+        gLibrary.DefaultPath = IO.Path.GetTempPath()
+        gLibrary.Title = "shelllib" & DateTime.Now.Ticks
+        gLibrary.Description = ""
+        gLibrary.Save()
+        Dim size As Long = New IO.FileInfo(gLibrary.thePath).Length
+        RunCommand(137)
+        AnswerNextDialog("")
+        RunCommand(717)
+        Assert.IsType(Of frmRegInfo)(lAnswered)
+        Assert.Equal(0, gLibrary.EntryCount)
+        Assert.Equal(size, New IO.FileInfo(gLibrary.thePath).Length)
+        gLibrary = Nothing
         CloseMain(frm)
     End Sub
 
