@@ -161,6 +161,9 @@ Module PCStitchExecute
                 Exit Sub
             Case 310 : frm.ShowHelpFile() : Exit Sub
             Case 312 : frm.ShowHelpIndex() : Exit Sub
+            Case 315
+                MsgBox(gstrAppName & vbCrLf & "Edition: " & If(Security.PCStitchMode() = Security.PCStitchModeType.Standard, "Standard", "Pro") & vbCrLf & "Version " & My.Application.Info.Version.ToString, MsgBoxStyle.Information, "About " & gstrAppName)
+                Exit Sub
             Case 314
                 Dim fUpdate As New frmUpdate
                 ShowPCSDialog(fUpdate)
@@ -197,6 +200,7 @@ Module PCStitchExecute
                 Case 113
                     Dim fPrint As New frmPrintPreview(p)
                     fPrint.ShowDialog()
+                Case 80 : ShowPCSDialog(New frmPatternProperties(p))
 
                 ' Edit
                 Case 120 : p.Undo()
@@ -369,6 +373,20 @@ Module PCStitchExecute
                     Dim dlg As New SaveFileDialog
                     dlg.Filter = "Palettes (*.pal)|*.pal"
                     If ShowPCSDialog(dlg) = DialogResult.OK Then p.thePalette.Save(dlg.FileName)
+                Case 4124
+                    uc.FinalizeSelector()
+                    p.ClearUnusedEntries()
+                Case 4130
+                    ' Floss and skeins as the Buy Supplies dialog counts them, for the entries in use.
+                    p.CountStitches()
+                    Dim strUsage As String = ""
+                    Dim dblPerSkein As Double = GetOption(PCSOption.InchesPerSkein).theNumber / 10 * GetOption(PCSOption.StrandsPerSkein).theNumber * 0.8
+                    For i = 0 To p.thePalette.EntryCount - 1
+                        With p.thePalette.Entry(i)
+                            If .StitchCount <> 0 Or .LineCount <> 0 Then strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & CInt(0.51 + .FlossUsage / dblPerSkein) & " skeins" & vbCrLf
+                        End With
+                    Next
+                    MsgBox(strUsage, MsgBoxStyle.Information, "Floss Usage")
 
             End Select
         End If

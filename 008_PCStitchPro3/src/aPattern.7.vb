@@ -593,6 +593,36 @@ Partial Public Class aPattern
         Next
     End Sub
 
+    ''' <summary>
+    ''' Removes the palette entries no stitch, line, knot or bead of the background, the objects or
+    ''' the border uses; RemoveColor moves the stitches of the later entries down to their new index.
+    ''' The undo steps held the old indices, so they go.
+    ''' </summary>
+    Public Sub ClearUnusedEntries()
+        Dim theGrids As New ArrayList
+        CountStitches()
+        theGrids.Add(theBackgroundGrid)
+        For Each o As aPatternObject In theObjects
+            theGrids.AddRange(o.theGrids)
+        Next
+        If HasBorder Then
+            For Each g As aPatternGrid In theBorderObject.theGrids
+                g.CountStitches(myPalette)
+                theGrids.Add(g)
+            Next
+        End If
+        For i As Integer = myPalette.EntryCount - 1 To 0 Step -1
+            If myPalette.Entry(i).StitchCount = 0 And myPalette.Entry(i).LineCount = 0 Then
+                For Each g As aPatternGrid In theGrids
+                    g.RemoveColor(i)
+                Next
+                myPalette.RemoveEntry(i)
+            End If
+        Next
+        theUndoStack.Clear()
+        RefreshArea()
+    End Sub
+
     Public Function SetLayoutLine(ByVal pt1 As Point, ByVal pt2 As Point, ByVal theType As aLine.aLineType) As aLine
         Return thePageLayout.SetLayoutLine(pt1, pt2, theType)
     End Function

@@ -101,6 +101,26 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub ClearUnusedEntriesLeavesTheUsedColoursOnTheirStitches()
+        Dim frm As frmMain = OpenMain()
+        Dim p As aPattern = gActivePattern
+        Assert.Equal(16, p.thePalette.EntryCount)
+        p.SetStitch(New aGridPoint(1, 1), aStitch.stitchType.Full, 3)
+        p.SetStitch(New aGridPoint(4, 4, aGridPoint.subPoint.Center), aStitch.stitchType.FrenchKnot, 9)
+        Dim l As New aLine(New aGridPoint(0, 0, aGridPoint.subPoint.UpperLeft), New aGridPoint(5, 5, aGridPoint.subPoint.UpperLeft))
+        l.thepaletteindex = 14
+        p.SetLine(l)
+        Dim colours As Color() = {p.thePalette.Entry(3).Color, p.thePalette.Entry(9).Color, p.thePalette.Entry(14).Color}
+        RunCommand(4124)
+        Assert.Equal(3, p.thePalette.EntryCount)
+        Dim st As aStitch = CType(p.GetAllStitchesAt(New aGridPoint(1, 1)).theStitches(0), aStitch)
+        Assert.Equal(colours(0), p.thePalette.Entry(st.PaletteIndex).Color)
+        Assert.Equal(colours(1), p.thePalette.Entry(CType(p.GetAllFrenchKnots()(0), aFrenchKnot).thepaletteindex).Color)
+        Assert.Equal(colours(2), p.thePalette.Entry(CType(p.GetAllLines()(0), aLine).thepaletteindex).Color)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
     Public Sub SavedPatternOpensAgainAndJoinsTheRecentFiles()
         Dim frm As frmMain = OpenMain()
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "shelltest" & DateTime.Now.Ticks & ".pat")
