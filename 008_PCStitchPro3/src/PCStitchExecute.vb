@@ -379,13 +379,13 @@ Module PCStitchExecute
                     uc.FinalizeSelector()
                     p.ClearUnusedEntries()
                 Case 4130
-                    ' Floss and skeins as the Buy Supplies dialog counts them, for the entries in use.
+                    ' Floss and skeins of each palette entry, as the Buy Supplies dialog counts them.
                     p.CountStitches()
                     Dim strUsage As String = ""
                     Dim dblPerSkein As Double = GetOption(PCSOption.InchesPerSkein).theNumber / 10 * GetOption(PCSOption.StrandsPerSkein).theNumber * 0.8
                     For i = 0 To p.thePalette.EntryCount - 1
                         With p.thePalette.Entry(i)
-                            If .StitchCount <> 0 Or .LineCount <> 0 Then strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & CInt(0.51 + .FlossUsage / dblPerSkein) & " skeins" & vbCrLf
+                            strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & CInt(0.51 + .FlossUsage / dblPerSkein) & " skeins" & vbCrLf
                         End With
                     Next
                     MsgBox(strUsage, MsgBoxStyle.Information, "Floss Usage")
