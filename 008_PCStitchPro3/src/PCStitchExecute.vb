@@ -194,6 +194,26 @@ Module PCStitchExecute
                 Case 103, 104
                     If Not DemoMode(True) Then SavePattern(frm, theID = 104)
                 Case 98 : PCSPatternExport.ExportPattern(p)
+                Case 134, 99
+                    ' Copy To: the selection, or the whole pattern, to a pattern file; Export (99): the
+                    ' pattern in the release 7 format. Both write stitches, so registration comes first.
+                    If Not DemoMode(True) Then
+                        Dim thePat As aPattern = p
+                        If theID = 99 Then uc.FinalizeSelector()
+                        If theID = 134 AndAlso uc.Selector IsNot Nothing AndAlso (uc.Selector.IsAreaSelector Or uc.Selector.theType = aPatternSelector.SelectorType.BackgroundCopy) Then
+                            uc.Selector.SelectIt()
+                            thePat = uc.Selector.theContentPattern
+                        End If
+                        Dim dlg As New SaveFileDialog
+                        dlg.Filter = "Patterns (*.pat)|*.pat"
+                        If ShowPCSDialog(dlg) = DialogResult.OK Then
+                            If theID = 99 Then p.SaveRel7Pattern(dlg.FileName) Else thePat.Clone().Save(dlg.FileName)
+                        End If
+                    End If
+                Case 136
+                    Dim dlg As New OpenFileDialog
+                    dlg.Filter = "Patterns (*.pat)|*.pat|All files (*.*)|*.*"
+                    If ShowPCSDialog(dlg) = DialogResult.OK Then uc.PasteFile(dlg.FileName)
                 Case 113
                     Dim fPrint As New frmPrintPreview(p)
                     fPrint.ShowDialog()

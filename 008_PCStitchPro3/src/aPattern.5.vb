@@ -604,6 +604,117 @@ Partial Public Class aPattern
 
 	End Sub
 
+	''' <summary>
+	''' Writes the pattern in the release 7 layout that LoadRel7Pattern reads, its objects merged
+	''' into the stitches. Stitch kinds go as Map7Type decides. Returns 0.
+	''' </summary>
+	Public Function SaveRel7Pattern(ByVal thePathName As String) As Integer
+		Dim thePat As aPattern = Clone()
+		Dim strHeader As String = Replace(PCS_REL9PAT, "09", "7").PadRight(LIC_OFFSET - 1)
+		Dim DupStitches As New Collection
+		Dim PalIdx, Stype, LastIdx, LastType As Byte
+		Dim RunCount As Short = 0
+		Dim lFlags, i, j As Integer
+		Dim x, y As Short
+		Dim fn As Integer = FreeFile()
+		thePat.MergeAllObjectsToBackground()
+		If IO.File.Exists(thePathName) Then Kill(thePathName)
+		FileOpen(fn, thePathName, OpenMode.Binary, OpenAccess.Write)
+		Try
+			If Security.IsLicensed Then strHeader &= Security.LicensedTo
+			FilePut(fn, strHeader.PadRight(HEADER_LEN).Substring(0, HEADER_LEN), , False)
+			FilePut(fn, CShort(Security.DesignerID(0)))
+			FilePut(fn, 70017)
+			FilePut(fn, Security.CustomerID)
+			FilePut(fn, Security.PatternID(0))
+			FilePut(fn, Space(187), , False)
+			If Security.IsLicensed Then lFlags = lFlags Or 4
+			If Security.IsReadOnly Then lFlags = lFlags Or 8
+			If Not Security.AllowMapping Then lFlags = lFlags Or 16
+			FilePut(fn, lFlags)
+			FilePut(fn, Security.CRC)
+			FilePut(fn, CShort(lWidth))
+			FilePut(fn, CShort(lHeight))
+			FilePut(fn, CShort(ClothCountX))
+			FilePut(fn, CShort(ClothCountY))
+			FilePut(fn, RGB(ClothColor.R, ClothColor.G, ClothColor.B))
+			For Each s As String In New String() {Author, Copyright, Title, Fabric, Instructions, KeyWords, WebSite}
+				FilePut(fn, CShort(Len(s)))
+				FilePut(fn, "" & s, , False)
+			Next
+			FilePut(fn, CShort(myPalette.GetDefaultStrands(aStitch.StitchStyle.FullStitch)))
+			FilePut(fn, CShort(myPalette.GetDefaultStrands(aStitch.StitchStyle.BackStitch)))
+			thePat.myPalette.SaveVersion7("", fn)
+
+			' Runs of like stitches, down each column in turn; the other stitches of a square follow.
+			For i = 0 To lWidth - 1
+				For j = 0 To lHeight - 1
+					thePat.GetRel7Stitch(i, j, PalIdx, Stype, DupStitches)
+					If RunCount > 0 And (PalIdx <> LastIdx Or Stype <> LastType Or RunCount = Short.MaxValue) Then
+						FilePut(fn, RunCount)
+						FilePut(fn, LastIdx)
+						FilePut(fn, LastType)
+						RunCount = 0
+					End If
+					LastIdx = PalIdx
+					LastType = Stype
+					RunCount = RunCount + 1
+				Next
+			Next
+			FilePut(fn, RunCount)
+			FilePut(fn, LastIdx)
+			FilePut(fn, LastType)
+			FilePut(fn, DupStitches.Count)
+			For Each theDup As DupStitch_7 In DupStitches
+				FilePut(fn, theDup)
+			Next
+
+			' French knots and beads (style 5), at half-square positions.
+			Dim KnotStyles() As aFrenchKnot.KnotStyle = {aFrenchKnot.KnotStyle.Normal, aFrenchKnot.KnotStyle.HorizontalOval, aFrenchKnot.KnotStyle.UpperLeftDiag, aFrenchKnot.KnotStyle.VerticalOval, aFrenchKnot.KnotStyle.UpperRightDiag}
+			FilePut(fn, thePat.GetAllFrenchKnots().Count + thePat.GetAllBeads().Count)
+			For Each theKnot As aFrenchKnot In thePat.GetAllFrenchKnots()
+				GetRel7FKPoint(theKnot.thePoint, x, y)
+				FilePut(fn, x)
+				FilePut(fn, y)
+				FilePut(fn, CByte(theKnot.thepaletteindex + 1))
+				FilePut(fn, CByte(Math.Max(Array.IndexOf(KnotStyles, theKnot.theStyle), 0)))
+			Next
+			For Each theBead As aBead In thePat.GetAllBeads()
+				GetRel7FKPoint(theBead.thePoint, x, y)
+				FilePut(fn, x)
+				FilePut(fn, y)
+				FilePut(fn, CByte(theBead.thepaletteindex + 1))
+				FilePut(fn, CByte(5))
+			Next
+
+			' Back stitch lines: both end points, then colour and style.
+			Dim theLines As ArrayList = thePat.theBackgroundGrid.GetLinesOfType(aLine.aLineType.PatternLine)
+			If theLines Is Nothing Then theLines = New ArrayList
+			FilePut(fn, theLines.Count)
+			For Each theLine As aLine In theLines
+				For Each gp As aGridPoint In New aGridPoint() {theLine.Point1, theLine.Point2}
+					FilePut(fn, CShort(gp.X + 1))
+					FilePut(fn, CShort(gp.Y + 1))
+					FilePut(fn, CShort(gp.theGridPoint))
+				Next
+				FilePut(fn, CByte(theLine.thepaletteindex + 1))
+				FilePut(fn, CByte(theLine.theStyle))
+			Next
+
+			' The pattern ids after the first, which the header holds.
+			FilePut(fn, Math.Max(Security.PatternIDCount - 1, 0))
+			For i = 1 To Security.PatternIDCount - 1
+				FilePut(fn, Security.PatternID(i))
+				FilePut(fn, CShort(Len(Security.PatternSource(i))))
+				FilePut(fn, "" & Security.PatternSource(i), , False)
+			Next
+		Finally
+			FileClose(fn)
+			thePat.Dispose()
+		End Try
+		Return 0
+	End Function
+
 #Region "Print options"
 	' Each pattern keeps its own print settings; a new pattern starts from the printing options.
 	' The options code the size as 2 = page count and 3 = SPI, the pattern as 2 = SPI and 3 = page count.

@@ -496,6 +496,19 @@ Public Class ucPattern
     End Sub
 
     ''' <summary>
+    ''' Pastes the pattern of the file FileName as PastePattern does; a file that doesn't load is
+    ''' reported.
+    ''' </summary>
+    Public Sub PasteFile(ByVal FileName As String)
+        Dim thePat As New aPattern
+        If thePat.Load(FileName) = aPattern.LoadStatus.Success Then
+            PastePattern(thePat)
+        Else
+            PCSMessage(aPCSMessage.PCSMessageID.GENERIC, FileName & " could not be opened.", "")
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Arrow keys move the selector one square, Return drops it; with no selector the keys
     ''' scroll the view.
     ''' </summary>

@@ -165,6 +165,42 @@ Public Class PatternTests
     End Sub
 
     <Fact>
+    Public Sub Release7ExportReadsBackWithTheSameStitchesPaletteAndSize()
+        Dim p As aPattern = NewPattern(25, 15)
+        p.SetStitch(New aGridPoint(1, 1), aStitch.stitchType.Full, 0)
+        p.SetStitch(New aGridPoint(1, 2), aStitch.stitchType.Full, 0)
+        p.SetStitch(New aGridPoint(2, 1, aGridPoint.subPoint.UpperLeft), aStitch.stitchType.Half, 1)
+        p.SetStitch(New aGridPoint(3, 1, aGridPoint.subPoint.LowerRight), aStitch.stitchType.Quarter, 2)
+        p.SetStitch(New aGridPoint(3, 1, aGridPoint.subPoint.UpperLeft), aStitch.stitchType.ThreeQuarter, 1)
+        p.SetStitch(New aGridPoint(5, 5, aGridPoint.subPoint.Center), aStitch.stitchType.FrenchKnot, 2)
+        p.SetStitch(New aGridPoint(7, 7), aStitch.stitchType.Bead, 0)
+        Dim l As New aLine(New aGridPoint(0, 0, aGridPoint.subPoint.UpperLeft), New aGridPoint(4, 9, aGridPoint.subPoint.Center))
+        l.thepaletteindex = 1
+        p.SetLine(l)
+        Dim path As String = IO.Path.GetTempFileName()
+        Assert.Equal(0, p.SaveRel7Pattern(path))
+
+        Dim q As New aPattern
+        Assert.Equal(0, q.Load(path))
+        IO.File.Delete(path)
+        Assert.Equal(7, q.SaveVersion \ 10000)
+        Assert.Equal(25, q.Width)
+        Assert.Equal(15, q.Height)
+        Assert.Equal(3, q.thePalette.EntryCount)
+        For i As Integer = 0 To 2
+            Assert.True(q.thePalette.Entry(i).Equals(p.thePalette.Entry(i)))
+        Next
+        For x As Integer = 0 To 24
+            For y As Integer = 0 To 14
+                Assert.Equal(StitchesAt(p, x, y), StitchesAt(q, x, y))
+            Next
+        Next
+        Assert.Equal(CType(p.GetAllLines()(0), aLine).theHashKey, CType(q.GetAllLines()(0), aLine).theHashKey)
+        Assert.True(CType(q.GetAllFrenchKnots()(0), aFrenchKnot).Equals(p.GetAllFrenchKnots()(0)))
+        Assert.Equal(0, CType(q.GetAllBeads()(0), aBead).thepaletteindex)
+    End Sub
+
+    <Fact>
     Public Sub FileWithAWrongHeaderIsRefused()
         Dim path As String = IO.Path.GetTempFileName()
         Dim b(400) As Byte

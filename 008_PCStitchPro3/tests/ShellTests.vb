@@ -115,6 +115,41 @@ Public Class ShellTests
     End Sub
 
     ''' <summary>
+    ''' In evaluation mode Copy To offers registration and no file dialog; Paste From pastes a file
+    ''' of the program's own save code.
+    ''' </summary>
+    <Fact>
+    Public Sub CopyToOffersRegistrationAndPasteFromPastesASavedPattern()
+        Dim frm As frmMain = OpenMain()
+        Dim shown As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In New ArrayList(Application.OpenForms)
+                                   If f IsNot frm AndAlso f.Modal Then
+                                       shown.Add(f.GetType.Name)
+                                       f.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        RunCommand(134)
+        t.Dispose()
+        Assert.Equal(New String() {"frmRegInfo"}, shown.ToArray)
+
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "shellpaste" & DateTime.Now.Ticks & ".pat")
+        gActivePattern.SetStitch(New aGridPoint(1, 2), aStitch.stitchType.Full, 3)
+        Dim strFloss As String = gActivePattern.thePalette.Entry(3).ID
+        gActivePattern.Save(path)
+        frm.NewPattern()
+        frm.UcPattern.PasteFile(path)
+        frm.UcPattern.FinalizeSelector()
+        Dim s As aStitch = gActivePattern.GetAllStitchesAt(New aGridPoint(1, 2)).theStitches(0)
+        Assert.Equal(strFloss, gActivePattern.thePalette.Entry(s.PaletteIndex).ID)
+        IO.File.Delete(path)
+        CloseMain(frm)
+    End Sub
+
+    ''' <summary>
     ''' A second copy of the program hands its file to the splash window with WM_COPYDATA.
     ''' </summary>
     <Fact>
