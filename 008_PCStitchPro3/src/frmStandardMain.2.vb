@@ -48,7 +48,7 @@ Partial Class frmStandardMain
     ''' returned (-1: not a .pvf file). MissingPatternCDs has shown its own form, and aPVFFile.Load
     ''' has already shown the VB errors whose numbers it returns.
     ''' </summary>
-    Private Sub ReportLoadProblem(ByVal FileName As String, ByVal lRet As Integer)
+    Friend Sub ReportLoadProblem(ByVal FileName As String, ByVal lRet As Integer)
         Dim theID As aPCSMessage.PCSMessageID
         Select Case lRet
             Case aPattern.LoadStatus.FileNotFound : theID = aPCSMessage.PCSMessageID.PAT_NOTFOUND

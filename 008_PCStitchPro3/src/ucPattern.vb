@@ -511,10 +511,11 @@ Public Class ucPattern
     ''' </summary>
     Public Sub PasteFile(ByVal FileName As String)
         Dim thePat As New aPattern
-        If thePat.Load(FileName) = aPattern.LoadStatus.Success Then
+        Dim lRet As Integer = thePat.Load(FileName)
+        If lRet = aPattern.LoadStatus.Success Then
             PastePattern(thePat)
         Else
-            PCSMessage(aPCSMessage.PCSMessageID.GENERIC, FileName & " could not be opened.", "")
+            CType(gfrmMainForm, frmStandardMain).ReportLoadProblem(FileName, lRet)
         End If
     End Sub
 
