@@ -250,6 +250,7 @@ Module PCStitchExecute
                 Case 155 : uc.ZoomToPrevious()
                 Case 156
                     uc.FinalizeSelector()
+                    If p.Mode <> aPattern.PatternMode.ZoomToArea Then uc.ModeBeforeZoom = p.Mode
                     p.Mode = aPattern.PatternMode.ZoomToArea
                 Case 154
                     Dim strZoom As String = CType(theControl, XtremeCommandBars.CommandBarComboBox).Text
@@ -371,6 +372,8 @@ Module PCStitchExecute
                     If ShowPCSDialog(dlg) = DialogResult.OK Then p.thePalette.Save(dlg.FileName)
 
             End Select
+            ' Each command is one undo step.
+            p.StopUndo()
         End If
 
         frm.FormChangeOnPatternAction(PCSPatternAction.ActivePatternPropertyChange)

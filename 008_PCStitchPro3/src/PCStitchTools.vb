@@ -23,14 +23,17 @@ Module PCStitchTools
         If TextBarChecked(3702) Then
             For Each strFile As String In IO.Directory.GetFiles(GetStitchedFontPath(), "*.STF")
                 cbFont.AddItem(IO.Path.GetFileNameWithoutExtension(strFile))
+                ' The first font is chosen; with none the list stays empty.
+                cbFont.ListIndex = 1
             Next
         Else
             SetTBItemChecked(3701, True)
             For Each fFam As System.Drawing.FontFamily In New System.Drawing.Text.InstalledFontCollection().Families
                 cbFont.AddItem(fFam.Name)
             Next
+            ' The font the options name for text, or the system's sans serif where it isn't there.
+            cbFont.Text = GetSymbolFontFamily(GetOption(PCSOption.InfoSheetFontName).theString).Name
         End If
-        cbFont.ListIndex = 1
         If cbSize.Text = "" Then
             For i As Integer = 6 To 40 Step 2
                 cbSize.AddItem(i.ToString)

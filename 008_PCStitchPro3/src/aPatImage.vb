@@ -373,7 +373,8 @@ Public Class aPatImage
                  PatternEventArgs.PatternEventType.Clipped, PatternEventArgs.PatternEventType.Increased
                 Dim lWasAll As Boolean = lImageArea.Equals(AllPixels())
                 SetupFromPattern()
-                If lWasAll Then
+                ' The whole pattern only within the cap the first build keeps; else the same area.
+                If lWasAll And CLng(AllPixels().Width) * AllPixels().Height <= MAX_IMAGE_PIXELS Then
                     BuildImage(AllPixels())
                 Else
                     BuildImage(lImageArea)

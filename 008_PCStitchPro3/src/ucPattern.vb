@@ -16,6 +16,10 @@ Public Class ucPattern
     ''' Erase mode makes the paint tool take stitches away instead of setting them.
     ''' </summary>
     Public EraseMode As Boolean
+    ''' <summary>
+    ''' The tool Zoom to Area goes back to once it has zoomed.
+    ''' </summary>
+    Public ModeBeforeZoom As aPattern.PatternMode
 
     Private lPattern As aPattern
     Private lPatImage As aPatImage
@@ -401,6 +405,8 @@ Public Class ucPattern
                 End If
         End Select
         lDrag = DragType.None
+        ' Each stroke, from mouse down to mouse up, is one undo step.
+        If lPattern IsNot Nothing Then lPattern.StopUndo()
     End Sub
 
     Private Sub PaintAt(ByVal gp As aGridPoint)
@@ -440,6 +446,8 @@ Public Class ucPattern
     Public Sub FinalizeSelector()
         If lSelector Is Nothing Then Exit Sub
         lSelector.FinalizeIt()
+        ' The drop ends the undo step of its lift, which it reopened.
+        lPattern.StopUndo()
         AbortSelector()
     End Sub
 
@@ -531,6 +539,8 @@ Public Class ucPattern
 #Region "Zoom"
     Public Sub SetZoom(ByVal theZoom As Integer)
         If lPattern Is Nothing Or theZoom <= 0 Then Exit Sub
+        ' No larger than the zoom box offers.
+        theZoom = Math.Min(theZoom, ZoomSteps(0))
         If theZoom = lPattern.DisplayZoom Then Exit Sub
         lPrevZoom = lPattern.DisplayZoom
         lPattern.DisplayZoom = theZoom
@@ -586,6 +596,7 @@ Public Class ucPattern
         Dim p As Point = lPatImage.GridPointToPoint(New aGridPoint(r.X, r.Y, aGridPoint.subPoint.UpperLeft))
         ScrollBy(hsbPat, p.X + lWorkAreaBorder - hsbPat.Value)
         ScrollBy(vsbPat, p.Y + lWorkAreaBorder - vsbPat.Value)
+        lPattern.Mode = ModeBeforeZoom
     End Sub
 #End Region
 

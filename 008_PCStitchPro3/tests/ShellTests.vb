@@ -138,6 +138,42 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub StrokesAndADroppedSelectionAreUndoneOneAtATime()
+        Dim frm As frmMain = OpenMain()
+        Dim p As aPattern = gActivePattern
+        ClickOn(frm.UcPattern, 1, 1)
+        RunCommand(137)
+        frm.UcPattern.ProcessSpecialKey(Keys.Down)
+        frm.UcPattern.ProcessSpecialKey(Keys.Down)
+        frm.UcPattern.ProcessSpecialKey(Keys.Return)
+        ClickOn(frm.UcPattern, 5, 5)
+        RunCommand(120)
+        Assert.True(p.GetAllStitchesAt(New aGridPoint(5, 5)).IsEmpty)
+        Assert.False(p.GetAllStitchesAt(New aGridPoint(1, 3)).IsEmpty)
+        RunCommand(120)
+        Assert.True(p.GetAllStitchesAt(New aGridPoint(1, 3)).IsEmpty)
+        Assert.False(p.GetAllStitchesAt(New aGridPoint(1, 1)).IsEmpty)
+        RunCommand(120)
+        Assert.True(p.GetAllStitchesAt(New aGridPoint(1, 1)).IsEmpty)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub ZoomToAreaWithAClickStopsAtTheLargestZoomAndTheImageCap()
+        ' A blank pattern of 100 x 100 stitches (other tests change the width).
+        SetOption(PCSOption.DefPatWidth, 100)
+        SetOption(PCSOption.DefPatHeight, 100)
+        Dim frm As frmMain = OpenMain()
+        Dim theMode As aPattern.PatternMode = gActivePattern.Mode
+        RunCommand(156)
+        ClickOn(frm.UcPattern, 10, 10)
+        Assert.Equal(800, gActivePattern.DisplayZoom)
+        Assert.InRange(frm.UcPattern.PatImage.PatImage.Width * frm.UcPattern.PatImage.PatImage.Height, 1, 16777216)
+        Assert.Equal(theMode, gActivePattern.Mode)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
     Public Sub WithoutALicenceTheProgramIsInEvaluationMode()
         Assert.True(DemoFuncs.CheckForDemo())
     End Sub

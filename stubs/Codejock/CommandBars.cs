@@ -380,7 +380,7 @@ namespace AxXtremeCommandBars
 
         public CommandBar AddMenuBar(string caption)
         {
-            var bar = new CommandBar(this, caption, XTPBarPosition.xtpBarTop) { strip = new MenuStrip { Dock = DockStyle.Top } };
+            var bar = new CommandBar(this, caption, XTPBarPosition.xtpBarTop) { strip = new AltMenuStrip { Dock = DockStyle.Top } };
             bars.Insert(0, bar);
             order.Insert(0, bar);
             Controls.Add(bar.strip);
@@ -392,12 +392,17 @@ namespace AxXtremeCommandBars
         {
             var bar = new CommandBar(this, caption, position);
             if (position == XTPBarPosition.xtpBarPopup) return bar;
-            bar.strip = new ToolStrip { Dock = DockStyle.None, CanOverflow = false, ContextMenuStrip = customizeMenu };
+            bar.strip = new AltToolStrip { Dock = DockStyle.None, CanOverflow = false, ContextMenuStrip = customizeMenu };
             bars.Add(bar);
             order.Add(bar);
             Controls.Add(bar.strip);
             return bar;
         }
+
+        // Mono's strips act on a caption's "&" letter typed alone, taking it from the pattern; like
+        // Windows, these act on it only with Alt.
+        class AltMenuStrip : MenuStrip { protected override bool ProcessMnemonic(char c) => (ModifierKeys & Keys.Alt) != 0 && base.ProcessMnemonic(c); }
+        class AltToolStrip : ToolStrip { protected override bool ProcessMnemonic(char c) => (ModifierKeys & Keys.Alt) != 0 && base.ProcessMnemonic(c); }
 
         public void DeleteAll()
         {
