@@ -276,6 +276,7 @@ Module PCStitchExecute
                 Case 155 : uc.ZoomToPrevious()
                 Case 156
                     uc.FinalizeSelector()
+                    If p.Mode <> aPattern.PatternMode.ZoomToArea Then uc.ModeBeforeZoom = p.Mode
                     p.Mode = aPattern.PatternMode.ZoomToArea
                 Case 154
                     Dim strZoom As String = CType(theControl, XtremeCommandBars.CommandBarComboBox).Text
@@ -411,6 +412,8 @@ Module PCStitchExecute
                     MsgBox(strUsage, MsgBoxStyle.Information, "Floss Usage")
 
             End Select
+            ' Each command is one undo step.
+            p.StopUndo()
         End If
 
         frm.FormChangeOnPatternAction(PCSPatternAction.ActivePatternPropertyChange)
