@@ -304,7 +304,8 @@ Public Class PCSText
     End Sub
 
     ''' <summary>
-    ''' Columns a character takes. For a stitched font theArea gets the letter's stitched columns
+    ''' Columns a character takes. A TrueType letter takes its measured width, widened to hold all
+    ''' that TTBitmap draws of it. For a stitched font theArea gets the letter's stitched columns
     ''' in the font pattern (its whole cell height), plus one column of spacing; a space or a
     ''' letter the font lacks is SpaceWidth wide.
     ''' </summary>
@@ -315,6 +316,13 @@ Public Class PCSText
             Dim g As Graphics = Graphics.FromImage(bmp)
             Dim w As Integer = Math.Ceiling(g.MeasureString(c, theFont, New PointF(0, 0), TTFormat()).Width)
             g.Dispose()
+            bmp.Dispose()
+            bmp = TTBitmap(c, theFont, w + CharacterSize, CharacterSize)
+            For x As Integer = w To bmp.Width - 1
+                For y As Integer = 0 To bmp.Height - 1
+                    If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then w = x + 1
+                Next
+            Next
             bmp.Dispose()
             Return Math.Max(w, 1)
         End If
@@ -350,13 +358,21 @@ Public Class PCSText
         Return New Font(ff, lSize, lStyle, GraphicsUnit.Pixel)
     End Function
 
-    Private Sub DrawTTCharacter(ByVal theGrid As aPatternGrid, ByVal c As Char, ByVal theFont As Font, ByVal x0 As Integer, ByVal w As Integer, ByVal h As Integer, ByVal thePalIndex As Integer)
+    ''' <summary>
+    ''' The character drawn black on white from the upper left of a w by h bitmap.
+    ''' </summary>
+    Private Function TTBitmap(ByVal c As Char, ByVal theFont As Font, ByVal w As Integer, ByVal h As Integer) As Bitmap
         Dim bmp As New Bitmap(w, h)
         Dim g As Graphics = Graphics.FromImage(bmp)
         g.Clear(Color.White)
         g.TextRenderingHint = Drawing.Text.TextRenderingHint.SingleBitPerPixelGridFit
         g.DrawString(c, theFont, Brushes.Black, 0, 0, TTFormat())
         g.Dispose()
+        Return bmp
+    End Function
+
+    Private Sub DrawTTCharacter(ByVal theGrid As aPatternGrid, ByVal c As Char, ByVal theFont As Font, ByVal x0 As Integer, ByVal w As Integer, ByVal h As Integer, ByVal thePalIndex As Integer)
+        Dim bmp As Bitmap = TTBitmap(c, theFont, w, h)
         For x As Integer = 0 To w - 1
             For y As Integer = 0 To h - 1
                 If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then

@@ -99,4 +99,19 @@ Public Class RenderTests
         Assert.True(run.thePattern.Width < w)
     End Sub
 
+    <Fact>
+    Public Sub TypedLetterIsStitchedWhole()
+        Dim run As New PCSText(SmallPattern(50, 50))
+        run.InitSettings("", "DejaVu Sans", False, False, False, False, 12, PCSText.aFontAlingment.Left)
+        run.ProcessKey("o"c)
+        ' an o is a ring: each row of it has stitches on its left and on its right side
+        For y As Integer = 0 To run.thePattern.Height - 1
+            Dim n As Integer = 0
+            For x As Integer = 0 To run.thePattern.Width - 1
+                If run.thePattern.GetAllStitchesAt(New aGridPoint(x, y)).theStitches.Count > 0 Then n += 1
+            Next
+            Assert.NotEqual(1, n)
+        Next
+    End Sub
+
 End Class
