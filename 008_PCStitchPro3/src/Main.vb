@@ -358,6 +358,9 @@ Module Main
             tmpWaitForm.SetupMinMax(0, PROstrArray.Count - 1)
             tmpWaitForm.StartWait()
 
+            ' InitializePCStitch makes the data folders only later, so they are made here for the copies.
+            For Each strDir As String In New String() {GetLibraryPath(), GetBorderPath(), GetCustomStitchPath(), GetStitchedFontPath()} : IO.Directory.CreateDirectory(strDir) : Next
+
             iFileHandle = FreeFile()
 
             ' Each copied destination is appended here. FileNeedsCopied reads this list so that

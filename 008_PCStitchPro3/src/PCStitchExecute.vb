@@ -150,7 +150,7 @@ Module PCStitchExecute
             Case 190 : TogglePanel(PCSPanels.DEBUG)
             Case 193 : ShowPanel(PCSPanels.Librarian)
             Case 199 : frm.BuildPanels(True) : Exit Sub
-            Case 167 : frm.SetupToolbars(True) : Exit Sub
+            Case 167 : frm.SetupToolbars(True)
             Case 214
                 Dim fOptions As New frmOptions
                 fOptions.ShowDialog()
@@ -163,6 +163,7 @@ Module PCStitchExecute
             Case 312 : frm.ShowHelpIndex() : Exit Sub
             Case 314
                 Dim fUpdate As New frmUpdate
+                fUpdate.UPDATE_CHECK_TYPE = frmUpdate.UpdateType.Manual
                 ShowPCSDialog(fUpdate)
                 Exit Sub
             Case 326
@@ -181,9 +182,9 @@ Module PCStitchExecute
             Case 142
                 uc.RulerDisplay = Not uc.RulerDisplay
                 SetOption(PCSOption.pctl_DisplayRulers, uc.RulerDisplay)
-            Case 450 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Inches
-            Case 451 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Centimeters
-            Case 452 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Stitches
+            Case 450 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Inches : SetOption(PCSOption.pctl_RulerUofM, uc.RulerUnitOfMeasure)
+            Case 451 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Centimeters : SetOption(PCSOption.pctl_RulerUofM, uc.RulerUnitOfMeasure)
+            Case 452 : uc.RulerUnitOfMeasure = aRuler.UnitsOfMeasure.Stitches : SetOption(PCSOption.pctl_RulerUofM, uc.RulerUnitOfMeasure)
             Case 340 To 351, 360 : FormatNote(frm.NoteRTF, theID, theControl) : Exit Sub
         End Select
 

@@ -13,7 +13,7 @@ Module StatusBar
  Sub BuildStatusBar()
   Dim theStatusBar As XtremeCommandBars.IStatusBar
   theStatusBar = PCStitchExecute.MainStatusBar
-  theStatusBar.Visible = True
+  theStatusBar.Visible = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.TOOLBAR_ShowStatusBar).theBoolean
 
   theStatusBar.AddPane(PNL_MESSAGE)
   theStatusBar.SetPaneStyle(PNL_MESSAGE, XtremeCommandBars.XTPStatusPaneStyle.xtpStatusPaneStretch)

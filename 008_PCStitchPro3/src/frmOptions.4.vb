@@ -259,6 +259,10 @@ Partial Public Class frmOptions
         PCStitchOptions.SetOption(PCStitchOptions.PCSOption.DefaultLogoPath, lblLogoPath.Text)
         '  pattern save reminder
         PCStitchOptions.SetOption(PCStitchOptions.PCSOption.PatternSaveInterval, CStr(txtSaveReminder.Value * 60))
+        '  the font and overlap colour choices
+        For Each theOpt As PCStitchOptions.PCSOption In lChosen.Keys
+            PCStitchOptions.SetOption(theOpt, lChosen(theOpt))
+        Next
 
         PCStitchTools.PatTools_UpdateAfterSysOptions()
 
@@ -569,8 +573,7 @@ Partial Public Class frmOptions
 
     End Sub
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
-        ' Closes without saving. Font choices have already been written to the options by their
-        ' own buttons, so closing here does not undo them.
+        ' Closes without saving; the font and overlap colour choices too are stored only by OK.
         Me.Close()
     End Sub
 
@@ -648,8 +651,7 @@ Partial Public Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' Shows the stored grid palette font. On OK, the choice is written straight to the options,
-    ''' before the dialog's OK is pressed.
+    ''' Shows the grid palette font. On OK, the choice is kept until the dialog's OK stores it.
     ''' </summary>
     Private Sub btnGridPalFont_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGridPalFont.Click
         Dim theDlg As New FontDialog
@@ -661,9 +663,9 @@ Partial Public Class frmOptions
         Dim theFontFamily As FontFamily
         Dim theFont As Font
 
-        theFontName = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPalFontName).theString
-        theFontSize = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPalFontSize).theNumber
-        theFontStyle = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.GridPalFontStyle).theNumber
+        theFontName = ChosenOption(PCStitchOptions.PCSOption.GridPalFontName).theString
+        theFontSize = ChosenOption(PCStitchOptions.PCSOption.GridPalFontSize).theNumber
+        theFontStyle = ChosenOption(PCStitchOptions.PCSOption.GridPalFontStyle).theNumber
 
         theFontFamily = FontFuncs.GetSymbolFontFamily(theFontName)
         theFont = New Font(theFontFamily, theFontSize, theFontStyle, GraphicsUnit.Point)
@@ -677,12 +679,12 @@ Partial Public Class frmOptions
             ' stored as 10 and 11.5 as 12.
             theFontSize = CInt(theFont.Size)
             theFontStyle = theFont.Style
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.GridPalFontName, theFontName)
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.GridPalFontSize, theFontSize)
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.GridPalFontStyle, theFontStyle)
+            lChosen(PCStitchOptions.PCSOption.GridPalFontName) = theFontName
+            lChosen(PCStitchOptions.PCSOption.GridPalFontSize) = theFontSize
+            lChosen(PCStitchOptions.PCSOption.GridPalFontStyle) = theFontStyle
         End If
 
-        ' The label is refreshed even on cancel, and then shows the stored font.
+        ' The label is refreshed even on cancel, and then shows the font it showed before.
         lblPOGPFont2.Text = theFontSize.ToString & " pt, " & theFontName & " (" & theFontStyle.ToString & ")"
 
         theFont.Dispose()
@@ -704,9 +706,9 @@ Partial Public Class frmOptions
         Dim theFontFamily As FontFamily
         Dim theFont As Font
 
-        theFontName = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LineNumberFontName).theString
-        theFontSize = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LineNumberFontSize).theNumber
-        theFontStyle = PCStitchOptions.GetOption(PCStitchOptions.PCSOption.LineNumberFontStyle).theNumber
+        theFontName = ChosenOption(PCStitchOptions.PCSOption.LineNumberFontName).theString
+        theFontSize = ChosenOption(PCStitchOptions.PCSOption.LineNumberFontSize).theNumber
+        theFontStyle = ChosenOption(PCStitchOptions.PCSOption.LineNumberFontStyle).theNumber
 
         theFontFamily = FontFuncs.GetSymbolFontFamily(theFontName)
         theFont = New Font(theFontFamily, theFontSize, theFontStyle, GraphicsUnit.Point)
@@ -718,9 +720,9 @@ Partial Public Class frmOptions
             theFontName = theFont.Name
             theFontSize = CInt(theFont.Size)
             theFontStyle = theFont.Style
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.LineNumberFontName, theFontName)
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.LineNumberFontSize, theFontSize)
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.LineNumberFontStyle, theFontStyle)
+            lChosen(PCStitchOptions.PCSOption.LineNumberFontName) = theFontName
+            lChosen(PCStitchOptions.PCSOption.LineNumberFontSize) = theFontSize
+            lChosen(PCStitchOptions.PCSOption.LineNumberFontStyle) = theFontStyle
         End If
         theFont.Dispose()
         theDlg.Dispose()
@@ -804,27 +806,40 @@ Partial Public Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' Shows a stored font in its label the way btnGridPalFont_Click does.
+    ''' The font and overlap colour buttons keep their choices here until OK stores them.
+    ''' </summary>
+    Private lChosen As New Hashtable
+
+    ''' <summary>
+    ''' An option as chosen in this dialog, or else as stored.
+    ''' </summary>
+    Private Function ChosenOption(ByVal theOpt As PCStitchOptions.PCSOption) As PCStitchOptions.PCSOptionValue
+        If lChosen.ContainsKey(theOpt) Then Return New PCStitchOptions.PCSOptionValue(CStr(lChosen(theOpt)))
+        Return PCStitchOptions.GetOption(theOpt)
+    End Function
+
+    ''' <summary>
+    ''' Shows a chosen or stored font in its label the way btnGridPalFont_Click does.
     ''' </summary>
     Private Sub ShowFont(ByVal theLabel As ucTrimLabel, ByVal optName As PCStitchOptions.PCSOption, ByVal optSize As PCStitchOptions.PCSOption, ByVal optStyle As PCStitchOptions.PCSOption)
-        Dim theFontStyle As FontStyle = PCStitchOptions.GetOption(optStyle).theNumber
-        theLabel.Text = PCStitchOptions.GetOption(optSize).theNumber.ToString & " pt, " & PCStitchOptions.GetOption(optName).theString & " (" & theFontStyle.ToString & ")"
+        Dim theFontStyle As FontStyle = ChosenOption(optStyle).theNumber
+        theLabel.Text = ChosenOption(optSize).theNumber.ToString & " pt, " & ChosenOption(optName).theString & " (" & theFontStyle.ToString & ")"
     End Sub
 
     ''' <summary>
-    ''' The font buttons: as in btnGridPalFont_Click, the dialog starts at the stored font, and a
-    ''' choice is written to the options at once and shown in the label.
+    ''' The font buttons: as in btnGridPalFont_Click, the dialog starts at the chosen or stored
+    ''' font, and a choice is kept until OK stores it and shown in the label.
     ''' </summary>
     Private Sub PickFont(ByVal theLabel As ucTrimLabel, ByVal optName As PCStitchOptions.PCSOption, ByVal optSize As PCStitchOptions.PCSOption, ByVal optStyle As PCStitchOptions.PCSOption)
         Dim theDlg As New FontDialog
         Dim theFont As Font
 
-        theFont = New Font(FontFuncs.GetSymbolFontFamily(PCStitchOptions.GetOption(optName).theString), PCStitchOptions.GetOption(optSize).theNumber, CType(PCStitchOptions.GetOption(optStyle).theNumber, FontStyle), GraphicsUnit.Point)
+        theFont = New Font(FontFuncs.GetSymbolFontFamily(ChosenOption(optName).theString), ChosenOption(optSize).theNumber, CType(ChosenOption(optStyle).theNumber, FontStyle), GraphicsUnit.Point)
         theDlg.Font = theFont
         If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
-            PCStitchOptions.SetOption(optName, theDlg.Font.Name)
-            PCStitchOptions.SetOption(optSize, CInt(theDlg.Font.Size))
-            PCStitchOptions.SetOption(optStyle, theDlg.Font.Style)
+            lChosen(optName) = theDlg.Font.Name
+            lChosen(optSize) = CInt(theDlg.Font.Size)
+            lChosen(optStyle) = theDlg.Font.Style
         End If
         ShowFont(theLabel, optName, optSize, optStyle)
 
@@ -861,7 +876,7 @@ Partial Public Class frmOptions
 
         theDlg.Font = theFont
         If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
-            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.DefaultSymbolFont, theDlg.Font.Name)
+            lChosen(PCStitchOptions.PCSOption.DefaultSymbolFont) = theDlg.Font.Name
             lblDefaultSymbolFont.Text = theDlg.Font.Name
         End If
 
@@ -896,8 +911,8 @@ Partial Public Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' The overlap hatch colours have no control of their own: like the fonts, a choice is
-    ''' written to the options at once.
+    ''' The overlap hatch colours have no control of their own: like the fonts, a choice is kept
+    ''' until OK stores it.
     ''' </summary>
     Private Sub btnOverlapColor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOverlapColor1.Click, btnOverlapColor2.Click
         Dim theDlg As New MRColorDialog
@@ -906,9 +921,9 @@ Partial Public Class frmOptions
         If sender Is btnOverlapColor2 Then theOpt = PCStitchOptions.PCSOption.PageOverlapColor2
         theDlg.AllowFullOpen = True
         theDlg.ShowHelp = False
-        theDlg.Color = Color.FromArgb(PCStitchOptions.GetOption(theOpt).theNumber)
+        theDlg.Color = Color.FromArgb(ChosenOption(theOpt).theNumber)
         If PCStitchForms.ShowPCSDialog(theDlg) = Windows.Forms.DialogResult.OK Then
-            PCStitchOptions.SetOption(theOpt, theDlg.Color.ToArgb)
+            lChosen(theOpt) = theDlg.Color.ToArgb
         End If
 
         theDlg.Dispose()

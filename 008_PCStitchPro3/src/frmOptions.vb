@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 Imports aRuler
-Imports PCStitch_Pro_3.PCStitchFuncs
+Imports PCStitch.SharedRoutines
 
 Partial Public Class frmOptions
     Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Imports PCStitch_Pro_3
+Imports ZenriVex.PCStitchControlLibrary
 Partial Public Class frmPrintPreview
     Inherits System.Windows.Forms.Form
 

@@ -8,6 +8,7 @@ Public Class frmUpdate
     Public Enum UpdateType
         FirstTime
         Automatic
+        Manual
     End Enum
 
     Public UPDATE_CHECK_TYPE As UpdateType = UpdateType.Automatic
@@ -31,6 +32,8 @@ Public Class frmUpdate
     Private Sub frmUpdate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If UPDATE_CHECK_TYPE = UpdateType.FirstTime Then
             lblMessage.Text = "Updates for PCStitch are published on the web. You can look for them at any time from the Help menu."
+        ElseIf UPDATE_CHECK_TYPE = UpdateType.Manual Then
+            lblMessage.Text = "Updates for PCStitch are published on the web. PCStitch does not fetch them itself: look there for a newer version."
         Else
             lblMessage.Text = "It has been a while since PCStitch last looked for updates. Use Check for Updates on the Help menu."
         End If

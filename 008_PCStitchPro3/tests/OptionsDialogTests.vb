@@ -1,9 +1,10 @@
 Public Class OptionsDialogTests
 
-    Private Function OpenOptions() As frmOptions
+    Private Function OpenOptions(Optional ByVal thePage As OptionGroupType = OptionGroupType.UNKNOWN) As frmOptions
         ' Other tests may set up the floss lists alone, without the colour lists the dialog fills.
         If gFlossLists Is Nothing OrElse gClothColorList.Count = 0 Then InitializePCStitch()
         Dim frm As New frmOptions
+        frm.StartUpGroup = thePage
         frm.Show()
         Return frm
     End Function
@@ -41,6 +42,27 @@ Public Class OptionsDialogTests
         frm.txtCompany.Text = "Changed"
         frm.btnCancel.PerformClick()
         Assert.Equal("Kept", PCStitchOptions.GetOption(PCStitchOptions.PCSOption.DefaultCompany).theString)
+    End Sub
+
+    <Fact>
+    Public Sub FontChoiceIsStoredByOkAndNotByCancel()
+        ' No such font is installed, so the font dialog answers with another one.
+        PCStitchOptions.SetOption(PCStitchOptions.PCSOption.InfoSheetFontName, "No Such Font")
+        Dim frm As frmOptions = OpenOptions(OptionGroupType.LegendOptions)
+        ShellTests.WhenShown("Font", Sub(f) f.AcceptButton.PerformClick())
+        frm.btnInfoSheetFont.PerformClick()
+        Assert.DoesNotContain("No Such Font", frm.lblInfoSheetFont.Text)
+        frm.btnCancel.PerformClick()
+        Assert.Equal("No Such Font", PCStitchOptions.GetOption(PCStitchOptions.PCSOption.InfoSheetFontName).theString)
+
+        frm = OpenOptions(OptionGroupType.LegendOptions)
+        ShellTests.WhenShown("Font", Sub(f) f.AcceptButton.PerformClick())
+        frm.btnInfoSheetFont.PerformClick()
+        Dim chosen As String = frm.lblInfoSheetFont.Text
+        frm.btnOK.PerformClick()
+        frm = OpenOptions()
+        Assert.Equal(chosen, frm.lblInfoSheetFont.Text)
+        frm.Close()
     End Sub
 
 End Class

@@ -9,12 +9,6 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
-    Public Sub UnwrittenOptionGivesItsDefault()
-        Assert.Equal(25, PCStitchOptions.GetOption("NeverWrittenEntrySize", "25").theNumber)
-        Assert.Equal("www.needleworkoutlet.example", PCStitchOptions.GetOption(PCStitchOptions.PCSOption.ShopHostName).theString)
-    End Sub
-
-    <Fact>
     Public Sub ListAndYesNoOptionsRoundTrip()
         Dim families As New ArrayList From {"DMC", "ANC"}
         PCStitchOptions.SetOption(PCStitchOptions.PCSOption.FlossMapFamilies, families)

@@ -59,7 +59,7 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintingEveryPartReachesThePrinter()
-        Dim pat As aPattern = MakePattern(30, 30)
+        Dim pat As aPattern = MakePattern(120, 120)
         pat.SetStitch(New aGridPoint(3, 4), aStitch.stitchType.Full, 1)
         Dim p As New PCSPatternPrint
         p.thePattern = pat
@@ -72,8 +72,21 @@ Public Class PrintTests
         p.InfoSheetPrint = True
         p.InfoSheetPrintLegend = True
         p.MapLegendFamilies = False
+        ' The PDF printer of .ci/setup writes each job, whoever printed it, to a new file in ~/PDF.
+        Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")).FullName
+        Dim before As New List(Of String)(IO.Directory.GetFiles(folder))
         p.theAction = PCSPatternPrint.PAction.Print
-        Assert.Equal(PCSPatternPrint.PAction.Print, p.theAction)
+        Assert.Equal(4, p.TotalGridPages)
+        ' The information sheet and the four grid pages.
+        Dim printed As Boolean = False
+        For i As Integer = 1 To 150
+            For Each f As String In IO.Directory.GetFiles(folder)
+                If Not before.Contains(f) AndAlso IO.File.ReadAllText(f).Contains("/Count 5") Then printed = True
+            Next
+            If printed Then Exit For
+            Threading.Thread.Sleep(200)
+        Next
+        Assert.True(printed)
     End Sub
 
     <Fact>

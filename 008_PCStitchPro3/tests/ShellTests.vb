@@ -17,6 +17,8 @@ Public Class ShellTests
     End Function
 
     Private Sub CloseMain(ByVal frm As frmMain)
+        ' The command bars resize the window's parts once its layout is done, which must not come after Dispose.
+        Application.DoEvents()
         frm.Dispose()
         gfrmMainForm = Nothing
     End Sub
@@ -140,6 +142,69 @@ Public Class ShellTests
     <Fact>
     Public Sub WithoutALicenceTheProgramIsInEvaluationMode()
         Assert.True(DemoFuncs.CheckForDemo())
+    End Sub
+
+    ''' <summary>
+    ''' Runs answer on the window titled theTitle once it shows, as a modal dialog is waiting.
+    ''' </summary>
+    Friend Shared Sub WhenShown(ByVal theTitle As String, ByVal answer As Action(Of Form))
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim dlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = theTitle)
+                               If dlg Is Nothing Then Exit Sub
+                               t.Dispose()
+                               answer(dlg)
+                           End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
+    Public Sub RulerUnitsComeBackAtTheNextStart()
+        Dim frm As frmMain = OpenMain()
+        RunCommand(451)
+        CloseMain(frm)
+        frm = OpenMain()
+        Assert.Equal(aRuler.UnitsOfMeasure.Centimeters, frm.UcPattern.RulerUnitOfMeasure)
+        RunCommand(450)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub HiddenStatusBarStaysHiddenAtTheNextStart()
+        Dim frm As frmMain = OpenMain()
+        If frm.cbMainBars.StatusBar.Visible Then RunCommand(143)
+        CloseMain(frm)
+        frm = OpenMain()
+        Assert.False(frm.cbMainBars.StatusBar.Visible)
+        RunCommand(143)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub ToolbarResetShowsTheZoomAndTheViewChecksAgain()
+        Dim frm As frmMain = OpenMain()
+        RunCommand(2004)
+        RunCommand(167)
+        Dim zoom As XtremeCommandBars.CommandBarComboBox = frm.cbMainBars.FindControl(XtremeCommandBars.XTPControlType.xtpControlComboBox, 154, False, True)
+        Assert.Equal(gActivePattern.DisplayZoom & "%", zoom.Text)
+        Assert.True(frm.cbMainBars.FindControl(0, 2004, False, True).Checked)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub ManualUpdateCheckSaysWhereUpdatesAreAndRecordsTheDate()
+        Dim frm As frmMain = OpenMain()
+        Dim message As String = ""
+        PCSRegistry.WriteINIValue("Updates", "LastUpdate", "NEVER")
+        WhenShown("Check for Updates", Sub(f)
+                                           message = f.Controls(0).Text
+                                           f.AcceptButton.PerformClick()
+                                       End Sub)
+        RunCommand(314)
+        Assert.StartsWith("Updates for PCStitch are published on the web.", message)
+        Assert.DoesNotContain("look for them at any time", message)
+        Assert.Equal(Now.ToShortDateString, PCSRegistry.GetINIValue("Updates", "LastUpdate", ""))
+        CloseMain(frm)
     End Sub
 
     Private Class SplashProbe
