@@ -4,7 +4,7 @@ Public Class ShellTests
     ''' The Pro main window, shown as the program's main window with its blank pattern.
     ''' </summary>
     Private Function OpenMain() As frmMain
-        If gFlossLists Is Nothing Then InitializePCStitch()
+        If gFlossLists Is Nothing OrElse gLineStyle.Count = 0 Then InitializePCStitch()
         ' An edition already chosen for the evaluation, so no dialog asks for one.
         SetOption(PCSOption.PCSEvaluationMode, Security.PCStitchModeType.PRO)
         gstrAppName = "PCStitch Pro"
