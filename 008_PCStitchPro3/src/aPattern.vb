@@ -118,6 +118,9 @@ Partial Public Class aPattern
    Private Sub aNoteChange(ByVal Sender As Object, ByVal e As NoteEventArgs)
       Dim theNote As aNote = CType(Sender, aNote)
       Select Case e.TheEvent
+         ' An edited title or text is a change of the pattern, to be saved with it.
+         Case NoteEventArgs.NoteEventType.Changed
+            lModified = True
          Case NoteEventArgs.NoteEventType.IconChange
             Dim ThePatternEvent As New PatternEventArgs(PatternEventArgs.PatternEventType.NoteIconDisplayChange)
             ThePatternEvent.ActionObject = theNote

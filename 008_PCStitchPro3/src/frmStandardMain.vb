@@ -404,9 +404,10 @@ Public Class frmStandardMain
                     aHandledKey = True
                 End If
             ' Returning True stops the focused control's normal handling of the key. With no
-            ' pattern loaded, the key passes through.
+            ' pattern loaded, or typed in a text or combo box (a note, the note toolbar's size box),
+            ' the key passes through.
             Case Keys.Right, Keys.Left, Keys.Return, Keys.Home, Keys.End, Keys.Down, Keys.Up, Keys.PageUp, Keys.PageDown
-                If lPattern Is Nothing Then
+                If lPattern Is Nothing OrElse TypeOf Control.FromHandle(msg.HWnd) Is TextBoxBase OrElse TypeOf Control.FromHandle(msg.HWnd) Is ComboBox Then
                     aHandledKey = False
                 ElseIf lPattern.ActiveTextRun Is Nothing Then
                     UcPattern.ProcessSpecialKey(keyData)
@@ -453,6 +454,9 @@ Public Class frmStandardMain
                         DisplayNote(theNote)
                     End If
                 End If
+            ' An erased note is no longer shown in the Notes pane.
+            Case PatternEventArgs.PatternEventType.NoteRemoved
+                DisplayNote(Nothing)
             ' MajorChange only refreshes this form's controls and raises no form-wide action.
             Case PatternEventArgs.PatternEventType.MajorChange
                 UpdateControls()
@@ -501,6 +505,8 @@ Public Class frmStandardMain
     Public Function CloseCurrentPattern() As Boolean
         If lPattern Is Nothing Then Return True
         UcPattern.FinalizeSelector()
+        ' The Notes pane gives a note being edited its text first, so the edit is asked about too.
+        DisplayNote(Nothing)
         If lPattern.Modified And Not lPattern.Security.IsReadOnly Then
             Dim strName As String = System.IO.Path.GetFileName(lPattern.lPath)
             If strName = "" Then strName = lPattern.Title

@@ -146,6 +146,20 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub NoteTextEditedInTheNotesPaneIsAskedToBeSavedOnClose()
+        Dim frm As frmMain = OpenMain()
+        Dim n As New aNote
+        gActivePattern.CreateNewNote(n)
+        gActivePattern.ResetModified()
+        RunCommand(188)
+        Application.DoEvents()
+        frm.DisplayNote(n)
+        CType(frm.ThePanels.OfType(Of pnlNotes)().First.Controls(0), RichTextBox).Text = "Start in the middle"
+        Assert.Equal(1, Answering(New DialogResult() {DialogResult.Cancel}, Sub() frm.CloseCurrentPattern()))
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
     Public Sub ClearUnusedEntriesLeavesTheUsedColoursOnTheirStitches()
         Dim frm As frmMain = OpenMain()
         Dim p As aPattern = gActivePattern
