@@ -118,7 +118,7 @@ Partial Public Class aPattern
    Private Sub aNoteChange(ByVal Sender As Object, ByVal e As NoteEventArgs)
       Dim theNote As aNote = CType(Sender, aNote)
       Select Case e.TheEvent
-         ' An edited title or text is a change of the pattern, to be saved with it.
+         ' An edited title or text, like an erased note below, is a change of the pattern, to be saved with it.
          Case NoteEventArgs.NoteEventType.Changed
             lModified = True
          Case NoteEventArgs.NoteEventType.IconChange
@@ -128,6 +128,7 @@ Partial Public Class aPattern
          ' A note that destroys itself is taken out of the pattern here.
          Case NoteEventArgs.NoteEventType.Destroy
             RemoveNote(theNote)
+            lModified = True
       End Select
    End Sub
 
