@@ -359,7 +359,7 @@ Module Main
             tmpWaitForm.StartWait()
 
             ' InitializePCStitch makes the data folders only later, so they are made here for the copies.
-            For Each strDir As String In New String() {GetLibraryPath(), GetBorderPath(), GetCustomStitchPath(), GetStitchedFontPath()} : IO.Directory.CreateDirectory(strDir) : Next
+            CreateDataFolders()
 
             iFileHandle = FreeFile()
 

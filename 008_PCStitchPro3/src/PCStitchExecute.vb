@@ -205,7 +205,7 @@ Module PCStitchExecute
                     If Not DemoMode(True) Then
                         Dim thePat As aPattern = p
                         If theID = 99 Then uc.FinalizeSelector()
-                        If theID = 134 AndAlso uc.Selector IsNot Nothing AndAlso (uc.Selector.IsAreaSelector Or uc.Selector.theType = aPatternSelector.SelectorType.BackgroundCopy) Then
+                        If theID = 134 AndAlso uc.Selector IsNot Nothing AndAlso uc.Selector.HoldsContent Then
                             uc.Selector.SelectIt()
                             thePat = uc.Selector.theContentPattern
                         End If
@@ -227,7 +227,7 @@ Module PCStitchExecute
                 ' Edit
                 Case 120 : p.Undo()
                 Case 121, 123
-                    If uc.Selector IsNot Nothing AndAlso (uc.Selector.IsAreaSelector Or uc.Selector.theType = aPatternSelector.SelectorType.BackgroundCopy) Then
+                    If uc.Selector IsNot Nothing AndAlso uc.Selector.HoldsContent Then
                         uc.Selector.SelectIt()
                         gClipBoard.SetPattern(uc.Selector.theContentPattern)
                         If theID = 123 Then uc.EraseSelector()
@@ -404,10 +404,9 @@ Module PCStitchExecute
                     ' Floss and skeins of each palette entry, as the Buy Supplies dialog counts them.
                     p.CountStitches()
                     Dim strUsage As String = ""
-                    Dim dblPerSkein As Double = GetOption(PCSOption.InchesPerSkein).theNumber / 10 * GetOption(PCSOption.StrandsPerSkein).theNumber * 0.8
                     For i = 0 To p.thePalette.EntryCount - 1
                         With p.thePalette.Entry(i)
-                            strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & CInt(0.51 + .FlossUsage / dblPerSkein) & " skeins" & vbCrLf
+                            strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & frmBuySupplies.SkeinsFor(.FlossUsage) & " skeins" & vbCrLf
                         End With
                     Next
                     MsgBox(strUsage, MsgBoxStyle.Information, "Floss Usage")

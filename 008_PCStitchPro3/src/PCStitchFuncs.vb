@@ -36,14 +36,21 @@ Public Module PCStitchFuncs
     Public gUnderlayBarIndex As Integer
 
     ''' <summary>
-    ''' Runs once at start-up, before the main window opens: makes the data folders, loads the floss
-    ''' lists and fills the program's lists.
+    ''' Makes the data folders that are not there yet.
     ''' </summary>
-    Public Sub InitializePCStitch()
+    Public Sub CreateDataFolders()
         Dim thePath As String
         For Each thePath In New String() {GetLibraryPath(), GetBorderPath(), GetCustomStitchPath(), GetStitchedFontPath()}
             If Not IO.Directory.Exists(thePath) Then IO.Directory.CreateDirectory(thePath)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs once at start-up, before the main window opens: makes the data folders, loads the floss
+    ''' lists and fills the program's lists.
+    ''' </summary>
+    Public Sub InitializePCStitch()
+        CreateDataFolders()
 
         gFlossLists = New AvailableColors
         gSkins = New SkinCollection(GetOption(PCSOption.DIRSkins).theString)

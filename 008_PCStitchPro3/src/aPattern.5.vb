@@ -614,25 +614,14 @@ Partial Public Class aPattern
 		Dim DupStitches As New Collection
 		Dim PalIdx, Stype, LastIdx, LastType As Byte
 		Dim RunCount As Short = 0
-		Dim lFlags, i, j As Integer
+		Dim i, j As Integer
 		Dim x, y As Short
 		Dim fn As Integer = FreeFile()
 		thePat.MergeAllObjectsToBackground()
 		If IO.File.Exists(thePathName) Then Kill(thePathName)
 		FileOpen(fn, thePathName, OpenMode.Binary, OpenAccess.Write)
 		Try
-			If Security.IsLicensed Then strHeader &= Security.LicensedTo
-			FilePut(fn, strHeader.PadRight(HEADER_LEN).Substring(0, HEADER_LEN), , False)
-			FilePut(fn, CShort(Security.DesignerID(0)))
-			FilePut(fn, 70017)
-			FilePut(fn, Security.CustomerID)
-			FilePut(fn, Security.PatternID(0))
-			FilePut(fn, Space(187), , False)
-			If Security.IsLicensed Then lFlags = lFlags Or 4
-			If Security.IsReadOnly Then lFlags = lFlags Or 8
-			If Not Security.AllowMapping Then lFlags = lFlags Or 16
-			FilePut(fn, lFlags)
-			FilePut(fn, Security.CRC)
+			PutHeader(fn, strHeader, 70017)
 			FilePut(fn, CShort(lWidth))
 			FilePut(fn, CShort(lHeight))
 			FilePut(fn, CShort(ClothCountX))

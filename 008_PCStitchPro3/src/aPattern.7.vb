@@ -915,12 +915,31 @@ Partial Public Class aPattern
     End Function
 
     ''' <summary>
+    ''' Writes the header and the licence fields that every release's loader reads first, with the
+    ''' release version lVersion.
+    ''' </summary>
+    Private Sub PutHeader(ByVal fn As Integer, ByVal strHeader As String, ByVal lVersion As Integer)
+        Dim lFlags As Integer = 0
+        If Security.IsLicensed Then strHeader &= Security.LicensedTo
+        FilePut(fn, strHeader.PadRight(HEADER_LEN).Substring(0, HEADER_LEN), , False)
+        FilePut(fn, CShort(Security.DesignerID(0)))
+        FilePut(fn, lVersion)
+        FilePut(fn, Security.CustomerID)
+        FilePut(fn, Security.PatternID(0))
+        FilePut(fn, Space(187), , False)
+        If Security.IsLicensed Then lFlags = lFlags Or 4
+        If Security.IsReadOnly Then lFlags = lFlags Or 8
+        If Not Security.AllowMapping Then lFlags = lFlags Or 16
+        FilePut(fn, lFlags)
+        FilePut(fn, Security.CRC)
+    End Sub
+
+    ''' <summary>
     ''' Writes the release 9 pattern to thePathName, or into the open file intParentFileNum.
     ''' Returns 0.
     ''' </summary>
     Public Function Save(ByVal thePathName As String, Optional ByVal intParentFileNum As Integer = 0) As Integer
         Dim fn As Integer = intParentFileNum
-        Dim lFlags As Integer = 0
         Dim strHeader As String = PCS_REL9PAT.PadRight(LIC_OFFSET - 1)
         If fn = 0 Then
             If thePathName <> "" Then lPath = thePathName
@@ -930,18 +949,7 @@ Partial Public Class aPattern
         End If
         Try
             SaveVersion = GetAppVersion()
-            If Security.IsLicensed Then strHeader &= Security.LicensedTo
-            FilePut(fn, strHeader.PadRight(HEADER_LEN).Substring(0, HEADER_LEN), , False)
-            FilePut(fn, CShort(Security.DesignerID(0)))
-            FilePut(fn, SaveVersion)
-            FilePut(fn, Security.CustomerID)
-            FilePut(fn, Security.PatternID(0))
-            FilePut(fn, Space(187), , False)
-            If Security.IsLicensed Then lFlags = lFlags Or 4
-            If Security.IsReadOnly Then lFlags = lFlags Or 8
-            If Not Security.AllowMapping Then lFlags = lFlags Or 16
-            FilePut(fn, lFlags)
-            FilePut(fn, Security.CRC)
+            PutHeader(fn, strHeader, SaveVersion)
             FilePut(fn, PATTERN_FILE_VERSION)
             FilePut(fn, lWidth)
             FilePut(fn, lHeight)

@@ -658,6 +658,13 @@ Public Class aPatternSelector
         End If
         Return lrstr
     End Function
+
+    ''' <summary>
+    ''' An area selector, or a lifted selection: the selectors whose content Copy takes.
+    ''' </summary>
+    Public Function HoldsContent() As Boolean
+        Return IsAreaSelector() Or theType = SelectorType.BackgroundCopy
+    End Function
 #End Region
 
 #Region " -- Text Tool Cusror Control"

@@ -4,12 +4,26 @@ Imports PCStitch_Pro_3.PCStitchOptions
 Public Class frmBuySupplies
 
     Private intVariantIds() As Int32
+
+    ''' <summary>
+    ''' Skeins to buy for a palette entry's FlossUsage (after CountStitches).
+    ''' </summary>
+    Friend Shared Function SkeinsFor(ByVal theUsage As Double) As Int32
+        Dim lngStitchesPerSkein As Double
+        ' Skein length comes from the options. For example, 320 and 6 give 320 / 10 * 6 * 0.8 =
+        ' 153.6 stitches per skein.
+        lngStitchesPerSkein = GetOption(PCSOption.InchesPerSkein).theNumber / 10 * GetOption(PCSOption.StrandsPerSkein).theNumber * 0.8
+        ' Adding 0.51 before CInt rounds up almost any fraction. A usage of 200 at 153.6
+        ' per skein gives 1.30 + 0.51, which is 2 skeins. A usage of exactly 153.6 also
+        ' gives 2. Zero usage gives 1.
+        Return CInt(0.51 + theUsage / lngStitchesPerSkein)
+    End Function
+
     Private Sub frmBuySupplies_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim hndTempFile As Int32
         Dim i As Int32
         Dim itmFloss As ListViewItem
         Dim lngSkeinQty As Int32
-        Dim lngStitchesPerSkein As Double
         Dim tmpEntry As PaletteEntry
         Dim frmUpload As frmUpload
         Dim dlgResult As DialogResult
@@ -24,10 +38,6 @@ Public Class frmBuySupplies
         strMatch = ""
         lngPos = InStr(lblEXSLink.Text, "Needlework Outlet")
         gActivePattern.CountStitches()
-
-        ' Skein length comes from the options. For example, 320 and 6 give 320 / 10 * 6 * 0.8 =
-        ' 153.6 stitches per skein.
-        lngStitchesPerSkein = GetOption(PCSOption.InchesPerSkein).theNumber / 10 * GetOption(PCSOption.StrandsPerSkein).theNumber * 0.8
 
         On Error GoTo ERROR_HANDLER
 
@@ -45,10 +55,7 @@ Public Class frmBuySupplies
                 ' Tag holds the palette index. Server replies are matched on it, and it indexes
                 ' intVariantIds.
                 itmFloss.Tag = i
-                ' Adding 0.51 before CInt rounds up almost any fraction. A usage of 200 at 153.6
-                ' per skein gives 1.30 + 0.51, which is 2 skeins. A usage of exactly 153.6 also
-                ' gives 2. Zero usage gives 1.
-                lngSkeinQty = CInt(0.51 + tmpEntry.FlossUsage / lngStitchesPerSkein)
+                lngSkeinQty = SkeinsFor(tmpEntry.FlossUsage)
                 itmFloss.SubItems.Add("")
                 itmFloss.SubItems.Add(lngSkeinQty.ToString)
                 lvFlosses.Items.Add(itmFloss)

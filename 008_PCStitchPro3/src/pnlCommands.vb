@@ -198,7 +198,7 @@ Module PanelCommands
     ''' </summary>
     Public Sub AddCustomStitchFromSelection()
         Dim uc As ucPattern = MainForm().UcPattern
-        If uc.Selector Is Nothing OrElse Not (uc.Selector.IsAreaSelector Or uc.Selector.theType = aPatternSelector.SelectorType.BackgroundCopy) Then
+        If uc.Selector Is Nothing OrElse Not uc.Selector.HoldsContent Then
             MsgBox("Select an area of the pattern first.", MsgBoxStyle.Information, gstrAppName)
             Exit Sub
         End If
