@@ -118,11 +118,8 @@ Public Class PatternTests
         Assert.Equal("", StitchesAt(p, 12, 2))
     End Sub
 
-    <Fact>
-    Public Sub SavedPatternLoadsBackTheSame()
-        Dim p As aPattern = NewPattern(25, 15)
-        p.Title = "Round trip"
-        p.ClothColor = Color.Beige
+    ''' <summary>A full stitch, part stitches, a knot, a bead and a line, in the three colours of NewPattern.</summary>
+    Private Sub DrawEachKind(ByVal p As aPattern)
         p.SetStitch(New aGridPoint(1, 1), aStitch.stitchType.Full, 0)
         p.SetStitch(New aGridPoint(2, 1, aGridPoint.subPoint.UpperLeft), aStitch.stitchType.Half, 1)
         p.SetStitch(New aGridPoint(3, 1, aGridPoint.subPoint.LowerRight), aStitch.stitchType.Quarter, 2)
@@ -132,6 +129,30 @@ Public Class PatternTests
         Dim l As New aLine(New aGridPoint(0, 0, aGridPoint.subPoint.UpperLeft), New aGridPoint(4, 9, aGridPoint.subPoint.Center))
         l.thepaletteindex = 1
         p.SetLine(l)
+    End Sub
+
+    ''' <summary>The 25x15 drawing of q has p's palette, stitches, line, knot and bead.</summary>
+    Private Sub AssertSameDrawing(ByVal p As aPattern, ByVal q As aPattern)
+        Assert.Equal(3, q.thePalette.EntryCount)
+        For i As Integer = 0 To 2
+            Assert.True(q.thePalette.Entry(i).Equals(p.thePalette.Entry(i)))
+        Next
+        For x As Integer = 0 To 24
+            For y As Integer = 0 To 14
+                Assert.Equal(StitchesAt(p, x, y), StitchesAt(q, x, y))
+            Next
+        Next
+        Assert.Equal(CType(p.GetAllLines()(0), aLine).theHashKey, CType(q.GetAllLines()(0), aLine).theHashKey)
+        Assert.True(CType(q.GetAllFrenchKnots()(0), aFrenchKnot).Equals(p.GetAllFrenchKnots()(0)))
+        Assert.Equal(0, CType(q.GetAllBeads()(0), aBead).thepaletteindex)
+    End Sub
+
+    <Fact>
+    Public Sub SavedPatternLoadsBackTheSame()
+        Dim p As aPattern = NewPattern(25, 15)
+        p.Title = "Round trip"
+        p.ClothColor = Color.Beige
+        DrawEachKind(p)
         Dim n As New aNote
         n.Title = "A note"
         n.ChangePatternLocationTo(New aGridPoint(6, 2))
@@ -147,18 +168,7 @@ Public Class PatternTests
         Assert.Equal(25, q.Width)
         Assert.Equal(15, q.Height)
         Assert.Equal(Color.Beige.ToArgb, q.ClothColor.ToArgb)
-        Assert.Equal(3, q.thePalette.EntryCount)
-        For i As Integer = 0 To 2
-            Assert.True(q.thePalette.Entry(i).Equals(p.thePalette.Entry(i)))
-        Next
-        For x As Integer = 0 To 24
-            For y As Integer = 0 To 14
-                Assert.Equal(StitchesAt(p, x, y), StitchesAt(q, x, y))
-            Next
-        Next
-        Assert.Equal(CType(p.GetAllLines()(0), aLine).theHashKey, CType(q.GetAllLines()(0), aLine).theHashKey)
-        Assert.True(CType(q.GetAllFrenchKnots()(0), aFrenchKnot).Equals(p.GetAllFrenchKnots()(0)))
-        Assert.Equal(0, CType(q.GetAllBeads()(0), aBead).thepaletteindex)
+        AssertSameDrawing(p, q)
         Assert.Equal("A note", CType(q.theNotes(0), aNote).Title)
         Assert.Equal(6, CType(q.theNotes(0), aNote).thePatternLocation.X)
         Assert.False(q.Modified)
@@ -167,16 +177,8 @@ Public Class PatternTests
     <Fact>
     Public Sub Release7ExportReadsBackWithTheSameStitchesPaletteAndSize()
         Dim p As aPattern = NewPattern(25, 15)
-        p.SetStitch(New aGridPoint(1, 1), aStitch.stitchType.Full, 0)
         p.SetStitch(New aGridPoint(1, 2), aStitch.stitchType.Full, 0)
-        p.SetStitch(New aGridPoint(2, 1, aGridPoint.subPoint.UpperLeft), aStitch.stitchType.Half, 1)
-        p.SetStitch(New aGridPoint(3, 1, aGridPoint.subPoint.LowerRight), aStitch.stitchType.Quarter, 2)
-        p.SetStitch(New aGridPoint(3, 1, aGridPoint.subPoint.UpperLeft), aStitch.stitchType.ThreeQuarter, 1)
-        p.SetStitch(New aGridPoint(5, 5, aGridPoint.subPoint.Center), aStitch.stitchType.FrenchKnot, 2)
-        p.SetStitch(New aGridPoint(7, 7), aStitch.stitchType.Bead, 0)
-        Dim l As New aLine(New aGridPoint(0, 0, aGridPoint.subPoint.UpperLeft), New aGridPoint(4, 9, aGridPoint.subPoint.Center))
-        l.thepaletteindex = 1
-        p.SetLine(l)
+        DrawEachKind(p)
         Dim path As String = IO.Path.GetTempFileName()
         Assert.Equal(0, p.SaveRel7Pattern(path))
 
@@ -186,18 +188,7 @@ Public Class PatternTests
         Assert.Equal(7, q.SaveVersion \ 10000)
         Assert.Equal(25, q.Width)
         Assert.Equal(15, q.Height)
-        Assert.Equal(3, q.thePalette.EntryCount)
-        For i As Integer = 0 To 2
-            Assert.True(q.thePalette.Entry(i).Equals(p.thePalette.Entry(i)))
-        Next
-        For x As Integer = 0 To 24
-            For y As Integer = 0 To 14
-                Assert.Equal(StitchesAt(p, x, y), StitchesAt(q, x, y))
-            Next
-        Next
-        Assert.Equal(CType(p.GetAllLines()(0), aLine).theHashKey, CType(q.GetAllLines()(0), aLine).theHashKey)
-        Assert.True(CType(q.GetAllFrenchKnots()(0), aFrenchKnot).Equals(p.GetAllFrenchKnots()(0)))
-        Assert.Equal(0, CType(q.GetAllBeads()(0), aBead).thepaletteindex)
+        AssertSameDrawing(p, q)
     End Sub
 
     <Fact>
