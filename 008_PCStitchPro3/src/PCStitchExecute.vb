@@ -244,7 +244,12 @@ Module PCStitchExecute
                         If uc.Selector.theContentPattern IsNot Nothing Then gLibrary.AddPatternToLibrary(uc.Selector.theContentPattern)
                         frm.FormChangeOnPatternAction(PCSPatternAction.LibraryStatusChange)
                     End If
-                Case 710 : ShowPanel(PCSPanels.Instructions)
+                Case 710
+                    ShowPanel(PCSPanels.Instructions)
+                    ' An open pane lists the instruction notes added since it was filled.
+                    For Each ctl As UserControl In frm.ThePanels
+                        If TypeOf ctl Is pnlInstructions Then DirectCast(ctl, pnlInstructions).FillList()
+                    Next
                 Case 126 : If uc.Selector IsNot Nothing Then uc.Selector.RotateClockwise()
                 Case 127 : If uc.Selector IsNot Nothing Then uc.Selector.RotateCounterClockwise()
                 Case 129 : If uc.Selector IsNot Nothing Then uc.Selector.FlipHorizontally()
@@ -406,7 +411,7 @@ Module PCStitchExecute
                     Dim strUsage As String = ""
                     For i = 0 To p.thePalette.EntryCount - 1
                         With p.thePalette.Entry(i)
-                            strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & frmBuySupplies.SkeinsFor(.FlossUsage) & " skeins" & vbCrLf
+                            strUsage &= .Manufacturer.Trim() & " " & .theFloss.ManufacturerID.Trim() & " " & .theFloss.Description.Trim() & ": " & .StitchCount & " stitches, " & .LineCount & " lines, " & If(.FlossUsage <> 0 Or .StitchCount <> 0, frmBuySupplies.SkeinsFor(.FlossUsage), 0) & " skeins" & vbCrLf
                         End With
                     Next
                     MsgBox(strUsage, MsgBoxStyle.Information, "Floss Usage")

@@ -650,11 +650,11 @@ Public Class aPatImage
             dy = dy / lLength
         End If
         Select Case theStyle
-            Case aLine.LineStyle.Dashed
-                pn.DashStyle = Drawing2D.DashStyle.Dash
-                theGR.DrawLine(pn, p1, p2)
-            Case aLine.LineStyle.Dots
-                pn.DashStyle = Drawing2D.DashStyle.Dot
+            Case aLine.LineStyle.Dashed, aLine.LineStyle.Dots
+                ' Round caps would be put on every dash and fill the gaps.
+                pn.StartCap = Drawing2D.LineCap.Flat
+                pn.EndCap = Drawing2D.LineCap.Flat
+                pn.DashStyle = If(theStyle = aLine.LineStyle.Dashed, Drawing2D.DashStyle.Dash, Drawing2D.DashStyle.Dot)
                 theGR.DrawLine(pn, p1, p2)
             Case aLine.LineStyle.Squiggle
                 ' A sine wave a sixth of a stitch high, one wave every half stitch.

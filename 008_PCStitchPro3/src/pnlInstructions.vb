@@ -29,7 +29,7 @@ Public Class pnlInstructions
     Public Sub SkinChanged()
     End Sub
 
-    Private Sub FillList()
+    Public Sub FillList()
         lstNotes.Items.Clear()
         theEditor.DisplayNote(Nothing)
         If gActivePattern Is Nothing Then Exit Sub

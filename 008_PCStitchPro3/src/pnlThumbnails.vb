@@ -55,7 +55,15 @@ Public Class pnlThumbnails
         If theImage Is Nothing Then
             lstItems.Items.Add(strTitle)
         Else
-            lImages.Images.Add(theImage)
+            ' The picture is scaled evenly to fit the list's square and centred on white.
+            Dim bmp As New Bitmap(lImages.ImageSize.Width, lImages.ImageSize.Height)
+            Dim f As Double = Math.Min(bmp.Width / theImage.Width, bmp.Height / theImage.Height)
+            Dim w As Integer = CInt(theImage.Width * f), h As Integer = CInt(theImage.Height * f)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                g.DrawImage(theImage, (bmp.Width - w) \ 2, (bmp.Height - h) \ 2, w, h)
+            End Using
+            lImages.Images.Add(bmp)
             lstItems.Items.Add(strTitle, lImages.Images.Count - 1)
         End If
     End Sub

@@ -323,7 +323,8 @@ Public Class ucPattern
                 lSelector = New aPatternSelector(gp, lPattern, n, PatternGraphics(), lPatImage)
                 lDrag = DragType.Moving
                 RunCommand(188)
-                CType(gfrmMainForm, frmStandardMain).DisplayNote(n)
+                ' A Notes pane shown for the first time gets its panel once this click is done.
+                BeginInvoke(New MethodInvoker(Sub() CType(gfrmMainForm, frmStandardMain).DisplayNote(n)))
                 Exit Sub
             End If
         Next

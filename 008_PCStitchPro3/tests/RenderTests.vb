@@ -72,6 +72,20 @@ Public Class RenderTests
     End Sub
 
     <Fact>
+    Public Sub DashedAndDottedLinesShowGaps()
+        For Each theStyle As aLine.LineStyle In New aLine.LineStyle() {aLine.LineStyle.Dashed, aLine.LineStyle.Dots}
+            Dim p As aPattern = SmallPattern(10, 1)
+            p.SetLine(New aLine(0, 0, aGridPoint.subPoint.Center, 9, 0, aGridPoint.subPoint.Center, 0, theStyle))
+            Dim img As New aPatImage(Nothing, p)
+            Dim white As Integer = 0
+            For x As Integer = 20 To 170
+                If img.PatImage.GetPixel(x, 10).ToArgb = Color.White.ToArgb Then white += 1
+            Next
+            Assert.InRange(white, 10, 140)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ThumbnailShowsTheStitch()
         Dim p As aPattern = SmallPattern(10, 5)
         p.SetStitch(New aGridPoint(9, 4), aStitch.stitchType.Full, 0)

@@ -160,6 +160,32 @@ Public Class ShellTests
     End Sub
 
     <Fact>
+    Public Sub FirstClickOnANoteIconShowsThatNote()
+        Dim frm As frmMain = OpenMain()
+        For Each strTitle As String In New String() {"First", "Second"}
+            Dim n As New aNote
+            n.Title = strTitle
+            n.ChangePatternLocationTo(New aGridPoint(gActivePattern.theNotes.Count * 4 + 1, 1, aGridPoint.subPoint.UpperLeft))
+            gActivePattern.CreateNewNote(n)
+        Next
+        ClickOn(frm.UcPattern, 1, 1)
+        Application.DoEvents()
+        Assert.Equal("First", frm.ThePanels.OfType(Of pnlNotes)().First.Controls(1).Text)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
+    Public Sub DisplayInstructionsListsANoteAddedWhileThePaneIsOpen()
+        Dim frm As frmMain = OpenMain()
+        RunCommand(189)
+        Application.DoEvents()
+        gActivePattern.AddInstructionNote(New aInstructionNote(New aNote, "star"))
+        RunCommand(710)
+        Assert.Equal(1, CType(frm.ThePanels.OfType(Of pnlInstructions)().First.Controls(1), ListBox).Items.Count)
+        CloseMain(frm)
+    End Sub
+
+    <Fact>
     Public Sub ClearUnusedEntriesLeavesTheUsedColoursOnTheirStitches()
         Dim frm As frmMain = OpenMain()
         Dim p As aPattern = gActivePattern
