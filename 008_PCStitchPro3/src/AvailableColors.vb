@@ -210,6 +210,8 @@ Public Class AvailableColors
 
             Dim CL As ColorList = GetColorList(theKey)
 
+            If CL Is Nothing Then Return ""
+
             'Get mapped ID
             Dim strMapped As String = CL.GetMappedManuID(MapToKey, theID)
 

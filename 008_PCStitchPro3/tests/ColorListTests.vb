@@ -15,6 +15,7 @@ Public Class ColorListTests
         Assert.Equal(Color.Black.ToArgb, f.Color.ToArgb)
         Assert.NotNull(theList.GetFloss("White"))
         Assert.Null(theList.GetFloss("99999"))
+        Assert.Equal("", New AvailableColors().GetMappedManuID("ZZZ", "310", "DMC"))
     End Sub
 
     <Fact>
