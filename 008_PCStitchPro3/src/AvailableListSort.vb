@@ -20,11 +20,15 @@ Public Class AvailableListSort
             Case AvailableColors.SortByTypes.SortDefault
 
                 ' Descriptions that differ only in case count as equal. Otherwise the trimmed
-                ' texts decide the order.
+                ' texts, ignoring case, decide the order.
                 If ColorListA.Description.ToUpper() <> ColorListB.Description.ToUpper() Then
 
                     'Ascending Sort
-                    If ColorListA.Description.Trim() > ColorListB.Description.Trim() Then
+                    If ColorListA.Description.Trim().ToUpper() > ColorListB.Description.Trim().ToUpper() Then
+                        Result = 1
+                    ElseIf ColorListA.Description.Trim().ToUpper() < ColorListB.Description.Trim().ToUpper() Then
+                        Result = -1
+                    ElseIf String.CompareOrdinal(ColorListA.Description.ToUpper(), ColorListB.Description.ToUpper()) > 0 Then
                         Result = 1
                     Else
                         Result = -1
