@@ -13,9 +13,8 @@ Public Class ColorList
 
     Private mFileName As String = ""    'Name of associated availlable color list, if any
     ''' <summary>
-    ''' Row k holds the mapping to the list in strMapsLoaded(k). Column i matches theEntries(i) as
-    ''' ordered when the map was read. Reordering theEntries afterwards leaves those columns at the
-    ''' old positions.
+    ''' Row k holds the mapping to the list in strMapsLoaded(k). Column i matches theEntries(i);
+    ''' Sort moves the columns along with the entries.
     ''' </summary>
     Private strMapIDs(,) As String      'Array of mapped Manufacturer IDs (other flosses mapped to)
     Private intMapCount As Integer      'Number of Flosses mapped to
@@ -44,10 +43,24 @@ Public Class ColorList
     Public Sub Sort(ByVal SortType As SortByTypes)
 
         Dim Comparer As New ColorListSort
+        Dim OldOrder As New ArrayList(theEntries)
 
         Comparer.SortBy = SortType
 
         theEntries.Sort(Comparer)
+
+        'Move the mapped IDs to the entries' new positions
+        If intMapCount > 0 AndAlso UBound(strMapIDs, 2) = theEntries.Count - 1 Then
+            Dim strOldMap(,) As String = CType(strMapIDs.Clone(), String(,))
+            Dim i As Integer
+            Dim k As Integer
+            For i = 0 To theEntries.Count - 1
+                Dim intOld As Integer = OldOrder.IndexOf(theEntries(i))
+                For k = 0 To intMapCount - 1
+                    strMapIDs(k, i) = strOldMap(k, intOld)
+                Next k
+            Next i
+        End If
 
     End Sub
 
@@ -59,10 +72,12 @@ Public Class ColorList
     ''' </summary>
     Public Function LoadFromFile(ByVal strFilePath As String) As Integer
 
+        'Open the file
+        Dim intRefNum As Integer
+        Dim blnIsOpen As Boolean
+
         Try
 
-            'Open the file
-            Dim intRefNum As Integer
 
             'Save filename for logging
             mFileName = strFilePath
@@ -72,6 +87,7 @@ Public Class ColorList
 
             'Open the file for input
             FileOpen(intRefNum, mFileName, OpenMode.Binary, OpenAccess.Read)
+            blnIsOpen = True
 
             'Read header record
             Dim header As New AvailHeaderRec
@@ -147,6 +163,8 @@ Public Class ColorList
         Catch ex As Exception
 
             PCStitchError(ex, "")
+
+            If blnIsOpen Then FileClose(intRefNum)
 
         End Try
 
@@ -414,7 +432,7 @@ ErrCatch:
         'Close the map file
         If blnIsOpen Then FileClose(intRefNum)
 
-        Return 0
+        Return -1
 
     End Function
 
