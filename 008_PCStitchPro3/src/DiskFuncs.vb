@@ -190,6 +190,7 @@ Module DiskFuncs
     FileGet(intFnum, lngLen)
     If lngLen <> 0 Then
       intOutFnum = FreeFile()
+      If File.Exists(strPath) Then File.Delete(strPath)
       FileOpen(intOutFnum, strPath, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
       CopyFileSection(intFnum, intOutFnum, lngLen)
       FileClose(intOutFnum)
@@ -238,12 +239,15 @@ Module DiskFuncs
       FileClose(intOutFileNum)
 
       Dim myRead As New StreamReader(myTempFile)
-      Dim myBinary As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-      ' The binder must be in place before Deserialize is called.
-      myBinary.Binder = New PrinterSettingsBinder()
-      lPS = CType(myBinary.Deserialize(myRead.BaseStream), System.Drawing.Printing.PrinterSettings)
-      myRead.Close()
-      Kill(myTempFile)
+      Try
+        Dim myBinary As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        ' The binder must be in place before Deserialize is called.
+        myBinary.Binder = New PrinterSettingsBinder()
+        lPS = CType(myBinary.Deserialize(myRead.BaseStream), System.Drawing.Printing.PrinterSettings)
+      Finally
+        myRead.Close()
+        Kill(myTempFile)
+      End Try
 
     End If
 
@@ -304,12 +308,15 @@ Module DiskFuncs
       FileOpen(intOutFileNum, myTempFile, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
       CopyFileSection(intFnum, intOutFileNum, lngFileLength)
       FileClose(intOutFileNum)
-      Dim newIcon As System.Drawing.Icon = New Icon(myTempFile)
-      ' The copy is taken so the returned icon is kept after the original is disposed and the temp
-      ' file is deleted.
-      lIcon = New Icon(newIcon, newIcon.Width, newIcon.Height)
-      newIcon.Dispose()
-      Kill(myTempFile)
+      Try
+        Dim newIcon As System.Drawing.Icon = New Icon(myTempFile)
+        ' The copy is taken so the returned icon is kept after the original is disposed and the temp
+        ' file is deleted.
+        lIcon = New Icon(newIcon, newIcon.Width, newIcon.Height)
+        newIcon.Dispose()
+      Finally
+        Kill(myTempFile)
+      End Try
 
     End If
 
@@ -343,11 +350,14 @@ Module DiskFuncs
       FileOpen(intOutFileNum, myTempFile, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
       CopyFileSection(intFnum, intOutFileNum, lngFileLength)
       FileClose(intOutFileNum)
-      Dim newBitmap As System.Drawing.Bitmap = New Bitmap(myTempFile)
-      ' Bitmap(file) locks the file until disposed. The copy lets the temp file be deleted.
-      lImage = New Bitmap(newBitmap)
-      newBitmap.Dispose()
-      Kill(myTempFile)
+      Try
+        Dim newBitmap As System.Drawing.Bitmap = New Bitmap(myTempFile)
+        ' Bitmap(file) locks the file until disposed. The copy lets the temp file be deleted.
+        lImage = New Bitmap(newBitmap)
+        newBitmap.Dispose()
+      Finally
+        Kill(myTempFile)
+      End Try
 
     End If
 

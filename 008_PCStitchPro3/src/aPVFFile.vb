@@ -114,6 +114,7 @@ Public Class aPVFFile
         If strFileName = "" Then Return -1
 
         On Error GoTo PVFSaveError
+        If IO.File.Exists(strFileName) Then Kill(strFileName)
         fNum = FreeFile()
         FileOpen(fNum, strFileName, OpenMode.Binary, OpenAccess.Default, OpenShare.Default)
 
