@@ -122,7 +122,7 @@ Module Main
         If strFile <> "" Then
             ' Dir returns the name as found on disk, or an empty string if nothing matches, in
             ' which case the path ends in a separator.
-            SetFileToOpen(IO.Path.GetDirectoryName(strFile) & IO.Path.DirectorySeparatorChar & Dir(strFile))
+            SetFileToOpen(IO.Path.GetDirectoryName(IO.Path.GetFullPath(strFile)) & IO.Path.DirectorySeparatorChar & Dir(strFile))
         End If
 
         gClipBoard = New PCSClipBoard
@@ -368,16 +368,18 @@ Module Main
             strFirst = PCSRegistry.GetAppDataPath & "FilesCopied.dat"
             FileOpen(iFileHandle, strFirst, OpenMode.Append)
 
-            ' The two lists are parallel: the source and destination of one file share the same
-            ' index.
-            For i = 0 To PROstrArray.Count - 1
-                FileCopy(PROstrArray.Item(i), strArray.Item(i))
-                PrintLine(iFileHandle, strArray.Item(i))
-                tmpWaitForm.Value = i
-            Next
-
-            FileClose(iFileHandle)
-            tmpWaitForm.EndWait()
+            Try
+                ' The two lists are parallel: the source and destination of one file share the same
+                ' index.
+                For i = 0 To PROstrArray.Count - 1
+                    FileCopy(PROstrArray.Item(i), strArray.Item(i))
+                    PrintLine(iFileHandle, strArray.Item(i))
+                    tmpWaitForm.Value = i
+                Next
+            Finally
+                FileClose(iFileHandle)
+                tmpWaitForm.EndWait()
+            End Try
         End If
 exit_nicely:
     End Sub
@@ -528,7 +530,7 @@ exit_nicely:
             AppActivate(dwProcID)
 
             If strArg <> "" Then
-                strArg = IO.Path.GetDirectoryName(strArg) & IO.Path.DirectorySeparatorChar & Dir(strArg)
+                strArg = IO.Path.GetDirectoryName(IO.Path.GetFullPath(strArg)) & IO.Path.DirectorySeparatorChar & Dir(strArg)
                 Dim msOS As String = strArg
                 cdData.lpData = Runtime.InteropServices.Marshal.StringToHGlobalAuto(msOS)
                 ' The byte count covers the characters without a terminator. For example, 8
