@@ -76,7 +76,7 @@ Module OSFuncs
                         Case 0
                             Return OSVersionType.Windows95
                         Case 10
-                            If .Version.Revision.ToString() = "2222A" Then   ' Windows 98 Second Edition
+                            If .Version.Build = 2222 Then   ' Windows 98 Second Edition
                                 Return OSVersionType.Windows982nd
                             Else
                                 Return OSVersionType.Windows98
