@@ -982,7 +982,7 @@ Partial Public Class PCSPatternExport
             ' rendering. FixUpLine rewrites pP1 and pP2, so they are recomputed from the line
             ' after each region.
             If (rH.IntersectsWith(rLine) And rH.Width > 1) Then
-                Call FixUpLine(New Point(rH.X, rH.Y), New Point(rH.Right - 1, rH.Bottom - 1), pP1, pP2)
+                ri = FixUpLine(New Point(rH.X, rH.Y), New Point(rH.Right - 1, rH.Bottom - 1), pP1, pP2)
 
                 lSymbol = lPattern.thePalette.TheSymbol(l.thepaletteindex, aStitch.StitchStyle.FullStitch)
                 ThreadColor = lColor
@@ -997,14 +997,14 @@ Partial Public Class PCSPatternExport
                     LineThickness = lPixelsPerStitchX * l.LineWidth / 100
                 End If
 
-                lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
+                If ri <> 0 Then lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
                 pen.Dispose()
                 pP1 = GridPointToPoint(l.Point1)
                 pP2 = GridPointToPoint(l.Point2)
             End If
 
             If (rV.IntersectsWith(rLine) And rV.Width > 1) Then
-                Call FixUpLine(New Point(rV.X, rV.Y), New Point(rV.Right - 1, rV.Bottom - 1), pP1, pP2)
+                ri = FixUpLine(New Point(rV.X, rV.Y), New Point(rV.Right - 1, rV.Bottom - 1), pP1, pP2)
 
                 lSymbol = lPattern.thePalette.TheSymbol(l.thepaletteindex, aStitch.StitchStyle.FullStitch)
                 ThreadColor = lColor
@@ -1016,14 +1016,14 @@ Partial Public Class PCSPatternExport
                     LineThickness = lPixelsPerStitchX * l.LineWidth / 100
                 End If
 
-                lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
+                If ri <> 0 Then lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
                 pen.Dispose()
                 pP1 = GridPointToPoint(l.Point1)
                 pP2 = GridPointToPoint(l.Point2)
             End If
 
             If ((rD.IntersectsWith(rLine)) And rD.Height > 1) Then
-                Call FixUpLine(New Point(rD.X, rD.Y), New Point(rD.Right - 1, rD.Bottom - 1), pP1, pP2)
+                ri = FixUpLine(New Point(rD.X, rD.Y), New Point(rD.Right - 1, rD.Bottom - 1), pP1, pP2)
 
                 lSymbol = lPattern.thePalette.TheSymbol(l.thepaletteindex, aStitch.StitchStyle.FullStitch)
                 ThreadColor = lColor
@@ -1035,14 +1035,14 @@ Partial Public Class PCSPatternExport
                     LineThickness = lPixelsPerStitchX * l.LineWidth / 100
                 End If
 
-                lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
+                If ri <> 0 Then lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
                 pen.Dispose()
                 pP1 = GridPointToPoint(l.Point1)
                 pP2 = GridPointToPoint(l.Point2)
             End If
 
             If ((rhs.IntersectsWith(rLine)) And rhs.Height > 1) Then
-                Call FixUpLine(New Point(rhs.X, rhs.Y), New Point(rhs.Right, rhs.Bottom), pP1, pP2)
+                ri = FixUpLine(New Point(rhs.X, rhs.Y), New Point(rhs.Right, rhs.Bottom), pP1, pP2)
 
                 lSymbol = lPattern.thePalette.TheSymbol(l.thepaletteindex, aStitch.StitchStyle.FullStitch)
                 ThreadColor = lColor
@@ -1054,14 +1054,14 @@ Partial Public Class PCSPatternExport
                     LineThickness = lPixelsPerStitchX * l.LineWidth / 100
                 End If
 
-                lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
+                If ri <> 0 Then lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
                 pen.Dispose()
                 pP1 = GridPointToPoint(l.Point1)
                 pP2 = GridPointToPoint(l.Point2)
             End If
 
             If (rvs.IntersectsWith(rLine)) Then
-                Call FixUpLine(New Point(rvs.X, rvs.Y), New Point(rvs.Right - 1, rvs.Bottom - 1), pP1, pP2)
+                ri = FixUpLine(New Point(rvs.X, rvs.Y), New Point(rvs.Right - 1, rvs.Bottom - 1), pP1, pP2)
 
                 Select Case lLinesPrintAs
                     Case aPattern.LinesRenderAs.SymbolColor
@@ -1100,7 +1100,7 @@ Partial Public Class PCSPatternExport
                 ' Squiggle lines are drawn at a third of the width by integer division, so 10
                 ' becomes 3.
                 If ls2 = aLine.LineStyle.Squiggle Then LineThickness = LineThickness \ 3
-                lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
+                If ri <> 0 Then lPrintImage.PrintLine(pen, pP1, pP2, ls2, LineThickness, lPixelsPerStitchX, lPixelsPerStitchY)
                 pen.Dispose()
             End If
         Next
@@ -1151,10 +1151,15 @@ Partial Public Class PCSPatternExport
 
                     ' In symbol mode the pen is replaced with one in the palette's knot symbol
                     ' colour.
-                    If lStitchesPrintAs = aPattern.StitchesRenderAs.Symbols Then pen = New Pen(lPattern.thePalette.theSymbolColor(lKnot.thepaletteindex, aStitch.StitchStyle.Fnot))
+                    If lStitchesPrintAs = aPattern.StitchesRenderAs.Symbols Then
+                        If lUseBack Then pen.Dispose()
+                        pen = New Pen(lPattern.thePalette.theSymbolColor(lKnot.thepaletteindex, aStitch.StitchStyle.Fnot))
+                    End If
                     lPrintImage.DrawFrenchKnot(lKnot, pen, brush, pP1, FKStyle, theNGW, lPixelsPerStitchX, lPixelsPerStitchY, lStitchesPrintAs)
                     If lUseBack Then
                         brush.Dispose()
+                        pen.Dispose()
+                    ElseIf lStitchesPrintAs = aPattern.StitchesRenderAs.Symbols Then
                         pen.Dispose()
                     End If
                 End If
@@ -1186,10 +1191,15 @@ Partial Public Class PCSPatternExport
                     End If
                     pP1 = GridPointToPoint(thebead.thePoint)
 
-                    If lStitchesPrintAs = aPattern.StitchesRenderAs.Symbols Then pen = New Pen(lPattern.thePalette.theSymbolColor(thebead.thepaletteindex, aStitch.StitchStyle.Bead))
+                    If lStitchesPrintAs = aPattern.StitchesRenderAs.Symbols Then
+                        If lUseBack Then pen.Dispose()
+                        pen = New Pen(lPattern.thePalette.theSymbolColor(thebead.thepaletteindex, aStitch.StitchStyle.Bead))
+                    End If
                     lPrintImage.DrawBead(thebead, pen, brush, pP1, lPixelsPerStitchX, lPixelsPerStitchY, lStitchesPrintAs)
                     If lUseBack Then
                         brush.Dispose()
+                        pen.Dispose()
+                    ElseIf lStitchesPrintAs = aPattern.StitchesRenderAs.Symbols Then
                         pen.Dispose()
                     End If
                 End If
@@ -1235,6 +1245,8 @@ Partial Public Class PCSPatternExport
         ltg.DrawIcon(theIcon, 0, 0)
 
         lPrintImage.theGR.DrawImage(ltib, theArea)
+        ltg.Dispose()
+        ltib.Dispose()
 
     End Sub
     ''' <summary>
