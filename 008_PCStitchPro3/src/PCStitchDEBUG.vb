@@ -89,6 +89,9 @@ Module PCStitchDEBUG
 		DrawHere.FillRectangle(theBG, s)
 		DrawHere.FillRectangle(h, s)
 		DrawHere.DrawImage(thePic, 10, 10)
+		DrawHere.Dispose()
+		h.Dispose()
+		theBG.Dispose()
 		thePic.Save("C:\tmp\File.bmp")
 
 		theDebugPanel.lblInfo.Text = "Size: " & thePic.Width & "x" & thePic.Height
@@ -114,6 +117,9 @@ Module PCStitchDEBUG
 		DrawHere.FillRectangle(theBG, s)
 		' The icon is drawn at the corner on plain white, with no hatch and no offset.
 		DrawHere.DrawIcon(theIcon, 0, 0)
+		DrawHere.Dispose()
+		h.Dispose()
+		theBG.Dispose()
 	End Sub
 
 	Sub DebugPatLoc(ByVal x As Integer, ByVal y As Integer, ByVal gp As Integer, ByVal xP As Integer, ByVal yP As Integer)
