@@ -31,7 +31,7 @@ Module PCStitchDrawing
         Else
             DarkColor = Color.FromKnownColor(KnownColor.ControlDarkDark)
             MediumColor = Color.FromKnownColor(KnownColor.ControlDark)
-            HighLightColor = Color.FromKnownColor(KnownColor.HighlightText)
+            HighLightColor = Color.FromKnownColor(KnownColor.ControlLightLight)
             LightColor = Color.FromKnownColor(KnownColor.ControlLight)
         End If
         Dim DarkPen As New Pen(DarkColor)
@@ -63,6 +63,7 @@ Module PCStitchDrawing
         DarkPen.Dispose()
         MediumPen.Dispose()
         HighLightPen.Dispose()
+        LightPen.Dispose()
     End Sub
 
     ''' <summary>
