@@ -375,6 +375,9 @@ Public Class PaletteEntry
                 Dim SrcRect As Rectangle
                 Dim DstRect As Rectangle
                 ' create
+                If lStitchImage Is Nothing = False Then
+                    lStitchImage.Dispose()
+                End If
                 lStitchImage = New Bitmap(lArea.Width, _
                                             lArea.Height, _
                                             System.Drawing.Imaging.PixelFormat.Format24bppRgb)
@@ -397,6 +400,8 @@ Public Class PaletteEntry
 
                 g.Clear(BackColor)
                 g.DrawImage(tmpImage, DstRect, SrcRect, GraphicsUnit.Pixel)
+                g.Dispose()
+                tmpImage.Dispose()
 
                 last_backcolor = Color.FromArgb(BackColor.ToArgb)
                 last_forecolor = Color.FromArgb(ForeColor.ToArgb)
@@ -475,10 +480,15 @@ Public Class PaletteEntry
                 last_backcolor = Color.FromArgb(BackColor.ToArgb)
                 last_forecolor = Color.FromArgb(ForeColor.ToArgb)
 
+                afont.Dispose()
                 afont = Nothing
                 l_brush.Dispose()
 
                 ' finally - create the cached image and smooth into it from the temp bitmap
+                g.Dispose()
+                If lSymbolImage Is Nothing = False Then
+                    lSymbolImage.Dispose()
+                End If
                 lSymbolImage = New Bitmap(lArea.Width, _
                 lArea.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
                 g = Graphics.FromImage(lSymbolImage)
@@ -487,6 +497,9 @@ Public Class PaletteEntry
                 Dim rect1 As System.Drawing.Rectangle
                 rect1 = New Rectangle(0, 0, lArea.Width, lArea.Height)
                 g.DrawImage(lImage, rect1, 0, 0, 50, 50, GraphicsUnit.Pixel)
+                g.Dispose()
+                lImage.Dispose()
+                n.Dispose()
             End If
 
             ' Same ownership as StitchImage: the entry keeps and disposes this bitmap.
@@ -615,6 +628,12 @@ Public Class PaletteEntry
             End If
             If Me.lSymbolImage Is Nothing = False Then
                 Me.lSymbolImage.Dispose()
+            End If
+            If Me.mPen Is Nothing = False Then
+                Me.mPen.Dispose()
+            End If
+            If Me.mBrush Is Nothing = False Then
+                Me.mBrush.Dispose()
             End If
         End If
         ' Note that this is not thread safe.
@@ -951,6 +970,7 @@ Public Class PaletteEntry
         p.Description = Me.Description
         p.SetFlossFrom(Me.MainFloss)
         If Me.BlendFloss Is Nothing Then
+            p.RemoveBlend()
         Else
             p.Blend(Me.BlendFloss)
         End If
