@@ -97,6 +97,7 @@ Module PatternFuncs
 				Desc = StrDup(30, "x")
 				Symbol = "x"
 				tmpi = get_pallette_info(stitchX1, Desc, Symbol, DMC, anch, jp)
+				If InStr(Desc, Chr(0)) > 0 Then Desc = Microsoft.VisualBasic.Left(Desc, InStr(Desc, Chr(0)) - 1)
 				' A nonzero DMC number is used as written. Otherwise only the descriptions "ecru"
 				' and "white" are recognised, trimmed and in any case. Any other colour is added
 				' with an empty name, so the loop adds one entry per colour either way.
@@ -173,6 +174,7 @@ Module PatternFuncs
         tmpRTB = New RichTextBox
         tmpRTB.Text = strInstr
         NewPat.Instructions = tmpRTB.Rtf
+        tmpRTB.Dispose()
       End If
     End If
     Return intRetCode
