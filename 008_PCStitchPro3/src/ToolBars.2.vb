@@ -1977,6 +1977,7 @@ Partial Module ToolBars
         For Each fFam In fonts.Families
             cb.AddItem(fFam.Name)
         Next
+        fonts.Dispose()
         cb = CType(AddControl(ctls, XtremeCommandBars.XTPControlType.xtpControlComboBox, 341, 1, "Size", "", "", strMenu, True), XtremeCommandBars.CommandBarComboBox)
         cb.Width = 60
 
@@ -2220,10 +2221,10 @@ Partial Module ToolBars
         blnBeginGroup = False
         AddButton(ctls, lngFlag, lngID, strCaption, strGroup, strNote, strParent, blnBeginGroup)
 
-        ' These two lines repeat the docking and hiding of tbNote, the Browser bar. The Underlay
-        ' bar gets no DockRightOf call and is hidden only through gUnderlayBarIndex below.
-        DockRightOf(tbNote, tbStitchSelection)
-        tbNote.Visible = False
+        ' These two lines dock the Underlay bar right of Stitch Selection and hide it; it is
+        ' hidden again through gUnderlayBarIndex below.
+        DockRightOf(cbUnderlay, tbStitchSelection)
+        cbUnderlay.Visible = False
 
         ' The first argument is the Windows accelerator modifier: 8 is Ctrl, 16 is Alt and 0 is
         ' none. The last argument is the command's lngFlag, so it has to match the flags used
