@@ -254,10 +254,10 @@ Partial Module ToolBars
         lSVB = CommandBars.FindControl(1, XTB.VIEW_SDA_SOLIDBLOCKS, False, True)
         BarOnLeft.GetWindowRect(dummy, lRTop, lRight, lRBottom)
         BarOnLeft.GetWindowRect(dummy, lRTop, lRight, lRBottom)
-        ' The drop point is half of the left bar's right coordinate at its vertical middle, on the
-        ' same dock side. With right 301, top 10 and bottom 35, the point is (150, 22), because
+        ' The drop point is the left bar's right coordinate at its vertical middle, on the
+        ' same dock side. With right 301, top 10 and bottom 35, the point is (301, 22), because
         ' CInt rounds .5 to the even number.
-        CommandBars.DockToolBar(BarToDock, CInt(lRight / 2), CInt((lRBottom + lRTop) / 2), BarOnLeft.Position)
+        CommandBars.DockToolBar(BarToDock, lRight, CInt((lRBottom + lRTop) / 2), BarOnLeft.Position)
     End Sub
 
     Sub SetupMRUFiles()

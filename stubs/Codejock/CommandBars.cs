@@ -446,11 +446,11 @@ namespace AxXtremeCommandBars
             return null;
         }
 
-        /// <summary>Puts bar just after the toolbar found at the screen point (x, y).</summary>
+        /// <summary>Puts bar just after the toolbar whose right edge or inside holds the screen point (x, y).</summary>
         public void DockToolBar(CommandBar bar, int x, int y, XTPBarPosition position)
         {
             bar.Position = position;
-            CommandBar left = order.FirstOrDefault(b => b != bar && b.ScreenRect.Contains(x, y));
+            CommandBar left = order.FirstOrDefault(b => b != bar && b.ScreenRect.Contains(x - 1, y));
             if (left == null) return;
             order.Remove(bar);
             order.Insert(order.IndexOf(left) + 1, bar);
