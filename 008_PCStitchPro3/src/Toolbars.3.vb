@@ -566,6 +566,7 @@ Partial Module ToolBars
         For Each cffFontFamily In cffTypeFaces
             cboCommandBarControl.AddItem(cffFontFamily.Name)
         Next
+        insCollection.Dispose()
 
         cboCommandBarControl = CType(AddControl(ctlControls, XTPControlType.xtpControlComboBox, 341, 1, "Size", "", "", strMenuName, True), CommandBarComboBox)
         cboCommandBarControl.Width = 60
