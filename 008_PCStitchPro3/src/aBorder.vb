@@ -221,7 +221,7 @@ Public Class aBorder
     Public Function Save(Optional ByVal intParentFileNum As Integer = 0, Optional ByVal NoMessage As Boolean = False) As Integer
 
         Try
-            If lpath = "" Then
+            If lpath = "" OrElse intParentFileNum <> 0 Then
             Else
                 Dim Attrib As System.IO.FileAttributes
                 Attrib = System.IO.File.GetAttributes(lpath)
