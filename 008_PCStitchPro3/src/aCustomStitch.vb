@@ -180,7 +180,7 @@ Public Class aCustomStitch
 
     Public Function Load() As Integer
         lQuickLoadFlag = False
-        MyLoad()
+        Return MyLoad()
 
     End Function
 
@@ -215,9 +215,8 @@ Public Class aCustomStitch
             nRet = thePat.Load(thePath, 0, -1)
             If nRet = 0 Then
                 Name = thePat.Title
+                NeedsLoaded = False
             End If
-            ' Marked loaded even when nRet reports a failure.
-            NeedsLoaded = False
         End If
         thePat.thePatternType = aPattern.PatternType.CustomStitch
         thePat.Title = Name
@@ -262,6 +261,7 @@ Public Class aCustomStitch
                 NeedsLoaded = True
             Else
                 theError = thePat.Load("", FN, -1)
+                If theError <> 0 Then Return theError
                 If theDescriptionBlock Then
                     InstructionNote = New aNote
                     InstructionNote.Load(FN)
@@ -271,7 +271,7 @@ Public Class aCustomStitch
             End If
             FileClose(FN)
 
-            Return 0
+            Return theError
         Catch Ex As Exception
             PCStitchError(Ex, "LoadRel8CustomStitch")
             Return Err.Number
