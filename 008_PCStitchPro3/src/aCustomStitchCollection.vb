@@ -71,6 +71,7 @@ Public Class aCustomStitchCollection
 
         Next
 
+        lSelectedIndex = -1
         If theStitches.Count > 0 Then
             Me.SelectedIndex = 0
         Else
@@ -109,7 +110,7 @@ Public Class aCustomStitchCollection
                 If tcs.ID = IDstring Then
                     counter = counter + 1
                     IDstring = InstallationID & "?" & dates & "?" & counter & "CST"
-                    z = 0
+                    z = -1
                 End If
             Next
             cs.ID = IDstring
@@ -136,9 +137,12 @@ Public Class aCustomStitchCollection
             theStitches.RemoveAt(removal)
             If removal = Me.lSelectedIndex Then
                 Me.lCurrentStitch = Nothing
+                Me.lSelectedIndex = -1
                 If theStitches.Count > 0 Then
                     Me.SelectedIndex = 0
                 End If
+            ElseIf removal < Me.lSelectedIndex Then
+                Me.lSelectedIndex = Me.lSelectedIndex - 1
             End If
         End If
         ' This is raised even when cs was not found in the list.
