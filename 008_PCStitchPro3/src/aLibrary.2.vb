@@ -134,7 +134,7 @@ Public Class aLibrary
     Public Event LibraryChange As LibraryEventHandler
     Public Function GetEntryImage(ByVal EntryIndex As Integer) As Bitmap
         Dim tempEntry As aLibraryEntry
-        If EntryIndex >= 0 And EntryIndex <= thePats.Count Then
+        If EntryIndex >= 0 And EntryIndex < thePats.Count Then
             tempEntry = thePats(EntryIndex)
             GetEntryImage = tempEntry.theImage
         Else
@@ -157,7 +157,7 @@ Public Class aLibrary
         Dim tempPattern As aPattern
         Dim Ret As Integer
         Try
-            If EntryIndex >= 0 And EntryIndex <= thePats.Count Then
+            If EntryIndex >= 0 And EntryIndex < thePats.Count Then
                 tempEntry = thePats(EntryIndex)
                 tempFN = FreeFile()
                 FileOpen(tempFN, lFileName, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
@@ -514,6 +514,7 @@ Public Class aLibrary
             If EntryCount > 0 Then SelectedIndex = 0
         Catch ex As Exception
             PCStitchError(ex, "") 'DO NOT TOUCH!
+            If fn > 0 Then FileClose(fn)
         End Try
     End Function
     Private Function LoadRel8Library(ByVal intfnum As Integer) As Integer
