@@ -16,11 +16,16 @@ Public Class aLibrarian
             If lDir <> Value Then
                 ldirchanged = True
             End If
-            ' The path is stored before scanning, so if the scan throws, the new path is kept
-            ' anyway.
+            ' The path is stored before scanning; if the scan throws, the path is reset so that
+            ' setting it again rescans.
             lDir = Value
             If ldirchanged = True Then
-                LoadFromDirectory(lDir)
+                Try
+                    LoadFromDirectory(lDir)
+                Catch
+                    lDir = Nothing
+                    Throw
+                End Try
             End If
         End Set
     End Property
@@ -35,6 +40,7 @@ Public Class aLibrarian
     Private Sub LoadFromDirectory(lPath As String)
         'Scans this directory and adds all PCStitch3 patterns to the collection, updating as it goes.
         theItems.Clear() 'kill current collection and start again.
+        SelectedIndex = -1
         Dim lE As aLibrarianEntry
         Dim iLoop As Integer
         ' Only the top folder is searched. This throws if the folder is missing, and by then the
