@@ -174,7 +174,9 @@ PVFSaveError:
 
         On Error Resume Next
         If TmpPDFFile <> "" Then Kill(TmpPDFFile)
+        TmpPDFFile = ""
         If TmpImageFile <> "" Then Kill(TmpImageFile)
+        TmpImageFile = ""
 
         On Error GoTo PVFLoadError
         fNum = FreeFile()
