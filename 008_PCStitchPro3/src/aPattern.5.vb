@@ -27,6 +27,7 @@ Partial Public Class aPattern
 
 		intFHandle = FreeFile 'get a free file handle
 		FileOpen(intFHandle, lPath, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
+		Try
 
 		b = True
 
@@ -309,6 +310,10 @@ Partial Public Class aPattern
 			Me.theBackgroundGrid.Modified = False
 			LoadRel5Pattern = 0
 		End If
+		Catch
+			FileClose(intFHandle)
+			Throw
+		End Try
 
 	End Function
 	Private Sub BuildNon8Thumbnail(ByVal lver As Integer)
