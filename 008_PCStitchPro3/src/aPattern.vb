@@ -567,7 +567,7 @@ Partial Public Class aPattern
       If Overlaps Is Nothing Then Exit Sub
       Dim newStitch As aStitch
       For StitchIndex = 0 To Overlaps.Count - 1
-         newStitch = New aStitch(CType(Overlaps.Item(StitchIndex), aGridPoint), lCurrentStitchType, myPalette.SelectedIndex)
+         newStitch = New aStitch(CType(Overlaps.Item(StitchIndex), aGridPoint), theStitchType, thepaletteindex)
          EraseStitch(newStitch, AllStitches)
          newStitch = Nothing
       Next StitchIndex
