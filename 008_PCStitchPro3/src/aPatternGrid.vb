@@ -48,9 +48,15 @@ Public Class aPatternGrid
         If laLoc.theStitches.Count > 0 Then Return False
       Next
       ' Found none; are there any lines, knots or beads?
-      If theLines.Count > 0 Then Return False
-      If theFrenchKnots.Count > 0 Then Return False
-      If theBeads.Count > 0 Then Return False
+      For i = 0 To theLines.Count - 1
+        If Not CType(theLines(i), aLine).IsDeleted Then Return False
+      Next
+      For i = 0 To theFrenchKnots.Count - 1
+        If Not CType(theFrenchKnots(i), aFrenchKnot).IsDeleted Then Return False
+      Next
+      For i = 0 To theBeads.Count - 1
+        If Not CType(theBeads(i), aBead).IsDeleted Then Return False
+      Next
       Return True
     End Get
   End Property
@@ -175,6 +181,7 @@ Public Class aPatternGrid
     Dim lfKnot As aFrenchKnot, lBead As aBead
     For i = 0 To theFrenchKnots.Count - 1
       lfKnot = CType(theFrenchKnots(i), aFrenchKnot)
+      If lfKnot.IsDeleted Then Continue For
       lp = CType(theArray.GetValue(lfKnot.thepaletteindex), PaletteEntry)
       lp.StitchCount(aStitch.StitchStyle.Fnot) += 1
       ' Add appropriate value to palette entry's flossusage
@@ -183,6 +190,7 @@ Public Class aPatternGrid
     Next
     For i = 0 To theBeads.Count - 1
       lBead = CType(theBeads(i), aBead)
+      If lBead.IsDeleted Then Continue For
       lp = CType(theArray.GetValue(lBead.thepaletteindex), PaletteEntry)
       lp.StitchCount(aStitch.StitchStyle.Bead) += 1
     Next
@@ -191,6 +199,7 @@ Public Class aPatternGrid
     Dim lline As aLine
     For i = 0 To theLines.Count - 1
       lline = CType(theLines(i), aLine)
+      If lline.IsDeleted Then Continue For
       lp = CType(theArray.GetValue(lline.thepaletteindex), PaletteEntry)
       lp.LineCount(lline.theStyle) += 1
 
@@ -276,7 +285,7 @@ Public Class aPatternGrid
       If lfKnot.thepaletteindex = intOldIndex Then
         lfKnot.thepaletteindex = intNewIndex
         For j = 0 To lfKnot.GetStitchesBeneath.Count - 1
-          UpdateRectangleToContainPoints(lRec, CType(lfKnot.GetStitchesBeneath.Item(j), ArrayList))
+          UpdateRectangleToContainPoint(lRec, CType(lfKnot.GetStitchesBeneath.Item(j), aGridPoint))
         Next
       End If
     Next
@@ -523,7 +532,7 @@ Public Class aPatternGrid
 
 Failed:
     PCStitchError("GridSave", "")
-    Resume
+    Exit Sub
 
   End Sub
 
@@ -723,19 +732,19 @@ Failed:
     Dim lline As aLine
     For i = 0 To theLines.Count - 1
       lline = CType(theLines(i), aLine)
-      lWork.SetLine(lline, 0, 0)
+      If Not lline.IsDeleted Then lWork.SetLine(lline, 0, 0)
     Next
 
     Dim lfKnot As aFrenchKnot
     For i = 0 To theFrenchKnots.Count - 1
       lfKnot = CType(theFrenchKnots(i), aFrenchKnot)
-      lWork.SetStitch(lfKnot, 0, 0)
+      If Not lfKnot.IsDeleted Then lWork.SetStitch(lfKnot, 0, 0)
     Next
 
     Dim lBead As aBead
     For i = 0 To theBeads.Count - 1
       lBead = CType(theBeads(i), aBead)
-      lWork.SetStitch(lBead, 0, 0)
+      If Not lBead.IsDeleted Then lWork.SetStitch(lBead, 0, 0)
     Next
 
     Return lWork
@@ -1123,7 +1132,7 @@ Failed:
     For lLoc = 0 To alPoints.Count - 1
       lPoint = CType(alPoints(lLoc), aGridPoint)
       x = lPoint.X : y = lPoint.Y
-      If x > 0 And y > 0 AndAlso x < lWidth And y < lHeight Then
+      If x >= 0 And y >= 0 AndAlso x < lWidth And y < lHeight Then
         lGrid = CInt(theGridLocations.GetValue(x, y))
         If lGrid = -1 Then
           theLocation = New aLocation(x, y)
@@ -1513,8 +1522,8 @@ Failed:
     ' Make sure the supplied rectangle is within the grid, and fix it if not
     Dim i As Integer, j As Integer, lLoc As aLocation, lN As Integer
     Dim lfknot As aFrenchKnot, lBead As aBead, lLine As aLine
-    If theArea.X < 0 Then theArea.X = 0
-    If theArea.Y < 0 Then theArea.Y = 0
+    If theArea.X < 0 Then theArea.Width += theArea.X : theArea.X = 0
+    If theArea.Y < 0 Then theArea.Height += theArea.Y : theArea.Y = 0
     If theArea.Right >= Me.Width Then theArea.Width -= (theArea.Right - Width)
     If theArea.Bottom >= Me.Height Then theArea.Height -= (theArea.Bottom - Height)
 
@@ -2185,16 +2194,17 @@ Failed:
     ' Scrub 2:
     ' If lines are IsDeleted, remove them.
 
-    For j = theLines.Count - 1 To 0 Step -1
-      lLines = CType(theLines(j), aLine)
+    For j = 0 To theLines.Count - 1
+      lLines = CType(theLines(i), aLine)
       If lLines.IsDeleted Then
 
         ' We can't leave the holes, or it will mess up
         ' Lines points to below the deleted ones
-        theLines.RemoveAt(j)
+        theLines.RemoveAt(i)
 
       Else
         UpdateLocationsLinesOver(lLines, i)
+        i = i + 1
       End If
 
     Next
@@ -2835,7 +2845,7 @@ Failed:
       For j = 0 To lLstitches.Count - 1
         lPt = CType(lLstitches.Item(j), aGridPoint)
         Dim x As Integer = lPt.X, y As Integer = lPt.Y
-        If x > 0 And y > 0 And x < lWidth And y < NewHeight Then
+        If x >= 0 And y >= 0 And x < lWidth And y < NewHeight Then
           Dim theLocation As aLocation
           lGrid = CInt(theArray.GetValue(x, y))
           If lGrid = -1 Then
@@ -3249,7 +3259,7 @@ Failed:
     Dim lfKnot As aFrenchKnot
     For lx = 0 To theFrenchKnots.Count - 1
       lfKnot = CType(theFrenchKnots(lx), aFrenchKnot)
-      If lfKnot.IsWithin(theArea) Then
+      If Not lfKnot.IsDeleted AndAlso lfKnot.IsWithin(theArea) Then
         lNew = lfKnot.ClientRectangle
         If rCurrent.X = -1 Then
           rCurrent.X = lNew.X : rCurrent.Y = lNew.Y
@@ -3264,7 +3274,7 @@ Failed:
     Dim lBead As aBead
     For lx = 0 To theBeads.Count - 1
       lBead = CType(theBeads(lx), aBead)
-      If lBead.IsWithin(theArea) Then
+      If Not lBead.IsDeleted AndAlso lBead.IsWithin(theArea) Then
         lNew = lBead.ClientRectangle
         If rCurrent.X = -1 Then
           rCurrent.X = lNew.X : rCurrent.Y = lNew.Y

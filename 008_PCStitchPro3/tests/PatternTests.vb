@@ -116,6 +116,10 @@ Public Class PatternTests
         Assert.Equal("Full:1", StitchesAt(p, 2, 2))
         Assert.Equal("Full:2", StitchesAt(p, 3, 3))
         Assert.Equal("", StitchesAt(p, 12, 2))
+
+        ' An area reaching past the left edge is cut at the edge.
+        p.EraseArea(New Rectangle(-2, 2, 4, 1))
+        Assert.Equal("Full:1", StitchesAt(p, 2, 2))
     End Sub
 
     ''' <summary>A full stitch, part stitches, a knot, a bead and a line, in the three colours of NewPattern.</summary>
