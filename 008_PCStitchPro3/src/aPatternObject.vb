@@ -168,6 +168,7 @@ Public Class aPatternObject
     '-- Replaces a Grid with another grid
     theGrids(Index) = theGrid
     FigurePosition()
+    lModified = True
   End Sub
 
 
@@ -440,19 +441,21 @@ Public Class aPatternObject
     Dim i As Integer
     Dim theGrid As aPatternGrid
     Dim GridRect As Rectangle
+    Dim lFirst As Boolean = True
     For i = 0 To theGrids.Count - 1
       theGrid = CType(theGrids(i), aPatternGrid)
       GridRect = theGrid.Position
       If theGrid.Position.X + theGrid.Width > 0 Then
         ' Grids reporting IsSpecialCase1 count as one column wide, whatever their stored width.
         If theGrid.IsSpecialCase1() Then GridRect.Width = 1
-        ' While X is still the -1 sentinel, the grid seeds the rectangle instead of being unioned
+        ' The first counted grid seeds the rectangle instead of being unioned
         ' with an empty one. For example, grids (2,3,4,5) and (10,1,2,2) give (2,1,10,7).
-        If Me.Position.X.Equals(-1) Then
+        If lFirst Then
           lPosition.X = GridRect.X
           lPosition.Y = GridRect.Y
           lPosition.Width = GridRect.Width
           lPosition.Height = GridRect.Height
+          lFirst = False
         Else
           lPosition = Rectangle.Union(lPosition, GridRect)
         End If
