@@ -673,6 +673,7 @@ Public Class aPatternSelector
     ''' A Windows Forms timer ticks on the UI thread, so the tick handler can draw on gr directly.
     ''' </summary>
     Private Sub ShowTextCursor()
+        If lCursorTimer IsNot Nothing Then lCursorTimer.Dispose()
         lCursorTimer = New Timer
         lCursorTimer.Interval = 300
         lCursorTimer.Start()
@@ -748,7 +749,9 @@ Public Class aPatternSelector
             ' The cursor line is not added to the tracked redraw bounds, so it is drawn only when
             ' both ends lie inside the selector rectangle, which those bounds already cover.
             If Area.Contains(locPoint) And Area.Contains(loc2Point) Then
-                gr.DrawLine(New Pen(lColor), locPoint.X, locPoint.Y, loc2Point.X, loc2Point.Y)
+                Using lCursorPen As New Pen(lColor)
+                    gr.DrawLine(lCursorPen, locPoint.X, locPoint.Y, loc2Point.X, loc2Point.Y)
+                End Using
             End If
         End If
     End Sub
@@ -1353,16 +1356,24 @@ Public Class aPatternSelector
                         r2.Y = p3.Y
                         r2.Height = r1.Height
                         r2.Width = r1.Width - r3.Width
-                        gr.DrawRectangle(New Pen(myPattern.ClothColor), r2)
-                        gr.FillRectangle(New SolidBrush(myPattern.ClothColor), r2)
+                        Dim lClothPen As New Pen(myPattern.ClothColor)
+                        Dim lClothBrush As New SolidBrush(myPattern.ClothColor)
+                        gr.DrawRectangle(lClothPen, r2)
+                        gr.FillRectangle(lClothBrush, r2)
+                        lClothPen.Dispose()
+                        lClothBrush.Dispose()
                     End If
                     If r3.Height < r1.Height And r1.Height > 1 Then
                         r2.X = p3.X
                         r2.Y = p3.Y + r3.Height
                         r2.Height = r1.Height - r3.Height
                         r2.Width = r1.Width
-                        gr.DrawRectangle(New Pen(myPattern.ClothColor), r2)
-                        gr.FillRectangle(New SolidBrush(myPattern.ClothColor), r2)
+                        Dim lClothPen As New Pen(myPattern.ClothColor)
+                        Dim lClothBrush As New SolidBrush(myPattern.ClothColor)
+                        gr.DrawRectangle(lClothPen, r2)
+                        gr.FillRectangle(lClothBrush, r2)
+                        lClothPen.Dispose()
+                        lClothBrush.Dispose()
                     End If
                 End If
 
@@ -1417,6 +1428,7 @@ Public Class aPatternSelector
         gr = tempGr
         Exit Sub
 L0:
+        gr = tempGr
     End Sub
     Private Sub DrawASection(ByVal PointA As Point, ByVal PointB As Point)
         Dim PenWidth As Integer
@@ -1440,6 +1452,7 @@ L0:
         AdjustToDisplay(p1)
         AdjustToDisplay(p2)
         gr.DrawLine(tempPen, p1, p2)
+        tempPen.Dispose()
         If PenWidth = 1 Then
             p3.X = Math.Min(PointA.X, PointB.X)
             p3.Y = Math.Min(PointA.Y, PointB.Y)
@@ -1935,6 +1948,7 @@ L0:
                 RemoveHandler MyPatImage.PatImageChange, AddressOf aPatImageChange
                 MyPatImage.Dispose()
             End If
+            If theType <> SelectorType.Text Then myPattern.Dispose()
             myPattern = Nothing
         End If
         myPattern = tempPAT
