@@ -182,7 +182,12 @@ Public Class aRuler
         ' The Bitmap takes its resolution from GR. GR is then replaced by this image's Graphics,
         ' so a later call takes the previous ruler's resolution rather than the caller's.
         theImage = New Bitmap(lLength, lHeight, GR)
+        ' The first GR belongs to the caller and is left alone; later ones were made here.
+        If IsInitilized Then
+            GR.Dispose()
+        End If
         GR = Graphics.FromImage(theImage)
+        IsInitilized = True
 
         GR.DrawRectangle(lBackP, theRect)
         GR.FillRectangle(lBackB, theRect)
@@ -431,6 +436,7 @@ Public Class aRuler
         Dim newGR As Graphics = Graphics.FromImage(theImage)
         Dim imageWidth, imageHeight As Integer
         Dim newImage As New Bitmap(theRect.Width, theRect.Height, GR)
+        newGR.Dispose()
         newGR = Graphics.FromImage(newImage)
 
         Dim W As Integer = theImage.Width
@@ -478,12 +484,19 @@ Public Class aRuler
         ' upper-right and lower-left corners, so the fourth is dropped.
         ReDim Preserve Moved(2)
         newGR.DrawImage(theImage, Moved)
+        GR.Dispose()
+        GR = newGR
+        theImage.Dispose()
         theImage = Nothing
         theImage = newImage
         Exit Sub
 Trouble:
             If Not theImage Is Nothing Then
                 theImage.Dispose()
+                theImage = Nothing
+            End If
+            If Not newGR Is Nothing AndAlso Not newGR Is GR Then
+                newGR.Dispose()
             End If
             If Not newImage Is Nothing Then
                 newImage.Dispose()
