@@ -294,7 +294,7 @@ Public Class aStitch
                 Return theKnot.GetStitchesBeneath
             Case Else
                 Dim theResults As New System.Collections.ArrayList
-                Dim theNewSpot As aGridPoint = Nothing
+                Dim theNewSpot As New aGridPoint(-1, -1)
                 thePoint.CopyTo(theNewSpot)
                 theResults.Add(theNewSpot)
                 Return theResults
