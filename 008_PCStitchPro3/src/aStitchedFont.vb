@@ -58,8 +58,8 @@ Public Class aStitchedFont
         End Set
     End Property
     ''' <summary>
-    ''' Assigning Nothing detaches the change handler. Replacing one pattern with another adds a
-    ''' handler without removing the earlier one.
+    ''' Assigning Nothing detaches the change handler. Replacing one pattern with another detaches
+    ''' the handler from the earlier one before attaching it to the new one.
     ''' </summary>
     Public Property theFontPattern() As aPattern
         Get
@@ -71,6 +71,9 @@ Public Class aStitchedFont
                 RemoveHandler lFontPattern.NotifyParent, AddressOf Me.aPatternChange
                 lFontPattern = Nothing
             Else
+                If lFontPattern IsNot Nothing Then
+                    RemoveHandler lFontPattern.NotifyParent, AddressOf Me.aPatternChange
+                End If
                 lFontPattern = Value
                 lFontPattern.thePatternType = aPattern.PatternType.StitchedFont
                 AddHandler lFontPattern.NotifyParent, AddressOf Me.aPatternChange
@@ -533,6 +536,7 @@ Public Class aStitchedFont
         If intParentFileNum = 0 Then ' Open the file for saving.
             intFile = FreeFile()
             Try
+                System.IO.File.Open(strFile, System.IO.FileMode.Create).Close()
                 FileOpen(intFile, strFile, OpenMode.Binary)
             Catch ex As Exception
                 PCStitchError(ex, "")
@@ -640,6 +644,10 @@ Public Class aStitchedFont
         Else
             intReturn = -1
         End If
+        If lCharacterCols = 0 Then
+            SetupCharacterList()
+            SetupRowsAndCols()
+        End If
 
         If intReturn = 0 Then
             ' lPath changes only on success, so a failed load keeps the previous path.
@@ -721,8 +729,9 @@ Public Class aStitchedFont
             End If
         Catch ex As Exception
             PCStitchError(ex, "")
+            Loadresp = -1
             Try
-                FileClose(intFile)
+                If LeaveOpen Then FileClose(intFile)
             Catch
 
                 Return (-10)
@@ -903,8 +912,9 @@ Public Class aStitchedFont
             End If
         Catch ex As Exception
             PCStitchError(ex, "")
+            Loadresp = -1
             Try
-                FileClose(intFile)
+                If LeaveOpen Then FileClose(intFile)
             Catch
 
             End Try

@@ -110,6 +110,11 @@ Public Class CollectionsTests
             run.InitSettings(f.FontName, "Arial", False, False, False, False, 8, PCSText.aFontAlingment.Left)
             run.ProcessKey("b"c)
             Assert.False(run.thePattern.IsEmpty)
+
+            ' A file that is no stitched font is refused.
+            Dim junk As String = IO.Path.Combine(lDir, "Junk.stf")
+            IO.File.WriteAllText(junk, "not a stitched font")
+            Assert.NotEqual(0, New aStitchedFont().Initialize(junk))
         Finally
             IO.File.Delete(f.FullFileName)
         End Try
