@@ -66,6 +66,7 @@ Public Class frmBuySupplies
         Next
 
         FileClose(hndTempFile)
+        hndTempFile = 0
 
         frmUpload = New frmUpload
         frmUpload.StatusMessage = "Verifying Supply List"
@@ -116,6 +117,8 @@ Public Class frmBuySupplies
 
 ERROR_HANDLER:
         PCStitchError(Err)
+        If hndTempFile <> 0 Then FileClose(hndTempFile)
+        System.IO.File.Delete(strTempfile)
     End Sub
 
     Private Sub cmdBuyFlosses_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuyFlosses.Click
