@@ -673,6 +673,7 @@ Partial Public Class frmOptions
         theDlg.Font = theFont
         dlgResult = PCStitchForms.ShowPCSDialog(theDlg)
         If dlgResult = Windows.Forms.DialogResult.OK Then
+            theFont.Dispose()
             theFont = theDlg.Font
             theFontName = theFont.Name
             ' CInt rounds fractional point sizes to nearest with halves going to even, so 10.5 is
@@ -716,6 +717,7 @@ Partial Public Class frmOptions
         theDlg.Font = theFont
         dlgResult = PCStitchForms.ShowPCSDialog(theDlg)
         If dlgResult = Windows.Forms.DialogResult.OK Then
+            theFont.Dispose()
             theFont = theDlg.Font
             theFontName = theFont.Name
             theFontSize = CInt(theFont.Size)
