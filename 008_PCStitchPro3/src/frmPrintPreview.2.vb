@@ -190,7 +190,7 @@ Partial Public Class frmPrintPreview
     ''' </summary>
     Private Sub txtSizeSPI_Left(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOptimalSPI.Leave, txtSizeSPI.Leave, txtPrintSizeFitToPage.Leave
         Dim lChg As Boolean = False
-        If lPrint.PrintSizeSPI <> txtSizeSPI.Value Then
+        If lPrint.PrintSizeSPI <> CType(txtSizeSPI.Value * dblUnitConvFactor, Integer) Then
             ' CType to Integer rounds to the nearest whole number with halves going to even, so
             ' 12.5 becomes 12 and 13.5 becomes 14.
             lPrint.PrintSizeSPI = CType(txtSizeSPI.Value * dblUnitConvFactor, Integer)
@@ -202,7 +202,7 @@ Partial Public Class frmPrintPreview
             lPrint.SizeFitToPageCount = CType(txtPrintSizeFitToPage.Value, Integer)
             lChg = True
         End If
-        If lPrint.SizeOptimalSPI <> txtOptimalSPI.Value Then
+        If lPrint.SizeOptimalSPI <> CType(txtOptimalSPI.Value * dblUnitConvFactor, Integer) Then
             lPrint.SizeOptimalSPI = CType(txtOptimalSPI.Value * dblUnitConvFactor, Integer)
             lChg = True
         End If

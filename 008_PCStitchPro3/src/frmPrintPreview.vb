@@ -315,7 +315,7 @@ Partial Public Class frmPrintPreview
         Next
 
         ' Settings come from the pattern when one is given, otherwise from the current print job.
-        ' Only the lPrint path converts the SPI values by the unit factor.
+        ' Both paths convert the SPI values by the unit factor.
         If Not lPattern Is Nothing Then
             LoadControlsFromPat()
         Else
@@ -402,11 +402,11 @@ ErrorHandler:
         If lPattern.PrintSizeOption = 4 Then
             rbSizeOptimze.Checked = True
         End If
-        ' The pattern's SPI values are used exactly as they are, in the units the spinners show,
-        ' with no unit conversion.
-        txtSizeSPI.Value = lPattern.PrintSizeSPI
+        ' The pattern's SPI values are stored per inch and converted to the units the spinners
+        ' show.
+        txtSizeSPI.Value = lPattern.PrintSizeSPI / dblUnitConvFactor
         txtPrintSizeFitToPage.Value = lPattern.PrintSizeFitToPageCount
-        txtOptimalSPI.Value = lPattern.PrintSizeOptimalSPI
+        txtOptimalSPI.Value = lPattern.PrintSizeOptimalSPI / dblUnitConvFactor
 
         SetTheCombo(cmbStitchesPrintAs, lPattern.PrintStitchesPrintAs)
         SetTheCombo(cmbLinesPrintAs, lPattern.PrintLinesPrintAs)
@@ -564,11 +564,10 @@ ErrorHandler:
             sizeOption = 4
         End If
         lPattern.PrintSizeOption = sizeOption
-        ' SPI values go to the pattern in display units, unconverted. The margins below are
-        ' converted back to stored units.
-        lPattern.PrintSizeSPI = CInt(txtSizeSPI.Value)
+        ' SPI values and the margins below are converted back to stored units.
+        lPattern.PrintSizeSPI = CInt(txtSizeSPI.Value * dblUnitConvFactor)
         lPattern.PrintSizeFitToPageCount = CInt(txtPrintSizeFitToPage.Value)
-        lPattern.PrintSizeOptimalSPI = CInt(txtOptimalSPI.Value)
+        lPattern.PrintSizeOptimalSPI = CInt(txtOptimalSPI.Value * dblUnitConvFactor)
 
         If Not cmbStitchesPrintAs.SelectedItem Is Nothing Then
             comboItem = CType(cmbStitchesPrintAs.SelectedItem, PCStitchStructures.PCSComboItem)

@@ -108,6 +108,19 @@ Public Class PrintTests
         Assert.Equal(20, pat.PrintSizeSPI)
         Assert.False(pat.PrintHeader)
         Assert.True(pat.Modified)
+
+        ' In centimetres the pattern's per-inch value is shown and stored converted.
+        PCStitchOptions.SetOption(PCStitchOptions.PCSOption.UnitOfMeasure, 2)
+        Try
+            Dim frmCm As New frmPrintPreview(pat)
+            frmCm.Show()
+            Assert.InRange(CDbl(frmCm.txtSizeSPI.Value), 7.8, 7.9)
+            frmCm.txtSizeSPI.Value = 6
+            frmCm.btnPrint.PerformClick()
+            Assert.Equal(15, pat.PrintSizeSPI)
+        Finally
+            PCStitchOptions.SetOption(PCStitchOptions.PCSOption.UnitOfMeasure, 1)
+        End Try
     End Sub
 
     <Fact>
