@@ -82,6 +82,9 @@ Public Class frmStandardMain
             UcPattern.thePattern = Nothing
             ' With lPattern cleared, SizeControls sizes only UcPVF, and the save reminder and the
             ' closing prompt skip the pattern.
+            If Not lPattern Is Nothing Then
+                RemoveHandler lPattern.PatternChange, AddressOf aPatChange
+            End If
             lPattern = Nothing
             lPVFFile = Value
             UcPVF.thePVFFile = lPVFFile
