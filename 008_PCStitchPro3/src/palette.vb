@@ -183,7 +183,7 @@ Public Class Palette
             Return lSelectedIndex
         End Get
         Set(ByVal Value As Integer)
-            If Value < 0 Then Value = 0
+            If Value < 0 Then Value = If(Me.Entries.Count > 0, 0, -1)
 
             Dim CChng As Boolean
             If Me.lSelectedIndex <> Value Then CChng = True
@@ -628,6 +628,9 @@ Public Class Palette
             .DefaultLineWidth = Me.DefaultLineWidth
             .DefaultLineStyle = Me.DefaultLineStyle
             .DefaultFrenchKnotWidth = Me.DefaultFrenchKnotWidth
+            .DefaultBeadWidth = Me.DefaultBeadWidth
+            .DefaultBeadHeight = Me.DefaultBeadHeight
+            .EmbedFonts = Me.lEmbedFonts
             .DisplaySymbolsInPalette = Me.lDisplaySymbolsInPalette
             .DefaultSymbolForeGroundColor = Me.DefaultSymbolForeGroundColor
             .SetDefaultStrands(aStitch.StitchStyle.FullStitch, CType(Me.mStrandCount.GetValue(1), Integer))
@@ -990,6 +993,7 @@ Public Class Palette
         Else
             intFileNumber = intFileFlag
         End If
+        Try
 
 
         FilePut(intFileNumber, "PCStitch 09 Floss Palette", -1, False)
@@ -1025,9 +1029,11 @@ Public Class Palette
         End If
         FilePut(intFileNumber, CInt(Me.lSortBy))
 
-        If (intFileFlag = 0) Then
-            FileClose(intFileNumber)
-        End If
+        Finally
+            If (intFileFlag = 0) Then
+                FileClose(intFileNumber)
+            End If
+        End Try
         Me.lModified = False
 
     End Function
@@ -1117,6 +1123,7 @@ Public Class Palette
 
 LoadError:
         PCStitchFuncs.PCSMessage(aPCSMessage.PCSMessageID.GENERIC, Err.Description, "")
+        If intFileFlag = 0 AndAlso lintFileNumber <> 0 Then FileClose(lintFileNumber)
         Me.ResumeEvents()
         Return Load
     End Function
@@ -1290,7 +1297,7 @@ LoadError:
             PaletteRead = CType(tempri, PaletteRecord_7)
             'Get Floss 1
             Dim f1 As New Floss
-            SetupOldRGB(PaletteRead.Color, red, green, blue)
+            SetupOldRGB(PaletteRead.Floss1Color, red, green, blue)
             f1.Color = Color.FromArgb(255, red, green, blue)
             f1.ManufacturerKey = PaletteRead.Floss1ManufacturerKey
             f1.ManufacturerID = PaletteRead.Floss1ManufacturerID
