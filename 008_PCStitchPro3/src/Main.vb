@@ -456,7 +456,7 @@ exit_nicely:
     Public Function FileNeedsCopied(ByVal strFileName As String, ByVal strDst As ArrayList) As Boolean
         ' The list is loaded once per process and then reused. If the file does not exist yet, the
         ' list stays Nothing and the load is tried again on the next call.
-        Static strNoNos As ArrayList = Nothing
+        Static strCopiedFiles As ArrayList = Nothing
         Dim iFileHandle As Integer
         Dim i As Integer
         Dim strTmp As String
@@ -475,26 +475,26 @@ exit_nicely:
             End If
         Next
 
-        If strNoNos Is Nothing Then
-            Dim str1 As String = PCSRegistry.GetAppDataPath() & "FilesCopied.dat"
-            If DiskFuncs.FileExists(str1) = False Then
+        If strCopiedFiles Is Nothing Then
+            Dim strCopiedListPath As String = PCSRegistry.GetAppDataPath() & "FilesCopied.dat"
+            If DiskFuncs.FileExists(strCopiedListPath) = False Then
                 FileNeedsCopied = True
                 Exit Function
             End If
 
             iFileHandle = FreeFile()
 
-            strNoNos = New ArrayList
-            FileOpen(iFileHandle, str1, OpenMode.Input)
+            strCopiedFiles = New ArrayList
+            FileOpen(iFileHandle, strCopiedListPath, OpenMode.Input)
             While Not EOF(iFileHandle)
                 strTmp = LineInput(iFileHandle)
-                strNoNos.Add(strTmp)
+                strCopiedFiles.Add(strTmp)
             End While
             FileClose(iFileHandle)
         End If
 
-        For i = 0 To strNoNos.Count - 1
-            If CStr(strNoNos.Item(i)) = strFileName Then
+        For i = 0 To strCopiedFiles.Count - 1
+            If CStr(strCopiedFiles.Item(i)) = strFileName Then
                 FileNeedsCopied = False
                 Exit Function
             End If

@@ -731,7 +731,7 @@ Partial Public Class PCSPatternExport
         Dim LineThickness As Integer
 
         Dim ls As aLine.LineStyle
-        Dim ltq As aLocation
+        Dim lLoc As aLocation
         Dim lsp As Point
 
         Dim rD As Rectangle ' top shade in pixels
@@ -913,10 +913,10 @@ Partial Public Class PCSPatternExport
                     lpt.X = ui
                     lpt.Y = vi
 
-                    ltq = lPattern.GetAllStitchesAt(lpt)
+                    lLoc = lPattern.GetAllStitchesAt(lpt)
 
 
-                    If ltq.theStitches.Count > 0 Then
+                    If lLoc.theStitches.Count > 0 Then
 
                         lp = GridPointToPoint(lpt)
 
@@ -944,7 +944,7 @@ Partial Public Class PCSPatternExport
                             lUseBack = True
                         End If
 
-                        lPrintImage.DrawGridLocationStitches(ltq.theStitches, pr, lStitchesPrintAs, lPixelsPerStitchX, lPixelsPerStitchY, lUseBack)
+                        lPrintImage.DrawGridLocationStitches(lLoc.theStitches, pr, lStitchesPrintAs, lPixelsPerStitchX, lPixelsPerStitchY, lUseBack)
                     End If
 
                 Next

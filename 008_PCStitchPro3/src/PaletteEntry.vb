@@ -618,10 +618,10 @@ Public Class PaletteEntry
             End If
 
             ' Unhooks the symbols so they stop calling back into this entry.
-            Dim foo As PaletteSymbol
+            Dim lSymbol As PaletteSymbol
             For i As Integer = CType(mSymbols.GetLowerBound(0), Integer) To CType(mSymbols.GetUpperBound(0), Integer)
-                foo = CType(mSymbols.GetValue(i), PaletteSymbol)
-                RemoveHandler foo.SymbolEntryChange, AddressOf aSymbolEntryChange
+                lSymbol = CType(mSymbols.GetValue(i), PaletteSymbol)
+                RemoveHandler lSymbol.SymbolEntryChange, AddressOf aSymbolEntryChange
             Next
             If Me.lStitchImage Is Nothing = False Then
                 Me.lStitchImage.Dispose()

@@ -42,7 +42,7 @@ Module Panels
         Dim dpnBorder As XtremeDockingPane.Pane
         Dim dpnFlossProperties As XtremeDockingPane.Pane
         Dim dpnLibrary As XtremeDockingPane.Pane
-        Dim dpnBadge As XtremeDockingPane.Pane
+        Dim dpnSymbols As XtremeDockingPane.Pane
         Dim dpnCustomStitch As XtremeDockingPane.Pane
         Dim dpnNotes As XtremeDockingPane.Pane
         Dim dpnInstructions As XtremeDockingPane.Pane
@@ -96,14 +96,14 @@ Module Panels
 
         tmpWidth = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.Symbols, "Width", "225").theNumber
         tmpHeight = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.Symbols, "Height", "100").theNumber
-        dpnBadge = dkpBase.CreatePane(PCStitchDefines.PCSPanels.Symbols, tmpWidth, 120, XtremeDockingPane.DockingDirection.xtpPaneDockLeft)
-        dpnBadge.Id = PCStitchDefines.PCSPanels.Symbols
+        dpnSymbols = dkpBase.CreatePane(PCStitchDefines.PCSPanels.Symbols, tmpWidth, 120, XtremeDockingPane.DockingDirection.xtpPaneDockLeft)
+        dpnSymbols.Id = PCStitchDefines.PCSPanels.Symbols
         ' AttachTo needs dpnAvailList to exist already, so Available Colors must be created before
         ' Symbols and Floss Properties, which then share its group.
-        dpnBadge.AttachTo(dpnAvailList)
-        dpnBadge.Title = "Symbols"
-        dpnBadge.MinTrackSize.SetSize(tmpWidth, tmpHeight)
-        dpnBadge.IconId = 402
+        dpnSymbols.AttachTo(dpnAvailList)
+        dpnSymbols.Title = "Symbols"
+        dpnSymbols.MinTrackSize.SetSize(tmpWidth, tmpHeight)
+        dpnSymbols.IconId = 402
 
         tmpWidth = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.FlossProperties, "Width", "208").theNumber
         tmpHeight = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.FlossProperties, "Height", "100").theNumber
@@ -253,7 +253,7 @@ Module Panels
         Dim dpnWebBrowser As XtremeDockingPane.Pane
         Dim dpnFlossProperties As XtremeDockingPane.Pane
         Dim dpnLibrary As XtremeDockingPane.Pane
-        Dim dpnBadge As XtremeDockingPane.Pane
+        Dim dpnSymbols As XtremeDockingPane.Pane
         Dim dpnBorder As XtremeDockingPane.Pane
         Dim dpnCustomStitch As XtremeDockingPane.Pane
         Dim dpnNotes As XtremeDockingPane.Pane
@@ -301,12 +301,12 @@ Module Panels
 
         tmpWidth = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.Symbols, "Width", "225").theNumber
         tmpHeight = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.Symbols, "Height", "100").theNumber
-        dpnBadge = dkpBase.CreatePane(PCStitchDefines.PCSPanels.Symbols, tmpWidth, 120, XtremeDockingPane.DockingDirection.xtpPaneDockRight)
-        dpnBadge.Id = PCStitchDefines.PCSPanels.Symbols
-        dpnBadge.AttachTo(dpnAvailList)
-        dpnBadge.Title = "Symbols"
-        dpnBadge.MinTrackSize.SetSize(tmpWidth, tmpHeight)
-        dpnBadge.IconId = 402
+        dpnSymbols = dkpBase.CreatePane(PCStitchDefines.PCSPanels.Symbols, tmpWidth, 120, XtremeDockingPane.DockingDirection.xtpPaneDockRight)
+        dpnSymbols.Id = PCStitchDefines.PCSPanels.Symbols
+        dpnSymbols.AttachTo(dpnAvailList)
+        dpnSymbols.Title = "Symbols"
+        dpnSymbols.MinTrackSize.SetSize(tmpWidth, tmpHeight)
+        dpnSymbols.IconId = 402
 
         tmpWidth = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.FlossProperties, "Width", "208").theNumber
         tmpHeight = PCStitchOptions.GetOption(PCStitchDefines.PCSPanels.FlossProperties, "Height", "100").theNumber

@@ -186,7 +186,7 @@ Public Class aPatImage
         Dim lClip, pr, rLine As Rectangle
         Dim lp, p1, p2 As Point
         Dim lpt As New aGridPoint(0, 0, aGridPoint.subPoint.UpperLeft)
-        Dim ltq As aLocation
+        Dim lLoc As aLocation
         Dim lPal As Palette = lPattern.thePalette
         Dim BorderWidth As Integer = 0
         Dim x, y As Integer
@@ -206,12 +206,12 @@ Public Class aPatImage
                 For y = theCells.Top To theCells.Bottom - 1
                     lpt.X = x
                     lpt.Y = y
-                    ltq = lPattern.GetAllStitchesAt(lpt)
-                    If ltq.theStitches.Count > 0 Then
+                    lLoc = lPattern.GetAllStitchesAt(lpt)
+                    If lLoc.theStitches.Count > 0 Then
                         lp = GridPointToPoint(lpt)
                         pr = New Rectangle(lp.X + BorderWidth, lp.Y + BorderWidth, _
                             Math.Max(lPixelsPerStitchX - BorderWidth * 2, 1), Math.Max(lPixelsPerStitchY - BorderWidth * 2, 1))
-                        DrawGridLocationStitches(ltq.theStitches, pr, lSDA, lPixelsPerStitchX, lPixelsPerStitchY, False)
+                        DrawGridLocationStitches(lLoc.theStitches, pr, lSDA, lPixelsPerStitchX, lPixelsPerStitchY, False)
                     End If
                 Next
             Next

@@ -239,8 +239,8 @@ Partial Public Class aPattern
         Dim evBusy As New PatternEventArgs(PatternEventArgs.PatternEventType.Busy)
         RaiseMyEvent("RefreshDisplay", evBusy)
 
-        Dim beeballs As New PatternEventArgs(PatternEventArgs.PatternEventType.RefreshDisplay)
-        RaiseMyEvent("RefreshDisplay", beeballs)
+        Dim theRefreshEvent As New PatternEventArgs(PatternEventArgs.PatternEventType.RefreshDisplay)
+        RaiseMyEvent("RefreshDisplay", theRefreshEvent)
 
         evBusy = New PatternEventArgs(PatternEventArgs.PatternEventType.NotBusy)
         RaiseMyEvent("RefreshDisplay", evBusy)

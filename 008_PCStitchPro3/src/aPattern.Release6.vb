@@ -39,7 +39,7 @@ Partial Public Class aPattern
         Dim lngHeight As Integer
 
         Dim theComment As String
-        Dim top1 As String
+        Dim strReserved As String
 
         Dim stitchGridXRecord As Short
         Dim stitchColorRecord As Short
@@ -82,8 +82,8 @@ Partial Public Class aPattern
         If lOpenTime <> 0 Then
             Security.AddIDs(lOpenTime, lPType, 0, "")
         End If
-        top1 = Space(187)
-        FileGet(intFileNum, top1, , False) ' storage space
+        strReserved = Space(187)
+        FileGet(intFileNum, strReserved, , False) ' storage space
         FileGet(intFileNum, lngVal)        ' set some generic flags
         Security.SetFlags(lngVal)
         FileGet(intFileNum, lngVal)        ' crc

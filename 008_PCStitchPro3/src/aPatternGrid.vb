@@ -3331,19 +3331,18 @@ Failed:
 
   Public Function Contains(ByVal gp As aGridPoint) As Boolean
     ' Returns true or false as the grid point is within the bounding rectangle of the grid
-    Dim rval As Boolean = gp.IsWithin(lPosition)
-    Return rval
+    Return gp.IsWithin(lPosition)
   End Function
 
 
-  Public Function IsSpecialCase1() As Boolean
-    Dim rVal As Boolean = False, lLine As aLine
+  Public Function IsZeroWidthWithLines() As Boolean
+    Dim lLine As aLine
     If lPosition.Width = 0 Then
       For Each lLine In theLines
         If Not lLine.IsDeleted Then Return True
       Next
     End If
-    Return rVal
+    Return False
   End Function
 
   Public Function GetFirstPaletteIndex() As Integer

@@ -446,8 +446,8 @@ Public Class aPatternObject
       theGrid = CType(theGrids(i), aPatternGrid)
       GridRect = theGrid.Position
       If theGrid.Position.X + theGrid.Width > 0 Then
-        ' Grids reporting IsSpecialCase1 count as one column wide, whatever their stored width.
-        If theGrid.IsSpecialCase1() Then GridRect.Width = 1
+        ' Grids reporting IsZeroWidthWithLines count as one column wide, whatever their stored width.
+        If theGrid.IsZeroWidthWithLines() Then GridRect.Width = 1
         ' The first counted grid seeds the rectangle instead of being unioned
         ' with an empty one. For example, grids (2,3,4,5) and (10,1,2,2) give (2,1,10,7).
         If lFirst Then

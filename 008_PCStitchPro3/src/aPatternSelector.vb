@@ -650,13 +650,9 @@ Public Class aPatternSelector
     ''' These are the types drawn as a rectangle with content and handles.
     ''' </summary>
     Public Function IsAreaSelector() As Boolean
-        Dim lrstr As Boolean = False
-        If theType = SelectorType.PatternObject _
+        Return theType = SelectorType.PatternObject _
         Or theType = SelectorType.Text _
-        Or theType = SelectorType.Selecting Then
-            lrstr = True
-        End If
-        Return lrstr
+        Or theType = SelectorType.Selecting
     End Function
 
     ''' <summary>

@@ -931,7 +931,7 @@ Public Class frmStandardMain
                         thePanel = New pnlFlossProperties
                         thePanel.Tag = e.item.Id
                         ThePanels.Add(thePanel)
-                    Case PCSPanels.Library2
+                    Case PCSPanels.Librarian
                         thePanel = New pnlLibrarian
                         thePanel.Tag = e.item.Id
                         ThePanels.Add(thePanel)

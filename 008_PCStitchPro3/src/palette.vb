@@ -322,12 +322,12 @@ Public Class Palette
         Get
             Dim pal As PaletteEntry
             pal = CType(Me.Entries.Item(EntryIndex), PaletteEntry)
-            Dim ets As PaletteSymbol
-            ets = pal(thestitchstyle)
-            If ets.ForeGroundFlag = PaletteSymbol.ColorFlag.UseFlossColor Then
+            Dim lSymbol As PaletteSymbol
+            lSymbol = pal(thestitchstyle)
+            If lSymbol.ForeGroundFlag = PaletteSymbol.ColorFlag.UseFlossColor Then
                 Return pal.Color
             Else
-                Return ets.ForeGroundColor
+                Return lSymbol.ForeGroundColor
             End If
         End Get
     End Property
