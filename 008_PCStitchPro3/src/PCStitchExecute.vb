@@ -292,7 +292,7 @@ Module PCStitchExecute
                         Case ZOOM_FIT_HEIGHT : uc.ZoomToFit(False, True)
                         Case Else : uc.SetZoom(CInt(Val(strZoom)))
                     End Select
-                Case 2002 : p.SetStitchesDisplayAs(aPattern.StitchesRenderAs.SolidBlocks)
+                Case XTB.VIEW_SDA_SOLIDBLOCKS : p.SetStitchesDisplayAs(aPattern.StitchesRenderAs.SolidBlocks)
                 Case 2001 : p.SetStitchesDisplayAs(aPattern.StitchesRenderAs.Symbols)
                 Case 2005 : p.SetStitchesDisplayAs(aPattern.StitchesRenderAs.ScreenBlocksAndSymbols)
                 Case 2004 : p.SetStitchesDisplayAs(aPattern.StitchesRenderAs.Stitches)

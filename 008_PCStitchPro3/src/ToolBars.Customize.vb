@@ -61,7 +61,7 @@ Partial Module ToolBars
             AddButton(theControls, 156, 611, "Zoom to &Area", "", "", theGroup, False, )
             AddButton(theControls, 155, 612, "Zoom to &Previous", "", "", theGroup, False, )
             AddButton(theControls, 141, 605, "&Refresh", "", "", theGroup, False, )
-            AddButton(theControls, 2002, 651, "View Stitches as Solid &Blocks", "", "", theGroup, False, )
+            AddButton(theControls, XTB.VIEW_SDA_SOLIDBLOCKS, 651, "View Stitches as Solid &Blocks", "", "", theGroup, False, )
             AddButton(theControls, 2001, 652, "View Stitches as &Symbols", "", "", theGroup, False, )
             AddButton(theControls, 2004, 653, "View Stitches as &Stitches", "", "", theGroup, False, )
             AddButton(theControls, 2005, 654, "View Stitches as &Blocks and Symbols", "", "", theGroup, False, )

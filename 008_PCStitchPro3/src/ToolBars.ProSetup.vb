@@ -419,7 +419,7 @@ Partial Module ToolBars
         lngFlag = 2000
         lngID = 650
         ctlParent = AddSubMenu(ctls, lngFlag, lngID, "&Stitches Display As", "", "", "", True)
-        lngFlag = 2002
+        lngFlag = XTB.VIEW_SDA_SOLIDBLOCKS
         lngID = 651
         strCaption = "Solid &Blocks"
         strGroup = ""
@@ -1393,7 +1393,7 @@ Partial Module ToolBars
         blnBeginGroup = True
         AddButton(ctls, lngFlag, lngID, strCaption, strGroup, strNote, strParent, blnBeginGroup)
 
-        lngFlag = 2002
+        lngFlag = XTB.VIEW_SDA_SOLIDBLOCKS
         lngID = 651
         strCaption = "&View As Solid &Blocks"
         strGroup = ""
@@ -2226,23 +2226,23 @@ Partial Module ToolBars
         DockRightOf(cbUnderlay, tbStitchSelection)
         cbUnderlay.Visible = False
 
-        ' The first argument is the Windows accelerator modifier: 8 is Ctrl, 16 is Alt and 0 is
+        ' The first argument is the Windows accelerator modifier: FCONTROL, FALT or 0 for
         ' none. The last argument is the command's lngFlag, so it has to match the flags used
         ' above. Letters are given as their upper-case virtual-key codes.
-        CommandBars.KeyBindings.Add(8, Asc("N"), 100) ' MSG_FILE_NEW
-        CommandBars.KeyBindings.Add(8, Asc("O"), 101) ' MSG_FILE_OPEN
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("N"), 100) ' MSG_FILE_NEW
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("O"), 101) ' MSG_FILE_OPEN
         ' Ctrl+S runs flag 103, Save.
-        CommandBars.KeyBindings.Add(8, Asc("S"), 103)
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("S"), 103)
         ' Asc("s") is 115, the same value as VK_F4 (0x73), so this binds Ctrl+F4 to flag 102,
         ' Close, rather than a lower-case S.
-        CommandBars.KeyBindings.Add(8, Asc("s"), 102)
-        CommandBars.KeyBindings.Add(8, Asc("P"), 113) ' MSG_FILE_PRINT
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("s"), 102)
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("P"), 113) ' MSG_FILE_PRINT
         ' Alt+F4 exits
-        CommandBars.KeyBindings.Add(16, WinAPI.TC.VK_F4, 119)
-        CommandBars.KeyBindings.Add(8, Asc("Z"), 120) ' MSG_EDIT_UNDO
-        CommandBars.KeyBindings.Add(8, Asc("X"), 123) ' MSG_EDIT_CUT
-        CommandBars.KeyBindings.Add(8, Asc("C"), 121) ' MSG_EDIT_COPY
-        CommandBars.KeyBindings.Add(8, Asc("V"), 122) ' MSG_EDIT_PASTE
+        CommandBars.KeyBindings.Add(FALT, WinAPI.TC.VK_F4, 119)
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("Z"), 120) ' MSG_EDIT_UNDO
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("X"), 123) ' MSG_EDIT_CUT
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("C"), 121) ' MSG_EDIT_COPY
+        CommandBars.KeyBindings.Add(FCONTROL, Asc("V"), 122) ' MSG_EDIT_PASTE
 
         ' F2 and F3 need no modifier; F2 runs flag 152 and F3 runs flag 153.
         CommandBars.KeyBindings.Add(0, WinAPI.TC.VK_F2, 152) ' Zoom In

@@ -154,7 +154,7 @@ Partial Module ToolBars
 
         psubSubMenu = AddSubMenu(ctlControls, 2000, 650, "&Stitches Display As", "", "", "", True)
         ctlSubControls = psubSubMenu.CommandBar.Controls
-        AddButton(ctlSubControls, 2002, 651, "Solid &Blocks", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)
+        AddButton(ctlSubControls, XTB.VIEW_SDA_SOLIDBLOCKS, 651, "Solid &Blocks", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)
         ctlSubControls = psubSubMenu.CommandBar.Controls
         AddButton(ctlSubControls, 2001, 652, "&Symbols", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)
         ctlSubControls = psubSubMenu.CommandBar.Controls
@@ -396,7 +396,7 @@ Partial Module ToolBars
         AddButton(ctlControls, 155, 612, "&Zoom Previous", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)
 
         AddButton(ctlControls, 183, 403, "&View Available Colors", "", "", strMenuName, True, XTPButtonStyle.xtpButtonAutomatic)  ' gives access to all colors in pattern
-        AddButton(ctlControls, 2002, 651, "&View As Solid &Blocks", "", "", strMenuName, True, XTPButtonStyle.xtpButtonAutomatic)
+        AddButton(ctlControls, XTB.VIEW_SDA_SOLIDBLOCKS, 651, "&View As Solid &Blocks", "", "", strMenuName, True, XTPButtonStyle.xtpButtonAutomatic)
         AddButton(ctlControls, 2001, 652, "View as Symbols", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)
         AddButton(ctlControls, 2005, 654, "Blocks & Symbols", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)
         AddButton(ctlControls, 2004, 653, "View as Stitches", "", "", strMenuName, False, XTPButtonStyle.xtpButtonAutomatic)

@@ -162,7 +162,7 @@ Partial Class frmStandardMain
         For Each kv As Integer() In StitchTypeCommands
             SetTBItemChecked(kv(0), lType = kv(1) And lMode <> aPattern.PatternMode.Selector)
         Next
-        SetTBItemChecked(2002, lSDA = aPattern.StitchesRenderAs.SolidBlocks)
+        SetTBItemChecked(XTB.VIEW_SDA_SOLIDBLOCKS, lSDA = aPattern.StitchesRenderAs.SolidBlocks)
         SetTBItemChecked(2001, lSDA = aPattern.StitchesRenderAs.Symbols)
         SetTBItemChecked(2005, lSDA = aPattern.StitchesRenderAs.ScreenBlocksAndSymbols)
         SetTBItemChecked(2004, lSDA = aPattern.StitchesRenderAs.Stitches)
