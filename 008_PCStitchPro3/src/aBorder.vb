@@ -345,7 +345,7 @@ ErrHandler:
             Case 7
                 retcod = LoadRel7Border(intFnum)
             Case Else
-                retcod = 105
+                retcod = aPattern.LoadStatus.InvalidFileFormat
         End Select
 
         theBorderPattern.thePatternType = aPattern.PatternType.Border
@@ -357,7 +357,7 @@ ErrHandler:
 ErrHandler:
         If openedFile Then FileClose(intFnum)
         LoadStatus = aPattern.LoadStatus.InvalidFileFormat
-        Return 105 'ERR_INCOMPATIBLE_FILES
+        Return aPattern.LoadStatus.InvalidFileFormat
     End Function
 
     Private Function LoadRel8Border(ByVal intFnum As Integer) As Integer

@@ -31,7 +31,7 @@ Partial Public Class aPattern
 
 		b = True
 
-		TempStr = Space(55)
+		TempStr = Space(HEADER_LEN)
 		FileGet(intFHandle, TempStr, , False)
 		FileGet(intFHandle, Temp2Byte)
 		FileGet(intFHandle, SaveVersion)
@@ -99,7 +99,7 @@ Partial Public Class aPattern
 				arrFileHandle(0) = intFHandle
 				FileClose(arrFileHandle)
 			End If
-			LoadRel5Pattern = 99
+			LoadRel5Pattern = LoadStatus.QuickLoaded
 			Exit Function
 		Else
 

@@ -72,7 +72,7 @@ Partial Public Class aPattern
 
         ' go to the start of the newly read in file
         ' start reading
-        theComment = Space(55)
+        theComment = Space(HEADER_LEN)
         FileGet(intFileNum, theComment, , False) ' comment
         FileGet(intFileNum, lPType)               ' ptype
         FileGet(intFileNum, Me.SaveVersion) ' pversion - used for revision control
@@ -131,7 +131,7 @@ Partial Public Class aPattern
                 FileClose([handles])
 
             End If
-            LoadRel6Pattern = 99
+            LoadRel6Pattern = LoadStatus.QuickLoaded
             Exit Function
         End If
 

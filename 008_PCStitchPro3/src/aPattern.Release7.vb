@@ -147,7 +147,7 @@ Partial Public Class aPattern
 				filesToClose(0) = Count2
 				FileClose(filesToClose)
 			End If
-			LoadRel7Pattern = 99
+			LoadRel7Pattern = LoadStatus.QuickLoaded
 			Return LoadRel7Pattern
 		End If
 		
