@@ -619,7 +619,7 @@ Public Class PaletteEntry
 
             ' Unhooks the symbols so they stop calling back into this entry.
             Dim lSymbol As PaletteSymbol
-            For i As Integer = CType(mSymbols.GetLowerBound(0), Integer) To CType(mSymbols.GetUpperBound(0), Integer)
+            For i As Integer = mSymbols.GetLowerBound(0) To mSymbols.GetUpperBound(0)
                 lSymbol = CType(mSymbols.GetValue(i), PaletteSymbol)
                 RemoveHandler lSymbol.SymbolEntryChange, AddressOf aSymbolEntryChange
             Next

@@ -716,7 +716,7 @@ Partial Module ToolBars
 
         theOptions.ScaleMode = 1
         theOptions.Icons = imgIcons.Icons
-        CType(theOptions, AxCommandBars).BringToFront()
+        theOptions.BringToFront()
 
         ' Hides the four contextual bars through the indexes taken after each Add. Notes Format is
         ' hidden only here; the others were also hidden when built. This happens before any saved

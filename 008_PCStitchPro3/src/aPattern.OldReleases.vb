@@ -350,8 +350,8 @@ Partial Public Class aPattern
 			fZoom = 1
 		End If
 
-		lSourceArea.Width = CInt(fZoom * pcsThumb.Width) \ 1
-		lSourceArea.Height = CInt(fZoom * pcsThumb.Height) \ 1
+		lSourceArea.Width = CInt(fZoom * pcsThumb.Width)
+		lSourceArea.Height = CInt(fZoom * pcsThumb.Height)
 		lSourceArea.X = lGridImageArea.X + ((lGridImageArea.Width - lSourceArea.Width) \ 2)
 		lSourceArea.Y = lGridImageArea.Y + ((lGridImageArea.Height - lSourceArea.Height) \ 2)
 

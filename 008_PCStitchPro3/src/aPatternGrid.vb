@@ -1052,7 +1052,7 @@ Failed:
       .X += xDiff : .Y += yDiff
     End With
 
-    Dim lindex As Integer = theFrenchKnots.Add(CType(lfKnot, aFrenchKnot))
+    Dim lindex As Integer = theFrenchKnots.Add(lfKnot)
     Me.Modified = True
     UpdateLocationsFKnotsOver(lfKnot, lindex)
 
@@ -1072,7 +1072,7 @@ Failed:
     With lBead.thePoint
       .X += xDiff : .Y += yDiff
     End With
-    Dim lindex As Integer = theBeads.Add(CType(lBead, aBead))
+    Dim lindex As Integer = theBeads.Add(lBead)
     Me.Modified = True
     UpdateLocationsBeadsOver(lBead, lindex)
 

@@ -555,12 +555,12 @@ Public Class aStitchedFont
         Dim lngMovePtr As Long
         ' The header is padded to SFONT_HEADER_LEN so both formats can be recognised from the same
         ' fixed-length read in Load.
-        StrOut = PCS_REL8STF.ToString.PadRight(SFONT_HEADER_LEN)
+        StrOut = PCS_REL8STF.PadRight(SFONT_HEADER_LEN)
         FilePut(intFile, StrOut)
 
         ' Write App Version
         Dim intVer As Integer
-        intVer = CInt(GetAppVersion)
+        intVer = GetAppVersion()
         ' The field order from here down must match LoadRel8Font exactly.
         FilePut(intFile, intVer)
         FilePut(intFile, lCharWidth)

@@ -998,10 +998,10 @@ Public Class frmStandardMain
             cbMainBars.GetClientRect(Left, Top, Right, Bottom)
 
             If Not lPattern Is Nothing Then
-                UcPattern.SetBounds(CInt(Left), CInt(Top), CInt(Right - Left), CInt(Bottom - Top))
+                UcPattern.SetBounds(Left, Top, Right - Left, Bottom - Top)
             End If
             If Not lPVFFile Is Nothing Then
-                UcPVF.SetBounds(CInt(Left), CInt(Top), CInt(Right - Left), CInt(Bottom - Top))
+                UcPVF.SetBounds(Left, Top, Right - Left, Bottom - Top)
             End If
         Catch ex As Exception
             PCStitchError(ex, "")

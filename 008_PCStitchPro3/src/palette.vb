@@ -1363,8 +1363,7 @@ LoadRel7FromDiskError:
 
         LoadRel6FromDisk = False
 
-        Dim mov As ValueType = CType(New PalManuRecord6, ValueType)
-        Dim MovRead As PalManuRecord6 = CType(mov, PalManuRecord6)
+        Dim MovRead As New PalManuRecord6
 
         Dim PaletteRead As PaletteRecord_6
         DefaultSymbolFont = "PCStitch Symbols"
