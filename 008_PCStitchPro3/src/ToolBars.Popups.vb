@@ -60,7 +60,7 @@ Partial Module ToolBars
         ' A read-only pattern shows no pop-up at all, not even the close item.
         If gActivePattern.Security.IsReadOnly = True Then Exit Sub
         lNote = gActivePattern.GetInstructionNote(s.ID)
-        lCBB = CommandBars.Add("Popup", 5)
+        lCBB = CommandBars.Add("Popup", XtremeCommandBars.XTPBarPosition.xtpBarPopup)
         Select Case s.theType
             Case aPatternSelector.SelectorType.Note
                 ' Notes use their own menu, and the bar created above is never shown.
@@ -205,7 +205,7 @@ Partial Module ToolBars
         Dim CommandBars As AxXtremeCommandBars.AxCommandBars
 
         CommandBars = MainCommandBars()
-        lCBB = CommandBars.Add("Popup", 5)
+        lCBB = CommandBars.Add("Popup", XtremeCommandBars.XTPBarPosition.xtpBarPopup)
         With lCBB.Controls
             lCommandBar = .Add(1, 450, CLang("&Inches"))
             lCommandBar.IconId = 1

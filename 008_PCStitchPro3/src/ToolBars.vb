@@ -125,7 +125,7 @@ Partial Module ToolBars
   Public Sub NotePopup()
     Dim lCBB As XtremeCommandBars.CommandBar
     Dim lCommandBar As XtremeCommandBars.CommandBarControl
-    lCBB = MainCommandBars().Add("Popup", 5)
+    lCBB = MainCommandBars().Add("Popup", XtremeCommandBars.XTPBarPosition.xtpBarPopup)
     With lCBB.Controls
       lCommandBar = .Add(1, 188, CLang("&Edit Note"))
       lCommandBar.IconId = 408
