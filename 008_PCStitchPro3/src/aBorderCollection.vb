@@ -78,8 +78,7 @@ Public Class aBorderCollection
     End Sub
 
     Public Function GetCurrentBorder() As aBorder
-        Dim theBorder As aBorder = GetBorder(lSelectedIndex)
-        Return theBorder
+        Return GetBorder(lSelectedIndex)
     End Function
 
     Public Function GetBorder(ByVal theIndex As Integer) As aBorder

@@ -40,10 +40,9 @@ Public Class aCustomStitch
             MakeSafeFileName(theFileName)
             'define default path from preferences parameters...
             'on first call, will use the Custom directory...
-            Dim theFullName As String = DefaultPath & IO.Path.DirectorySeparatorChar & theFileName
             ' For example, name "Heart" with DefaultPath "Custom" gives "Custom\Heart.CXS", before
             ' MakeSafeFileName is applied.
-            Return theFullName
+            Return DefaultPath & IO.Path.DirectorySeparatorChar & theFileName
         End Get
     End Property
 
@@ -53,17 +52,13 @@ Public Class aCustomStitch
             MakeSafeFileName(theFileName)
             'define default path from preferences parameters...
             'on first call, will use the Custom directory...
-            Dim theFullName As String = DefaultPath & IO.Path.DirectorySeparatorChar & theFileName
-            Return theFullName
+            Return DefaultPath & IO.Path.DirectorySeparatorChar & theFileName
         End Get
     End Property
 
     Private ReadOnly Property FileName() As String
         Get
-            Dim theFileName As String
-
-            theFileName = IO.Path.GetFileName(FullFileName)
-            Return theFileName
+            Return IO.Path.GetFileName(FullFileName)
         End Get
     End Property
 
@@ -168,9 +163,7 @@ Public Class aCustomStitch
     Public Function QuickLoad(ByVal strFilePath As String) As Integer
         lQuickLoadFlag = True
         lpath = strFilePath
-        Dim lRet As Integer = MyLoad()
-
-        Return lRet
+        Return MyLoad()
     End Function
 
     Public Sub Load(ByVal strFilePath As String)

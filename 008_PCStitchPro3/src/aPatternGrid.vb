@@ -1599,8 +1599,7 @@ Failed:
       theLine.IsDeleted = True
       lHoles += 1
       rVal = True
-      Dim lKey As String = theLine.theHashKey
-      theLinesHT.Remove(lKey)
+      theLinesHT.Remove(theLine.theHashKey)
     End If
     Return rVal
   End Function

@@ -91,8 +91,7 @@ Public Class frmUpload
   Private Sub upload_OnPercentDone(ByVal sender As Object, ByVal args As Chilkat.PercentDoneEventArgs) Handles upload.OnPercentDone
     ' PercentDone must stay within the 0 to 100 range set above, or the Value setter throws.
     Me.ProgressBar1.Value = args.PercentDone
-    Dim myVal As String = args.PercentDone.ToString & "% completed..."
-    lblStatus.Text = myVal
+    lblStatus.Text = args.PercentDone.ToString & "% completed..."
   End Sub
   Private Sub ShowError(ByVal theError As String)
     ' The error box takes over the area of the progress bar and label, and the button moves to the
