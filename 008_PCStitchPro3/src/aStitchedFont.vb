@@ -644,16 +644,13 @@ Public Class aStitchedFont
         Else
             intReturn = -1
         End If
-        If lCharacterCols = 0 Then
-            SetupCharacterList()
-            SetupRowsAndCols()
-        End If
 
         If intReturn = 0 Then
             ' lPath changes only on success, so a failed load keeps the previous path.
             lPath = strFileName
         End If
         SetupCharacterList()
+        If lCharacterCols = 0 Then SetupRowsAndCols()
         SetupPatternLayout(lFontPattern)
         Return intReturn
     End Function
