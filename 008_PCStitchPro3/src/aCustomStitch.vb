@@ -292,8 +292,9 @@ Public Class aCustomStitch
             If lNote Is Nothing Then theDescriptionBlock = False
             FN = FreeFile()
 
-            ' A stitch that was never saved gets its path from Name and DefaultPath.
-            If lpath = "" Then lpath = FullFileName
+            ' A stitch that was never saved gets its path from Name and DefaultPath, made unique in
+            ' that folder so it does not write over another stitch of the same name.
+            If lpath = "" Then lpath = MakeUniqueNameInDir(FullFileName)
 
             Try
                 FileOpen(FN, lpath, OpenMode.Binary)

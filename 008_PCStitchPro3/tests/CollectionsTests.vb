@@ -85,6 +85,15 @@ Public Class CollectionsTests
         Assert.Equal("Cross", back.CurrentStitch().Name)
         Assert.Equal(cs.ID, back.CurrentStitch().ID)
         Assert.Equal("2 x 2", back.GetEntrySize(0))
+
+        ' A new stitch of the same name gets a file of its own.
+        Dim other As New aCustomStitch(NewPattern(10, 10, New Point(1, 1), New Point(5, 1)))
+        other.DefaultPath = lDir
+        other.Name = "Cross"
+        theStitches.Add(other)
+        back.Load()
+        Assert.Equal(2, back.EntryCount)
+        Assert.Contains("2 x 2", {back.GetEntrySize(0), back.GetEntrySize(1)})
     End Sub
 
     <Fact>
